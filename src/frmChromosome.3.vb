@@ -1,0 +1,4 @@
+Partial Public Class frmChromosome
+    Inherits System.Windows.Forms.Form
+
+End Class
