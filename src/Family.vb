@@ -32,6 +32,9 @@ Public Class Family
         GC.SuppressFinalize(Me)
     End Sub
 
+    Public Sub DrawFamily(ByVal g As Graphics)
+    End Sub
+
     Public Sub DrawConsag(ByVal g As Graphics)
         Dim iXP, iYP, iXC, iYC As Integer
         Dim Top, Bottum As Integer

@@ -3,7 +3,6 @@ Imports System.IO
 Partial Public Class frmMapMaker
     Inherits System.Windows.Forms.Form
 
-    Dim SNPArray()() As SNP 'sorted marker locations
 
     Private Sub btnDataFile2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDataFile2.Click
         Dim File1 As String

@@ -116,6 +116,14 @@ Public Class Person
         ' Only the first partner slot is compared, as text.
         If iPartner(0).ToString = strMan Then iPartner(0) = 0
     End Sub
+    ''' <summary>
+    ''' The first partner, kept signed: a negative value marks a consanguineous union.
+    ''' </summary>
+    ReadOnly Property Family() As Integer
+        Get
+            Family = iPartner(0)
+        End Get
+    End Property
     ReadOnly Property SpurX1() As Integer
         Get
             SpurX1 = X1Spur

@@ -9,15 +9,6 @@ Partial Public Class frmChromosome
     'Filled homo SNP color = blue;
     'blocks begin position color = yellow;
     'blocks end position color = yellow;
-    ''' <summary>
-    ''' Field initializers run before InitializeComponent, so this holds the form's BackColor at
-    ''' that moment. Later changes to BackColor are not seen here.
-    ''' </summary>
-    Private cBack As Color = BackColor
-    'set backgroundcolour to the form colour;
-    Private SNPArray(23)() As SNP
-    Private SelectRegion As Integer = 1000000
-    Private intCutOff As Integer = 5
 
     Public Sub New(ByVal SNPData()() As SNP, ByVal Draw_Snp As Boolean, ByVal Affected() As String, ByVal AffectedID() As Integer, ByVal Unaffected() As String, ByVal UnaffectedID() As Integer, ByVal Selectedregions() As String)
 

@@ -10,7 +10,6 @@ Partial Public Class frmChromosome
 #Region " Code for Homozygous Counting "
 
 
-    Dim CurrentSNPs() As SNP
 
 #End Region
 

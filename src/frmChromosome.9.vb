@@ -13,7 +13,6 @@ Partial Public Class frmChromosome
         Donot = 2
     End Enum
 
-    Private SNPArray()() As SNP
     Public Enum SNPJob
         Typical = 1
         Patient = 2

@@ -202,7 +202,7 @@ Partial Public Class frmChromosome
 	''' The Array of SNP positions/Chromosome
 	''' </summary>
 	''' <remarks>SNPArray(Chromosome)(SNP ID)</remarks>
-	Private SNPArray()(), CurrentSNPs() As SNP
+	Private CurrentSNPs() As SNP
 	''' <summary>
 	''' Graphics and the Bitmap below also implement IDisposable and hold GDI+ resources until they
 	''' are disposed or finalized.
@@ -255,4 +255,12 @@ Partial Public Class frmChromosome
     ''' RaiseEvent on this event does nothing while no handler is attached.
     ''' </summary>
     Public Event PassSelection As PassSelectionEventHandler
+
+    Private Function Draw_BMP(ByVal bmp As Bitmap, ByVal chromosome As Integer) As Bitmap
+        Return bmp
+    End Function
+
+    Private Function Draw_BMP(ByVal bmp As Bitmap, ByVal chromosome As Integer, ByVal Start As Integer, ByVal Length As Integer, ByVal Pixel As Boolean) As Bitmap
+        Return bmp
+    End Function
 End Class

@@ -4,7 +4,6 @@ Partial Public Class frmMapMaker
 #Region "Vaiables"
 #End Region
 
-    Dim SNPArray()() As SNP
 
 #Region " SNP gathering "
 
