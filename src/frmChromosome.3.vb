@@ -1,4 +1,0 @@
-Partial Public Class frmChromosome
-    Inherits System.Windows.Forms.Form
-
-End Class
