@@ -35,7 +35,11 @@ Public Class Dialogs
         Next
     End Sub
 
+    ''' <summary>Closes every form the test left open, then stops answering.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            f.Dispose()
+        Next
         Ticker.Dispose()
     End Sub
 End Class
