@@ -33,6 +33,49 @@ Public Class Family
     End Sub
 
     Public Sub DrawFamily(ByVal g As Graphics)
+        ' Places the children row, Segment apart and centred under the couple, one Segment below
+        ' the lower parent, then draws the marriage, descent and sibship lines. People are drawn
+        ' later by DrawMe, and the root family only lays out and boxes its children.
+        Dim Husband As Person = colPerson.Item(iHusband.ToString)
+        Dim Wife As Person = colPerson.Item(iWife.ToString)
+        Dim boxsize As Integer = Husband.Size
+        Dim iLeft As Integer = (Husband.Left + Wife.Left) \ 2 - (iKids.GetUpperBound(0) * intSegment) \ 2
+        Dim iTop As Integer = Math.Max(Husband.Top, Wife.Top) + intSegment
+        Dim iLineX As Integer = (Husband.Left + Wife.Left + boxsize) \ 2
+        Dim iLineY As Integer = Husband.Top + CInt(boxsize / 2)
+        Dim iFirst As Integer = Integer.MaxValue
+        Dim iLast As Integer = Integer.MinValue
+        Dim Kid As Person
+        rBox = Rectangle.Empty
+        For i As Integer = 0 To iKids.GetUpperBound(0)
+            If iKids(i) > 0 Then
+                Kid = colPerson.Item(iKids(i).ToString)
+                Kid.Left = iLeft + i * intSegment
+                Kid.Top = iTop
+                rBox = New Rectangle(iLeft, iTop, Kid.Left + Kid.Size - iLeft, Kid.Size)
+                ' Married-in founders have no spur, so the sibship line spans only real children.
+                If Not Kid.Founder Then
+                    iFirst = Math.Min(iFirst, Kid.SpurX1)
+                    iLast = Math.Max(iLast, Kid.SpurX1)
+                End If
+            End If
+        Next
+        If strKey = "10000-20000" Then Exit Sub
+        If bConsanguineous Then
+            ' The child-minding partner's pseudo-kid sits one Segment to its right, and the
+            ' descent line leaves from the middle of the stub DrawConsag draws up to it.
+            Dim Minder As Person = GetHasChildren
+            Dim Pseudo As ConSangParentLine = Minder.PseudoKid(-If(Minder.ID = iHusband, iWife, iHusband))
+            Pseudo.Top = Minder.Top
+            Pseudo.Left = Minder.Left + intSegment
+            iLineX = Minder.Left + (boxsize + intSegment) \ 2
+            iLineY = Minder.Top + CInt(boxsize / 2) + 1 + iY
+        Else
+            g.DrawLine(Pens.Black, Math.Min(Husband.Left, Wife.Left) + boxsize, iLineY, Math.Max(Husband.Left, Wife.Left), iLineY)
+        End If
+        If iFirst > iLast Then Exit Sub
+        g.DrawLine(Pens.Black, iLineX, iLineY, iLineX, iTop - 10)
+        g.DrawLine(Pens.Black, Math.Min(iFirst, iLineX), iTop - 10, Math.Max(iLast, iLineX), iTop - 10)
     End Sub
 
     Public Sub DrawConsag(ByVal g As Graphics)
