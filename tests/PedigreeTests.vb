@@ -1,0 +1,66 @@
+Public Class PedigreeTests
+
+    ' Enters patients 1-6 on the Patient info tab (3 affected, 6 the child of 3 and 5), opens the
+    ' modal Pedigree form from its button, runs Work on it from a timer and returns its picture.
+    Private Function Chart(ByVal Work As Action(Of Pedigree)) As Bitmap
+        Dim pic As Bitmap = Nothing
+        Using d As New Dialogs(), f As New frmMapMaker, t As New Timer
+            f.Show()
+            f.tabInfo.SelectedTab = f.tbpPatient
+            For Each p As String In {"1 0 0 M", "2 0 0 F", "3 1 2 MA", "4 1 2 F", "5 0 0 F", "6 3 5 M"}
+                Dim v() As String = p.Split(" "c)
+                f.cboPatientID.Text = v(0) : f.txtFirstName.Text = "P" & v(0) : f.txtLastName.Text = "Smith"
+                f.cboFather.Text = v(1) : f.cboMother.Text = v(2)
+                f.rboMale.Checked = v(3).StartsWith("M") : f.rboFemale.Checked = v(3) = "F"
+                f.chkAffected.Checked = v(3).EndsWith("A")
+                f.btnAddP.PerformClick()
+            Next
+            AddHandler t.Tick, Sub()
+                                   For Each ped As Pedigree In Application.OpenForms.OfType(Of Pedigree).ToList
+                                       t.Stop()
+                                       Work(ped)
+                                       pic = New Bitmap(ped.pPedigree.Image)
+                                       ped.mniDiscard.PerformClick()
+                                   Next
+                               End Sub
+            t.Interval = 100
+            t.Start()
+            f.btnGraphic.PerformClick()
+        End Using
+        Return pic
+    End Function
+
+    ' Asserts black pixels at (x, y) pairs, x taken from the picture's centre (the root couple's
+    ' midpoint; at scale 1 slots are 90 apart, rows 90 apart from Top 59, symbols 30).
+    Private Sub Black(ByVal pic As Bitmap, ByVal ParamArray xy() As Integer)
+        For i As Integer = 0 To xy.Length - 1 Step 2
+            Assert.True(pic.GetPixel(CInt(pic.Width / 2) + xy(i), xy(i + 1)).ToArgb = Color.Black.ToArgb, xy(i) & "," & xy(i + 1))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeDrawsThreeGenerationsJoined()
+        Dim pic As Bitmap = Chart(Sub(ped)
+                                  End Sub)
+        ' 1-2 marriage, descent, sibship of 3 5 4, 3 filled, 3-5 descent, spur of 6.
+        Black(pic, 0, 74, 15, 100, -50, 139, 105, 145, -65, 174, -30, 200, -30, 235)
+        Assert.NotEqual(Color.Black.ToArgb, pic.GetPixel(CInt(pic.Width / 2) - 25, 264).ToArgb)
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeMarriageAndChildExtendTheChart()
+        Dim pic As Bitmap = Chart(Sub(ped)
+                                      ped.rboFounder.Checked = True
+                                      ped.rbMale.Checked = True
+                                      ped.cboFemale.Text = "4"
+                                      ped.btnAdd.PerformClick()
+                                      ped.rboChild.Checked = True
+                                      ped.rbfemale.Checked = True
+                                      ped.cboParents.Text = "7-4"
+                                      ped.btnAdd.PerformClick()
+                                  End Sub)
+        ' New man 7 stands left of 4, their line, the descent to daughter 8 and her spur; 6 moved left.
+        Black(pic, 100, 164, 105, 200, 105, 235, -75, 235)
+    End Sub
+
+End Class
