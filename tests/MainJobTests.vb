@@ -1,0 +1,115 @@
+Public Class MainJobTests
+
+    <Fact>
+    Public Sub FindFillsThePatientFields()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            f.cboPatientID.Text = "3"
+            Press(f.btnFindP)
+            Assert.Equal({"Cain", "Smith", "1", "2"}, {f.txtFirstName.Text, f.txtLastName.Text, f.cboFather.Text, f.cboMother.Text})
+            Assert.True(f.rboMale.Checked And f.chkAffected.Checked)
+            Assert.Equal("Update.", f.btnAddP.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesThePatient()
+        Using d As New Dialogs("Yes"), f As frmMapMaker = OpenProject()
+            f.cboPatientID.Text = "4"
+            Press(f.btnDeleteP)
+            Press(f.btnList)
+            For Each c As ComboBox In {f.cboPatientID, f.cboMother, f.cboPatFile, f.cboPatMicro}
+                Assert.DoesNotContain("4", c.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Next
+            Assert.Contains("Cain Smith", d.Shown.Last)
+            Assert.DoesNotContain("Ada Smith", d.Shown.Last)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChipFilesLoadListAndClear()
+        Dim txt As String = Temp(".txt", "#chip" & vbLf & "Probe Set ID\tdbSNP RS ID\tChromosome\tChromosomal Position\tCall Codes" & vbLf & "SNP_A-1\trs100\t1\t1000\tAA" & vbLf & "SNP_A-2\trs101\tX\t2000\tAB" & vbLf)
+        Dim xls As String = Temp(".xls", "SNP ID\tdbSNP RS ID\tChromosome\tPhysical Position\tmarshfield avg\tNA01_Call" & vbLf & "SNP_A-1\trs100\t1\t1000\t0.1\tBB" & vbLf & "SNP_A-2\trs101\tX\t2000\t0.2\tNoCall" & vbLf)
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            f.cboPatFile.SelectedItem = "New affected patient"
+            FileAccessClass.Answers.Enqueue(txt) : Press(f.btnDataFile1) : Press(f.btnFileAdd)
+            f.cboPatFile.SelectedItem = "New UNaffected patient"
+            FileAccessClass.Answers.Enqueue(xls) : Press(f.btnDataFile1)
+            FileAccessClass.Answers.Enqueue(txt) : Press(f.btnDataFile2) : Press(f.btnClear2) : Press(f.btnFileAdd)
+            Press(f.btnList)
+            Assert.Equal("Files added to the analysis:" & vbCrLf & "1: " & txt & vbCrLf & "2: " & xls, d.Shown.Last)
+            Dim project As String = Temp(".SNP", "")
+            FileAccessClass.Answers.Enqueue(project)
+            f.miSaveAs.PerformClick()
+            Assert.Equal({"~1\t2", "#RS100\tSNP_A-1\t1\t1000\t0\t1\t2", "#RS101\tSNP_A-2\t23\t2000\t0\t3\t4"}, Lines(project).Skip(5))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MicrosatelliteMarkersAndGenotypes()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            AddMarker(f, "D1S100", "1500")
+            AddMarker(f, "D1S200", "3000")
+            f.cboMicro.Text = "D1S100" : f.txtMB.Text = "1600" : Press(f.btnMicroUpdate)
+            f.cboMicro.Text = "D1S200" : Press(f.btnDelete)
+            Assert.Equal({"D1S100"}, f.cboMicro.Items.Cast(Of String))
+            Assert.Equal("1600", f.txtMB.Text)
+            For Each g As String() In {({"3", "88/90"}), ({"4", "88/90"}), ({"4", "--/--"})}
+                f.cboPatMicro.SelectedItem = g(0) : f.txtGenotype.Text = g(1) : Press(f.btnAddgenotype)
+            Next
+            f.cboPatMicro.SelectedItem = "3"
+            Assert.Equal("88/90", f.txtGenotype.Text)
+            f.cboPatMicro.SelectedItem = "4"
+            Assert.Equal("--/--", f.txtGenotype.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TemplateWritesTheImportedMarkers()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            AddMarker(f, "D1S100", "1500")
+            FileAccessClass.Answers.Enqueue(Temp(".gen", "~3\t4" & vbLf & "£D2S50\t\t2\t4000\t2\t88/90\t88/88" & vbLf))
+            Press(f.btnMicoImport)
+            Dim gen As String = Temp(".gen", "")
+            FileAccessClass.Answers.Enqueue(gen)
+            Press(f.btnMicroTemplate)
+            Dim rows() As String = Lines(gen)
+            Assert.Equal(":3\t1\t2\tMale\tCain\tSmith\tTrue\tp3.xls\t", rows(2))
+            Assert.Equal({"~1\t2\t3\t4", "£D2S50\t\t2\t4000\t2\t-1/-1\t-1/-1\t88/90\t88/88"}, rows.Skip(4))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReCreateXlsFiles()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("X")
+            Dim whole As String = Temp("", ""), one As String = Temp("", "")
+            File.Delete(whole) : File.Delete(one) : Directory.CreateDirectory(whole) : Directory.CreateDirectory(one)
+            FileAccessClass.Answers.Enqueue(whole) : f.miWholeGenome.PerformClick()
+            FileAccessClass.Answers.Enqueue(one) : f.miSingleChromo.PerformClick()
+            Assert.Equal(4, Directory.GetFiles(whole).Length)
+            Dim rows() As String = Lines(Path.Combine(whole, "3.xls"))
+            Assert.Equal("\tdbSNP RS ID\tSNP ID\tChromosome\tPhysical Position\tmarshfield avg\t3_CALL", rows(0))
+            Assert.Equal({121, 30}, {rows.Length, rows.Count(Function(r) r.EndsWith("AB"))})
+            Assert.Equal("5\tRS105\tSNP_A-105\t1\t3500000\t2.5\tBB", rows(6))
+            rows = Lines(Path.Combine(one, "4.xls"))
+            Assert.Equal({41, 40}, {rows.Length, rows.Count(Function(r) r.Contains("\tX\t"))})
+        End Using
+    End Sub
+
+    Private Sub AddMarker(ByVal f As frmMapMaker, ByVal Name As String, ByVal bp As String)
+        f.cboMicro.Text = Name : f.txtMB.Text = bp : f.txtcM.Text = "2.5" : Press(f.btnMicroAdd)
+    End Sub
+
+    ''' <summary>The file's lines with each tab shown as \t.</summary>
+    Private Function Lines(ByVal name As String) As String()
+        Return File.ReadAllLines(name).Select(Function(l) l.Replace(vbTab, "\t")).ToArray()
+    End Function
+
+    ''' <summary>Writes the text, with \t as a tab, to a new temporary file.</summary>
+    Private Function Temp(ByVal Extension As String, ByVal Text As String) As String
+        Dim name As String = Path.GetTempFileName() & Extension
+        File.WriteAllText(name, Text.Replace("\t", vbTab))
+        Return name
+    End Function
+
+End Class
