@@ -168,6 +168,7 @@ Partial Public Class frmChromosome
         CountRuns()
         For Chr = 1 To 22
             CurrentSnp = SNPArray(Chr)
+            If CurrentSnp.Length = 0 Then Continue For
             If RemoveCentromere Then
                 CentromerePos = Centromere(Chr)
             Else
@@ -247,9 +248,9 @@ Partial Public Class frmChromosome
             'Do the last region on chromosome
 
             q = CurrentSnp.GetUpperBound(0)
-            ' A run still open at the last SNP is closed there.
+            ' A run of at least intCutOff SNPs still open at the last SNP is closed there.
             For cnt = 0 To intAffected + intUnaffected - 1
-                If last_null_pos(cnt) > 0 Then
+                If last_null_pos(cnt) >= intCutOff Then
                     Try
                         If last_SNP_pos(cnt) < CentromerePos AndAlso CurrentSnp(q).Position > CentromerePos Then
                             'Running region flanks centromere

@@ -1,5 +1,44 @@
 Public Class ChromosomeJobTests
 
+    <Fact>
+    Public Sub QuotaCountsEachPatient()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim txt As String = Path.GetTempFileName()
+            FileAccessClass.Answers.Enqueue(txt)
+            View(f).miQuota.PerformClick()
+            Assert.Equal({"On chromosome 1 there are 39 SNPs. Of which:", "Patient 3 has 10 heterozygous SNPs, 0 nocalls and 0 untyped SNPs.",
+                          "Patient 4 has 10 heterozygous SNPs, 0 nocalls and 0 untyped SNPs.", "Patient 1 has 20 heterozygous SNPs, 0 nocalls and 0 untyped SNPs.",
+                          "Patient 2 has 39 heterozygous SNPs, 0 nocalls and 0 untyped SNPs."}, File.ReadAllLines(txt))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HomozygousRunsHistogram()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim xls As String = Path.GetTempFileName()
+            FileAccessClass.Answers.Enqueue(xls)
+            View(f).miHomoRuns.PerformClick()
+            Dim rows() As String = File.ReadAllLines(xls).Select(Function(l) l.Replace(vbTab, "|")).ToArray()
+            Assert.Equal("Each homozygous run had at least 5 SNPs to be included.", rows(0))
+            Assert.Equal("|3|4|1|2||Total number of runs", rows(2))
+            Assert.Equal("10.500 to 10.9999|2|2|0|0||4", rows(24))
+            Assert.Equal(4, rows.Skip(3).Sum(Function(r) Val(r.Split("|"c).Last)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CutOffRefusesFourAndKeepsTwentyTwo()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("4", "22")
+            Dim v As frmChromosome = View(f)
+            v.miSetCutOff.PerformClick()
+            FileAccessClass.Answers.Enqueue("Cancel")
+            v.miHomoSNP.PerformClick()
+            Assert.Equal("Cancel", FileAccessClass.Answers.Dequeue())
+            Assert.Contains("You entered a number out of the required range" & vbNewLine & "(5 - 10000)", d.Shown)
+            Assert.Equal("No homozygous runs longer than 22 are present.", d.Shown.Last)
+        End Using
+    End Sub
+
 End Class
 
 ''' <summary>

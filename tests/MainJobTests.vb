@@ -13,7 +13,7 @@ Public Class MainJobTests
 
     <Fact>
     Public Sub DeleteRemovesThePatient()
-        Using d As New Dialogs("Yes"), f As frmMapMaker = OpenProject()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             f.cboPatientID.Text = "4"
             Press(f.btnDeleteP)
             Press(f.btnList)
