@@ -1,0 +1,74 @@
+Public Class ChromosomeJobTests
+
+    <Fact>
+    Public Sub QuotaCountsEachPatient()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim txt As String = Path.GetTempFileName()
+            FileAccessClass.Answers.Enqueue(txt)
+            View(f).miQuota.PerformClick()
+            Assert.Equal({"On chromosome 1 there are 39 SNPs. Of which:", "Patient 3 has 10 heterozygous SNPs, 0 nocalls and 0 untyped SNPs.",
+                          "Patient 4 has 10 heterozygous SNPs, 0 nocalls and 0 untyped SNPs.", "Patient 1 has 20 heterozygous SNPs, 0 nocalls and 0 untyped SNPs.",
+                          "Patient 2 has 39 heterozygous SNPs, 0 nocalls and 0 untyped SNPs."}, File.ReadAllLines(txt))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HomozygousRunsHistogram()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim xls As String = Path.GetTempFileName()
+            FileAccessClass.Answers.Enqueue(xls)
+            View(f).miHomoRuns.PerformClick()
+            Dim rows() As String = File.ReadAllLines(xls).Select(Function(l) l.Replace(vbTab, "|")).ToArray()
+            Assert.Equal("Each homozygous run had at least 5 SNPs to be included.", rows(0))
+            Assert.Equal("|3|4|1|2||Total number of runs", rows(2))
+            Assert.Equal("10.500 to 10.9999|2|2|0|0||4", rows(24))
+            Assert.Equal(4, rows.Skip(3).Sum(Function(r) Val(r.Split("|"c).Last)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CutOffRefusesFourAndKeepsTwentyTwo()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("4", "22")
+            Dim v As frmChromosome = View(f)
+            v.miSetCutOff.PerformClick()
+            FileAccessClass.Answers.Enqueue("Cancel")
+            v.miHomoSNP.PerformClick()
+            Assert.Equal("Cancel", FileAccessClass.Answers.Dequeue())
+            Assert.Contains("You entered a number out of the required range" & vbNewLine & "(5 - 10000)", d.Shown)
+            Assert.Equal("No homozygous runs longer than 22 are present.", d.Shown.Last)
+        End Using
+    End Sub
+
+End Class
+
+''' <summary>
+''' Types each queued text into the modal input form that is open (Input_Form or InputBox) and
+''' presses its OK, the way Dialogs answers message boxes.
+''' </summary>
+Public Class Typist
+    Implements IDisposable
+
+    Private Texts As Queue(Of String)
+    Private WithEvents Ticker As New Timer With {.Interval = 50}
+
+    Public Sub New(ByVal ParamArray Texts() As String)
+        Me.Texts = New Queue(Of String)(Texts)
+        Ticker.Start()
+    End Sub
+
+    Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
+        Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault()
+        If Texts.Count = 0 OrElse f Is Nothing OrElse Not f.Modal OrElse f.GetType.Name = "MessageBoxForm" Then Exit Sub
+        Dim c As IEnumerable(Of Control) = All(f)
+        c.OfType(Of TextBox)().First().Text = Texts.Dequeue()
+        c.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+    End Sub
+
+    Private Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ticker.Dispose()
+    End Sub
+End Class
