@@ -9,6 +9,7 @@ Public Class Dialogs
 
     Public Answers As New Queue(Of String)
     Public Shown As New List(Of String)
+    Private Answered As New List(Of Form)
     Private WithEvents Ticker As New Timer
 
     Public Sub New(ByVal ParamArray Buttons() As String)
@@ -21,7 +22,8 @@ Public Class Dialogs
 
     Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
         For Each f As Form In Application.OpenForms
-            If f.GetType.Name = "MessageBoxForm" Then
+            If f.GetType.Name = "MessageBoxForm" AndAlso Not Answered.Contains(f) Then
+                Answered.Add(f)
                 Dim text As String = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
                 Shown.Add(text)
                 Dim want As String = If(Answers.Count > 0, Answers.Dequeue(), "")
