@@ -1592,7 +1592,7 @@ Public Class Pedigree
     End Sub
 
     Private Sub muiImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles muiImage.Click
-        Dim strFileName As String = FileString(FileJob.SaveAs, "Save pedigree as?", "PNG file. (*.png)|*.png")
+        Dim strFileName As String = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save pedigree as?", "PNG file. (*.png)|*.png")
         Dim br As New SolidBrush(Color.White)
         Try
             If strFileName = "Cancel" Or strFileName = "" Then Exit Sub

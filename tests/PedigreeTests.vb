@@ -63,4 +63,35 @@ Public Class PedigreeTests
         Black(pic, 100, 164, 105, 200, 105, 235, -75, 235)
     End Sub
 
+    ' The width of the chart's black pixels.
+    Private Function Extent(ByVal pic As Bitmap) As Integer
+        Dim xs As New List(Of Integer)
+        For x As Integer = 0 To pic.Width - 1
+            For y As Integer = 0 To pic.Height - 1 Step 2
+                If pic.GetPixel(x, y).ToArgb = Color.Black.ToArgb Then xs.Add(x) : Exit For
+            Next
+        Next
+        Return xs.Max - xs.Min
+    End Function
+
+    <Fact>
+    Public Sub PedigreeScaleSixShrinksTheChart()
+        Dim whole As Integer = Extent(Chart(Sub(ped) ped.mniPatientID.PerformClick()))
+        Dim six As Integer = Extent(Chart(Sub(ped) ped.nudScale.Value = 6))
+        Assert.InRange(six, whole * 0.5, whole * 0.7)
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeSaveImageWritesThePicture()
+        Dim png As String = Path.GetTempFileName()
+        Dim pic As Bitmap = Chart(Sub(ped)
+                                      FileAccessClass.Answers.Enqueue(png)
+                                      ped.muiImage.PerformClick()
+                                  End Sub)
+        Using saved As New Bitmap(png)
+            Assert.Equal(pic.Size, saved.Size)
+            Assert.Equal(Extent(pic), Extent(saved))
+        End Using
+    End Sub
+
 End Class
