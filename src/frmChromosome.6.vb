@@ -29,7 +29,7 @@ Partial Public Class frmChromosome
 
         ReDim sIDs(strNames.GetUpperBound(0))
         For iCount = 0 To strNames.GetUpperBound(0)
-            sIDs(iCount) = strNames(iCount, 0)
+            sIDs(iCount) = CStr(If(iCount < intAffected, AffectedIDs(iCount), UnAffectedIDs(iCount - intAffected)))
         Next iCount
 
         Dim m_Groups As New frmGroups(sIDs)
