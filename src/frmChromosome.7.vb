@@ -468,7 +468,8 @@ Partial Public Class frmChromosome
     End Sub
 
     ''' <summary>
-    ''' Converts the text file FileName &amp; ".tmp" into an HTML page at FileName. Lines without
+    ''' Converts Data, or if it is empty the text file FileName &amp; ".tmp", into an HTML page at
+    ''' FileName. Lines without
     ''' tabs become text lines; a tabbed line starting with "SNP" opens a table; later tabbed lines
     ''' become rows until the next line without a tab closes the table, and that closing line itself
     ''' is not written. Tabbed lines outside a table that do not start with "SNP" are dropped.
@@ -477,11 +478,11 @@ Partial Public Class frmChromosome
         Dim Line As String
         Dim blnSNP As Boolean
         Dim sw As StreamWriter
-        Dim sr As StreamReader
+        Dim sr As TextReader
 
         Try
             sw = New StreamWriter(FileName, False)
-            sr = New StreamReader(FileName & ".tmp")
+            If Data = "" Then sr = New StreamReader(FileName & ".tmp") Else sr = New StringReader(Data)
 
             sw.WriteLine("<html>" & _
                          "<head>" & _
