@@ -1390,11 +1390,11 @@ Public Class Stats
         If e.Modifiers = Keys.Control Then
             'look for actions.
             If e.KeyCode = Keys.A Then
-                ' Saving needs an image that has already been drawn. A failed or cancelled save is
-                ' swallowed.
+                ' Saving needs an image that has already been drawn. A failed save is swallowed.
                 If btmA Is Nothing Then Exit Sub
                 Try
                     Dim FileName As String = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save image of affecteds", "Save image as (*.bmp)|*.bmp")
+                    If FileName = "Cancel" Or FileName = "" Then Exit Sub
                     btmA.Save(FileName)
                 Catch ex As Exception
                     'To Bad it did not work!
@@ -1403,6 +1403,7 @@ Public Class Stats
                 If btmU Is Nothing Then Exit Sub
                 Try
                     Dim FileName As String = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save image of unaffecteds", "Save image as (*.bmp)|*.bmp")
+                    If FileName = "Cancel" Or FileName = "" Then Exit Sub
                     btmU.Save(FileName)
                 Catch ex As Exception
                     'To Bad it did not work!
