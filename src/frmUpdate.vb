@@ -49,12 +49,12 @@ Partial Public Class frmUpdate
         If File1 <> "" Then
             strFile1 = File1
             strOrg1 = File1
-            lblFile1.Text = strFile1.Substring(strFile1.LastIndexOf("\"))
+            lblFile1.Text = strFile1.Substring(strFile1.LastIndexOf("\") + 1)
         End If
         If File2 <> "" Then
             strFile2 = File2
             strOrg2 = File2
-            lblFile2.Text = strFile2.Substring(strFile2.LastIndexOf("\"))
+            lblFile2.Text = strFile2.Substring(strFile2.LastIndexOf("\") + 1)
         End If
         ' An unmatched DrawColor leaves the designer default Black checked.
         Select Case DrawColor

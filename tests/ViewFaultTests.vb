@@ -1,0 +1,71 @@
+Public Class ViewFaultTests
+
+    ''' <summary>Runs Act once on the dialog of type T when it shows; a timer, as the dialog is modal.</summary>
+    Private Shared Function OnShow(Of T As Form)(ByVal Act As Action(Of T)) As Timer
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                If f IsNot Nothing AndAlso f.Visible Then tm.Stop() : Act(f)
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    <Fact>
+    Public Sub GroupedBlocksRunThroughTwoGroups()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            Dim txt As String = Path.GetTempFileName() & ".txt"
+            FileAccessClass.Answers.Enqueue(txt)
+            ' Each affected patient (rows 0 and 1) in a group of its own.
+            Using tm As Timer = OnShow(Of frmGroups)(Sub(g)
+                                                         For i As Integer = 0 To 1
+                                                             g.cboID.SelectedIndex = i : g.cboGroupID.SelectedIndex = i : g.btnLink.PerformClick()
+                                                         Next
+                                                         g.btnDone.PerformClick()
+                                                     End Sub)
+                v.miHomoGrouped.PerformClick()
+            End Using
+            Assert.Contains("RS115", File.ReadAllText(txt))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BlockReportsSaveAsWebPages()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            For Each mi As MenuItem In {v.miHomoSNP, v.miHomoBlocksNoIdentical}
+                Dim htm As String = Path.GetTempFileName() & ".htm"
+                FileAccessClass.Answers.Enqueue(htm)
+                mi.PerformClick()
+                Assert.Contains("<td>RS115", File.ReadAllText(htm))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelledCtrlAWritesNothing()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            File.Delete("Cancel")
+            Using tm As Timer = OnShow(Of Stats)(Sub(s)
+                                                     FileAccessClass.Answers.Enqueue("Cancel")
+                                                     GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s, {New KeyEventArgs(Keys.Control Or Keys.A)})
+                                                     s.Close()
+                                                 End Sub)
+                v.miProb.PerformClick()
+            End Using
+            Assert.Empty(FileAccessClass.Answers)
+            Assert.False(File.Exists("Cancel"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpdateOpensForAPersonWithAFile()
+        Using d As New Dialogs(), u As New frmUpdate("Cain", "Smith", "p3.xls", "", True, True, {"N/A."}, "Black.", {"N/A."})
+            u.Show()
+            Assert.Equal("p3.xls", u.lblFile1.Text)
+        End Using
+    End Sub
+
+End Class
