@@ -64,7 +64,7 @@ Public Class ViewFaultTests
     Public Sub UpdateOpensForAPersonWithAFile()
         Using d As New Dialogs(), u As New frmUpdate("Cain", "Smith", "p3.xls", "", True, True, {"N/A."}, "Black.", {"N/A."})
             u.Show()
-            Assert.Equal("p3.xls", u.lblFile1.Text)
+            Assert.Equal({"Cain", "p3.xls"}, {u.txtFirst.Text, u.lblFile1.Text})
         End Using
     End Sub
 
