@@ -256,11 +256,78 @@ Partial Public Class frmChromosome
     ''' </summary>
     Public Event PassSelection As PassSelectionEventHandler
 
+    ''' <summary>
+    ''' Draws the whole chromosome: the view below from the top to the bottom pixel row.
+    ''' </summary>
     Private Function Draw_BMP(ByVal bmp As Bitmap, ByVal chromosome As Integer) As Bitmap
-        Return bmp
+        Return Draw_BMP(bmp, chromosome, 0, bmp.Height, True)
     End Function
 
+    ''' <summary>
+    ''' Draws chromosome (X as 25) from Start to Length: the top and bottom pixel rows of the full
+    ''' view when Pixel, else positions in the current unit. Fills the scale, strNames and Micros
+    ''' that the mouse, tooltip and Selection > Add read. Unusable cM data throws, so
+    ''' DistanceUnits_Click goes back to Mb.
+    ''' </summary>
     Private Function Draw_BMP(ByVal bmp As Bitmap, ByVal chromosome As Integer, ByVal Start As Integer, ByVal Length As Integer, ByVal Pixel As Boolean) As Bitmap
+        Dim i, n, turn As Integer, y As Single, m As Microsatellite
+        Dim Average As Integer = (bmp.Width - 60) \ intPeople
+        Dim SnpTurn As Integer = If(ShowSatellites = Order.First, 1, 0)
+        CurrentSNPs = SNPArray(If(chromosome = 25, 23, chromosome))
+        Dim Ends() As SNP = If(miScaleChromosome1.Checked, SNPArray(1), CurrentSNPs)
+        sngHeight = bmp.Height
+        sngChr_Len = 0
+        If Ends.Length > 0 Then
+            sngChr_Len = If(blnMegabase, Ends(Ends.Length - 1).Mb_Distance, Ends(Ends.Length - 1).cM_Distance)
+            If sngChr_Len <= 0 Then Throw New InvalidOperationException("No size data.")
+        End If
+        If Pixel Then
+            StartMb = Start * sngChr_Len / sngHeight : StopMb = Length * sngChr_Len / sngHeight
+        Else
+            StartMb = Start : StopMb = Length
+        End If
+        sngChr_Frag = StopMb - StartMb : intExTop = StartMb : intExBottom = StopMb
+        ' Each person's columns as DrawLine lays them out: affected from x = 20, a 20-pixel gap,
+        ' then unaffected.
+        For i = 0 To intPeople - 1
+            strNames(i, 1) = (If(i < intAffected, 20, 40) + i * Average).ToString
+            strNames(i, 2) = (CInt(strNames(i, 1)) + Average).ToString
+        Next
+        ReDim Micros(0), MicroInfo(0)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(cBack)
+            ' No markers and no scale: the background only.
+            If sngChr_Frag <= 0 Then Return bmp
+            ' Size markers every 5 Mb or 5 cM, none for line style None.
+            If Not miSLNone.Checked Then
+                For p As Double = 0 To StopMb Step If(blnMegabase, 5000000, 5)
+                    y = (p - StartMb) * sngHeight / sngChr_Frag
+                    If y >= 0 Then g.DrawLine(pSize, 0, y, bmp.Width, y)
+                Next
+            End If
+            y = (Centromere(chromosome) - StartMb) * sngHeight / sngChr_Frag
+            If y >= 0 And y <= sngHeight Then g.DrawLine(pCentromere, 0, y, bmp.Width, y)
+            ' SNPs and microsatellites in the order ShowSatellites gives, then heterozygous calls on top.
+            For turn = 0 To 2
+                For i = 0 To CurrentSNPs.GetUpperBound(0)
+                    y = (If(blnMegabase, CurrentSNPs(i).Mb_Distance, CurrentSNPs(i).cM_Distance) - StartMb) * sngHeight / sngChr_Frag
+                    If y < 0 Or y > sngHeight Then Continue For
+                    If CurrentSNPs(i).Type = frmMapMaker.MarkerType.SNP Then
+                        If DrawSnp And turn = SnpTurn Then CurrentSNPs(i).DrawLine(g, y, blnMegabase, Average, pCommon, pRare, pHetero, pNoCall, bNoCall)
+                        If DrawSnp And turn = 2 And bHeterolast Then CurrentSNPs(i).DrawHeteroLine(g, y, blnMegabase, Average, pHetero)
+                    ElseIf ShowSatellites <> Order.Donot Then
+                        m = CType(CurrentSNPs(i), Microsatellite)
+                        If turn = 1 - SnpTurn Then
+                            m.DrawLine(g, y, blnMegabase, Average, bCommon, bHomo, bHetero, pNoCall, bNoCall)
+                            Micros(n) = New Point(y - 5, y + 5) : MicroInfo(n) = m.Info : n += 1
+                            ReDim Preserve Micros(n), MicroInfo(n)
+                        ElseIf turn = 2 And bHeterolast Then
+                            m.DrawHeteroLine(g, y, blnMegabase, Average, bHetero)
+                        End If
+                    End If
+                Next
+            Next
+        End Using
         Return bmp
     End Function
 End Class
