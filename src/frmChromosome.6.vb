@@ -403,7 +403,7 @@ Partial Public Class frmChromosome
         ' Snaps the start to the first SNP at or beyond StartMb. If none qualifies, istart stays
         ' 0.
         For j = 0 To CurrentSNPs.GetUpperBound(0)
-            If CurrentSNPs(j).Mb_Distance >= StartMb Then
+            If If(blnMegabase, CurrentSNPs(j).Mb_Distance, CurrentSNPs(j).cM_Distance) >= StartMb Then
                 StartMb = CurrentSNPs(j).Mb_Distance
                 dStartcM = CurrentSNPs(j).cM_Distance
                 istart = j
@@ -413,7 +413,7 @@ Partial Public Class frmChromosome
 
         ' Snaps the stop to the last SNP at or before StopMb. If none qualifies, iStop stays 0.
         For j = CurrentSNPs.GetUpperBound(0) To 0 Step -1
-            If CurrentSNPs(j).Mb_Distance <= StopMb Then
+            If If(blnMegabase, CurrentSNPs(j).Mb_Distance, CurrentSNPs(j).cM_Distance) <= StopMb Then
                 StopMb = CurrentSNPs(j).Mb_Distance
                 dStopcM = CurrentSNPs(j).cM_Distance
                 iStop = j

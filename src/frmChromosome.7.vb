@@ -628,12 +628,13 @@ Partial Public Class frmChromosome
 
             If blnMegabase Then
                 strUnit = " Mb."
-                ' Megabase bounds are rounded to whole numbers, since ReDraw reads them back with
+                ' Bounds in either unit are rounded to whole numbers, since ReDraw reads them back with
                 ' CInt.
                 Top = CInt(StartMb)
                 Bottom = CInt(StopMb)
             Else
                 strUnit = " cM."
+                Top = CInt(StartMb) : Bottom = CInt(StopMb)
             End If
 
             If ChrNo = 23 Then

@@ -44,6 +44,27 @@ Public Class ViewFaultTests
     End Sub
 
     <Fact>
+    Public Sub CentimorganSelectionAddsAndWritesItsRows()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            v.mnicM.PerformClick()
+            ' Drag from a quarter to three quarters of chromosome 1 (0 to 19.5 cM): 4.9 to 14.6 cM.
+            For Each m As String In {"OnMouseDown", "OnMouseUp"}
+                GetType(Control).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v.p1, {New MouseEventArgs(MouseButtons.Left, 1, 10, v.p1.Height * If(m = "OnMouseUp", 3, 1) \ 4, 0)})
+            Next
+            v.miDraw.PerformClick()
+            d.Answers.Enqueue("Yes")
+            v.miAdd.PerformClick()
+            Assert.Equal("1 at 5 to 15 cM.", v.miSelection.MenuItems(v.miSelection.MenuItems.Count - 1).Text)
+            Dim txt As String = Path.GetTempFileName() & ".txt"
+            FileAccessClass.Answers.Enqueue(txt)
+            v.miWriteFile.PerformClick()
+            Dim rows = File.ReadAllLines(txt).Where(Function(l) l.StartsWith("RS")).Select(Function(l) l.Split(" "c)(0))
+            Assert.Equal(Enumerable.Range(110, 20).Select(Function(i) "RS" & i), rows)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CancelledCtrlAWritesNothing()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f)
