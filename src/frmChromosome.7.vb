@@ -469,8 +469,7 @@ Partial Public Class frmChromosome
 
     ''' <summary>
     ''' Converts Data, or if it is empty the text file FileName &amp; ".tmp", into an HTML page at
-    ''' FileName. Lines without
-    ''' tabs become text lines; a tabbed line starting with "SNP" opens a table; later tabbed lines
+    ''' FileName. Lines without tabs become text lines; a tabbed line starting with "SNP" opens a table; later tabbed lines
     ''' become rows until the next line without a tab closes the table, and that closing line itself
     ''' is not written. Tabbed lines outside a table that do not start with "SNP" are dropped.
     ''' </summary>
@@ -628,14 +627,13 @@ Partial Public Class frmChromosome
 
             If blnMegabase Then
                 strUnit = " Mb."
-                ' Bounds in either unit are rounded to whole numbers, since ReDraw reads them back with
-                ' CInt.
-                Top = CInt(StartMb)
-                Bottom = CInt(StopMb)
             Else
                 strUnit = " cM."
-                Top = CInt(StartMb) : Bottom = CInt(StopMb)
             End If
+            ' Bounds in either unit are rounded to whole numbers, since ReDraw reads them back with
+            ' CInt.
+            Top = CInt(StartMb)
+            Bottom = CInt(StopMb)
 
             If ChrNo = 23 Then
                 ' The X chromosome is written as "X" and read back as 23 by ReDraw.
