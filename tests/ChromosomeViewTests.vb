@@ -1,11 +1,70 @@
 Public Class ChromosomeViewTests
 
+    ''' <summary>The picture row of sample marker i (1 Mb + i * 0.5 Mb) in the full Mb view.</summary>
+    Private Function Row(ByVal i As Integer, ByVal h As Integer) As Integer
+        Return CInt((1000000 + i * 500000.0) * h / 20500000)
+    End Function
+
+    ''' <summary>Raises a left-button mouse event (OnMouseDown, OnMouseMove, OnMouseUp) on the picture.</summary>
+    Private Sub Mouse(ByVal p As PictureBox, ByVal e As String, ByVal x As Integer, ByVal y As Integer)
+        GetType(Control).GetMethod(e, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
     <Fact>
-    Public Sub ViewOpensOnTheSampleProject()
+    Public Sub ViewDrawsTheGenotypesAndNamesTheSampleUnderTheCursor()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
-            Dim v As frmChromosome = View(f)
-            Assert.True(v.Visible)
-            Assert.Single(d.Shown)
+            Dim v As frmChromosome = View(f), img As Bitmap = v.p1.Image, x As Integer = img.Width - 25
+            ' x falls in the last unaffected column: Eve, heterozygous everywhere but marker 5, a no-call left out.
+            Assert.Equal(Color.Yellow.ToArgb, img.GetPixel(x, Row(6, img.Height)).ToArgb)
+            Assert.NotEqual(Color.Yellow.ToArgb, img.GetPixel(x, Row(5, img.Height)).ToArgb)
+            Mouse(v.p1, "OnMouseMove", x, 50)
+            Assert.Contains("Eve Smith", v.ttChromosome.GetToolTip(v.p1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DraggedSelectionDrawsAndAddsItsRegion()
+        Using d As New Dialogs("Yes"), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f), h As Integer = v.p1.Height, full As Image = v.p1.Image
+            Mouse(v.p1, "OnMouseDown", 20, h \ 4)
+            Mouse(v.p1, "OnMouseUp", 20, h \ 2)
+            Assert.True(v.miDraw.Enabled)
+            v.miDraw.PerformClick()
+            Assert.NotSame(full, v.p1.Image)
+            v.miAdd.PerformClick()
+            Dim region As String = v.miSelection.MenuItems(v.miSelection.MenuItems.Count - 1).Text
+            Assert.Equal("1 at " & CInt(CSng((h \ 4) * 20500000.0 / h)) & " to " & CInt(CSng((h \ 2) * 20500000.0 / h)) & " Mb.", region)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CentimorganUnitsAndNoSizeMarkersRepaint()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f), h As Integer = v.p1.Height, x As Integer = v.p1.Width - 25
+            v.mnicM.PerformClick()
+            ' Marker 6 at 3 cM of 19.5; a size marker at 5 cM, dotted across the left margin.
+            Assert.Equal(Color.Yellow.ToArgb, CType(v.p1.Image, Bitmap).GetPixel(x, CInt(3 * h / 19.5)).ToArgb)
+            Dim sized As Func(Of Boolean) = Function() Enumerable.Range(0, 20).Any(Function(i) CType(v.p1.Image, Bitmap).GetPixel(i, CInt(5 * h / 19.5)).ToArgb = Color.Black.ToArgb)
+            Assert.True(sized())
+            v.miSLNone.PerformClick()
+            Assert.False(sized())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavePicturesWritesTheDrawnChromosomes()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f), dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Path.GetRandomFileName)).FullName
+            FileAccessClass.Answers.Enqueue(Path.Combine(dir, "current.bmp"))
+            v.miSaveCurrent.PerformClick()
+            FileAccessClass.Answers.Enqueue(Path.Combine(dir, "chr.bmp"))
+            v.miSaveAll.PerformClick()
+            For Each name As String In {"current.bmp", "chr1.bmp", "chr13.bmp", "chr25.bmp"}
+                Using img As New Bitmap(Path.Combine(dir, name))
+                    ' Chromosome 13 has no markers; the others show Eve's heterozygous line.
+                    Assert.Equal(name <> "chr13.bmp", img.GetPixel(img.Width - 25, Row(6, img.Height)).ToArgb = Color.Yellow.ToArgb)
+                End Using
+            Next
         End Using
     End Sub
 
