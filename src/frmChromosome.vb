@@ -271,7 +271,7 @@ Partial Public Class frmChromosome
     ''' </summary>
     Private Function Draw_BMP(ByVal bmp As Bitmap, ByVal chromosome As Integer, ByVal Start As Integer, ByVal Length As Integer, ByVal Pixel As Boolean) As Bitmap
         Dim i, n, turn As Integer, y As Single, m As Microsatellite
-        Dim Average As Integer = (bmp.Width - 60) \ intPeople
+        Dim Average As Integer = (bmp.Width - 60) \ Math.Max(intPeople, 1)
         Dim SnpTurn As Integer = If(ShowSatellites = Order.First, 1, 0)
         CurrentSNPs = SNPArray(If(chromosome = 25, 23, chromosome))
         Dim Ends() As SNP = If(miScaleChromosome1.Checked, SNPArray(1), CurrentSNPs)

@@ -19,6 +19,7 @@ Public Class ChromosomeViewTests
             Assert.NotEqual(Color.Yellow.ToArgb, img.GetPixel(x, Row(5, img.Height)).ToArgb)
             Mouse(v.p1, "OnMouseMove", x, 50)
             Assert.Contains("Eve Smith", v.ttChromosome.GetToolTip(v.p1))
+            Assert.Single(d.Shown)
         End Using
     End Sub
 
