@@ -2,7 +2,8 @@
 
 ''' <summary>
 ''' Answers the message boxes that the program shows while a test runs, so no test waits on a
-''' modal dialog: each box gets the next queued button text, or its first button.
+''' modal dialog: each box gets the next queued button text where it has it, else its first
+''' button.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
@@ -23,16 +24,16 @@ Public Class Dialogs
     Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
         For Each f As Form In Application.OpenForms
             If f.GetType.Name = "MessageBoxForm" AndAlso Not Answered.Contains(f) Then
+                ' Waits for a later tick until the box shows its buttons; a box without the queued
+                ' answer gets its first button and leaves the answer for the next box.
+                Dim buttons() As Button = f.Controls.OfType(Of Button)().Where(Function(c) c.CanSelect).ToArray()
+                If buttons.Length = 0 Then Exit Sub
+                Dim b As Button = buttons.FirstOrDefault(Function(c) Answers.Count > 0 AndAlso c.Text.Replace("&", "") = Answers.Peek())
+                If b Is Nothing Then b = buttons(0) Else Answers.Dequeue()
                 Answered.Add(f)
-                Dim text As String = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
-                Shown.Add(text)
-                Dim want As String = If(Answers.Count > 0, Answers.Dequeue(), "")
-                For Each c As Control In f.Controls
-                    If TypeOf c Is Button AndAlso (want = "" OrElse c.Text.Replace("&", "") = want) Then
-                        CType(c, Button).PerformClick()
-                        Exit Sub
-                    End If
-                Next
+                Shown.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                b.PerformClick()
+                Exit Sub
             End If
         Next
     End Sub
