@@ -471,7 +471,7 @@ Partial Public Class frmMapMaker
 
         Try
             strDataBase = FileName
-            SaveFile(strDataBase)
+            SaveTemplateFile(strDataBase)
         Catch ex As Exception
             MsgBox("Data base not save due to an error.", MsgBoxStyle.Information, "Error.")
         End Try
