@@ -528,8 +528,8 @@ Partial Public Class frmMapMaker
             tempFile.WriteLine(DiseaseInfo)
 
             'Write regions to file - with | as the first character
-            For loop1 = 0 To sRegions.GetUpperBound(0)
-                If sRegions(loop1) <> "" Then tempFile.WriteLine("|" & sRegions(loop1))
+            For loop1 = 0 To cboPicDraw.Items.Count - 1
+                tempFile.WriteLine("|" & cboPicDraw.Items(loop1).ToString)
             Next loop1
 
             'Start to add individual people to template file
