@@ -298,7 +298,7 @@ Partial Public Class frmMapMaker
                         tryRegion = CSng(regionData(0).ToUpper.Replace("X", "23")) 'This tests that the chromosome label can be changed into numeric data. Otherwise go to the catch.  The conversion with replace is just incase there is an X chromsome entry
                         tryRegion = CSng(regionData(2)) 'Tests that the start position is a number
                         tryRegion = CSng(regionData(4)) 'Tests that the end position is a number
-                        If regionData(5).ToUpper = "MB." Or regionData(5).ToUpper = "cm." Then 'Tests that the last text entry is Mb.
+                        If regionData(5).ToUpper = "MB." Or regionData(5).ToUpper = "CM." Then 'Tests that the last text entry is Mb. or cM.
                             cboPicDraw.Items.Add(regionLine) 'Adds the original line to the list.
                         End If
                     Catch ex As Exception
