@@ -134,6 +134,9 @@ Partial Public Class frmMapMaker
 
             'Close file
             fi.Close()
+            ' File 1 starts the patient's counts afresh and file 2 adds to them.
+            If strFile = kid.File1 Then kid.NoCall = 0 : kid.X = 0
+            kid.NoCall += NoCalls : kid.X += X
             xmlFile = True
             miReCreate.Enabled = True
             Return 1
@@ -365,7 +368,7 @@ Partial Public Class frmMapMaker
             Dim kid As Person = DirectCast(ColKids.Item(cboPatientID.Text.ToString), Person)
 
             'Determine if patient is a male or female affected
-            If Not kid.Affected Then sausage = ""
+            If kid.Affected Then sausage = ""
             If kid.Gender = Person.PersonGender.Male Then Gender = ""
 
             Dim F As Person, M As Person 'These colleciton will holds parents
@@ -375,9 +378,9 @@ Partial Public Class frmMapMaker
             Dim sMotherFirstName As String = ""
             Dim sMotherlastname As String = ""
 
-            ' A father ID of 0 means no parents were entered, and the mother is then not looked up
-            ' either.
-            If kid.Father = 0 Then
+            ' A father ID of 0, or the placeholder 10000 of a patient added with a file, means no
+            ' parents were entered, and the mother is then not looked up either.
+            If kid.Father = 0 Or kid.Father = 10000 Then
                 sFatherFirstName = " not"
                 sFatherLastName = " entered"
                 sMotherFirstName = " not"
