@@ -125,8 +125,8 @@ Partial Public Class frmMapMaker
         Dim Affected, Updateing As Boolean
         Dim objKid As Person
         Dim Add As String = ""
-        ' -1 means no ID taken yet. Only the Update path sets it from the stored person; otherwise
-        ' the ID is parsed from the combo text further down.
+        ' -1 means no ID taken yet. The Update and overwrite paths set it from the stored person;
+        ' otherwise the ID is parsed from the combo text further down.
         Dim PatientID As Integer = -1
 
         If cboPatientID.Text = "" Or PatientID = 0 Then
@@ -147,6 +147,7 @@ Partial Public Class frmMapMaker
                         Exit Sub
                     Else
                         objKid = CType(ColKids.Item(cboPatientID.Text.Trim.ToString), Person) ' may have to call the delete list method here.
+                        PatientID = objKid.ID
                     End If
                 End If
 
@@ -173,9 +174,9 @@ Partial Public Class frmMapMaker
                 Next
 
                 For I As Integer = 0 To cboPatFile.Items.Count - 1
-                    If CType(cboPatFile.Items.Item(I), Integer) = PatientID Then
+                    If cboPatFile.Items.Item(I).ToString = PatientID.ToString Then
                         cboPatFile.Items.Remove(PatientID.ToString)
-                        cboPatMicro.Items.Add(PatientID.ToString)
+                        cboPatMicro.Items.Remove(PatientID.ToString)
                         Exit For
                     End If
                 Next
