@@ -594,7 +594,7 @@ Partial Public Class frmMapMaker
             End With
             If Fa = 0 And FamID = 0 Then 'First founder...
                 ' Founders with no family number get parents 10000 and 20000. frmPedClosing drops
-                ' persons with those IDs and turns parent 10000 back into 0.
+                ' persons with those IDs and turns parents 10000 and 20000 back into 0.
                 mPe = New Person(X.ID, True, Af, 10000, 20000, FamID, Ge, 30)
             ElseIf Fa = 0 Then
                 mPe = New Person(X.ID, True, X.Affected, True, FamID, Ge, 30)
@@ -628,10 +628,14 @@ Partial Public Class frmMapMaker
         If x = MsgBoxResult.No Then Exit Sub
         ' empty combo boxes to rebuild.
         cboPatFile.Items.Clear()
+        cboPatFile.Items.Add("New affected patient")
+        cboPatFile.Items.Add("New UNaffected patient")
         cboPatMicro.Items.Clear()
         cboPatientID.Items.Clear()
         cboFather.Items.Clear()
+        cboFather.Items.Add("0")
         cboMother.Items.Clear()
+        cboMother.Items.Add("0")
         ColKids = New Collection
 
         For Each mP In col
@@ -641,7 +645,7 @@ Partial Public Class frmMapMaker
                 If mP.ID = 10000 Or mP.ID = 20000 Then
                 Else
                     If mP.Father = 10000 Then mP.Father = 0
-                    If mP.Mother = 10000 Then mP.Mother = 0
+                    If mP.Mother = 20000 Then mP.Mother = 0
                     If mP.Gender = Person.PersonGender.Male Then
                         cboFather.Items.Add(mP.ID.ToString)
                     Else : cboMother.Items.Add(mP.ID.ToString)
