@@ -22,10 +22,9 @@ Partial Public Class frmColumns
 
         Try
 
-            ReadFrom = sFileString.ToLower
-            sFileString = sFileString.ToLower
+            ReadFrom = sFileString
             ' Assumes a three-letter extension, so "c:\data\run1.txt" becomes
-            ' "c:\data\run1-adjusted.xls". A path under four characters throws and lands in the
+            ' "c:\data\run1-Adjusted.xls". A path under four characters throws and lands in the
             ' Catch.
             SaveTo = sFileString.Substring(0, sFileString.Length - 4) + "-Adjusted.xls"
             Dim SR As IO.StreamReader = IO.File.OpenText(sFileString)
