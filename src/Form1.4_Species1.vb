@@ -139,7 +139,7 @@ Partial Public Class frmMapMaker
             lblFileName2.Tag = ""
             btnClear1.Enabled = False
             btnClear2.Enabled = False
-        Else
+        ElseIf ColKids.Contains(cboPatFile.Text.Trim) Then
             Dim Pat As Person = CType(ColKids(cboPatFile.Text.Trim), Person)
             Dim blnAffected As String
             If Pat.Affected Then
