@@ -1,0 +1,145 @@
+Public Class MainWindowTests
+
+    ' A chip file (.xls) with two no-calls and one heterozygous X SNP.
+    Private Shared Function ChipFile() As String
+        Dim chip As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
+        File.WriteAllLines(chip, {"SNP ID" & vbTab & "dbSNP RS ID" & vbTab & "Chromosome" & vbTab & "Physical Position" & vbTab & "marshfield avg" & vbTab & "NA01_Call",
+            "SNP_A-1" & vbTab & "rs100" & vbTab & "1" & vbTab & "1000" & vbTab & "0.1" & vbTab & "AA",
+            "SNP_A-2" & vbTab & "rs101" & vbTab & "X" & vbTab & "2000" & vbTab & "0.2" & vbTab & "NoCall",
+            "SNP_A-3" & vbTab & "rs102" & vbTab & "X" & vbTab & "3000" & vbTab & "0.3" & vbTab & "AB",
+            "SNP_A-4" & vbTab & "rs103" & vbTab & "2" & vbTab & "4000" & vbTab & "0.4" & vbTab & "NoCall"})
+        Return chip
+    End Function
+
+    Private Shared Sub AddPatient(ByVal f As frmMapMaker, ByVal ID As String, ByVal First As String)
+        f.tabInfo.SelectedTab = f.tbpPatient
+        f.cboPatientID.Text = ID
+        f.txtFirstName.Text = First
+        f.txtLastName.Text = "Smith"
+        f.cboFather.SelectedItem = "0"
+        f.cboMother.SelectedItem = "0"
+        f.rboMale.Checked = True
+        f.btnAddP.PerformClick()
+    End Sub
+
+    Private Shared Sub AddChipPatient(ByVal f As frmMapMaker)
+        f.tabInfo.SelectedTab = f.tbpFile
+        f.cboPatFile.SelectedItem = "New affected patient"
+        FileAccessClass.Answers.Enqueue(ChipFile())
+        f.btnDataFile1.PerformClick()
+        f.btnFileAdd.PerformClick()
+    End Sub
+
+    ' Acts on a modal form of type T once it shows.
+    Private Shared Function WhenShown(Of T As Form)(ByVal act As Action(Of T)) As Timer
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim fm As T = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                If fm IsNot Nothing AndAlso fm.Visible Then tm.Stop() : act(fm)
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    <Fact>
+    Public Sub OverwriteFromAddAndUpdateFromFindKeepEachIdOnce()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            AddPatient(f, "1", "Adam")
+            AddPatient(f, "1", "Abel")
+            f.btnFindP.PerformClick()
+            Assert.Equal("Abel", f.txtFirstName.Text)
+            f.btnAddP.PerformClick()
+            Assert.DoesNotContain(d.Shown, Function(s) s.Contains("rror") Or s.Contains("Problem"))
+            For Each c As ComboBox In {f.cboPatientID, f.cboFather, f.cboPatFile, f.cboPatMicro}
+                Assert.Single(c.Items.Cast(Of Object).Where(Function(i) i.ToString = "1"))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InfoOfAChipPatientGivesAffectionParentsAndCounts()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            AddChipPatient(f)
+            f.tabInfo.SelectedTab = f.tbpPatient
+            f.cboPatientID.Text = "1"
+            f.btnStat.PerformClick()
+            Dim info As String = d.Shown.Last()
+            Assert.Contains("is an affected male", info)
+            Assert.Contains("not  entered (father)", info)
+            Assert.Contains("has 2 'No Calls' and 1 SNPs on chromosome X", info)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportKeepsCmRegions()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            f.tabInfo.SelectedTab = f.tbpChrom
+            Dim regions As String = Path.GetTempFileName()
+            File.WriteAllLines(regions, {"7 at 10 to 20 cM.", "X at 5 to 9 Mb."})
+            FileAccessClass.Answers.Enqueue(regions)
+            f.btnImportRegions.PerformClick()
+            Assert.Equal({"7 at 10 to 20 cM.", "X at 5 to 9 Mb."}, f.cboPicDraw.Items.Cast(Of String).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesAProjectThatOpenReadsBack()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            f.txtFamily.Text = "FAM1"
+            f.btnAdd.PerformClick()
+            AddPatient(f, "1", "Adam")
+            f.tabInfo.SelectedTab = f.tbpChrom
+            f.cboChromosome.SelectedIndex = 3
+            f.txtStartRegion.Text = "1000000"
+            f.txtEndregion.Text = "9000000"
+            f.btnAddRegion.PerformClick()
+            Dim project As String = Path.GetTempFileName()
+            FileAccessClass.Answers.Enqueue(project)
+            f.miSave.PerformClick()
+            f.miClear.PerformClick()
+            FileAccessClass.Answers.Enqueue(project)
+            f.miOpen.PerformClick()
+            Assert.Equal("FAM1", f.txtFamily.Text)
+            Assert.Equal({"3 at 1000000 to 9000000 Mb."}, f.cboPicDraw.Items.Cast(Of String).ToArray())
+            Assert.Equal({"1"}, f.cboPatientID.Items.Cast(Of String).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CheckColumnOrderWritesBesideAPathWithCapitals()
+        Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
+                                                                                                    c.btnDone.PerformClick()
+                                                                                                    c.Close()
+                                                                                                End Sub)
+            f.Show()
+            Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "Data")
+            Directory.CreateDirectory(dir)
+            Dim rows = Enumerable.Range(1, 6).Select(Function(i) "SNP_A-" & i & vbTab & "rs10" & i & vbTab & "1" & vbTab & i * 1000 & vbTab & "AB")
+            File.WriteAllLines(Path.Combine(dir, "Raw.txt"), {"SNP ID" & vbTab & "dbSNP RS ID" & vbTab & "Chromosome" & vbTab & "Physical Position" & vbTab & "NA01_Call"}.Concat(rows))
+            FileAccessClass.Answers.Enqueue(Path.Combine(dir, "Raw.txt"))
+            f.miColumn.PerformClick()
+            Assert.Contains("rs106", File.ReadAllText(Path.Combine(dir, "Raw-Adjusted.xls")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeSaveAndCloseLeavesFoundersAndNewFilePatientsPossible()
+        Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of Pedigree)(Sub(p) p.mniSave.PerformClick())
+            f.Show()
+            AddPatient(f, "1", "Adam")
+            f.btnGraphic.PerformClick()
+            AddPatient(f, "2", "Seth")
+            AddChipPatient(f)
+            Assert.Equal({"1", "2", "3"}, f.cboPatientID.Items.Cast(Of String).ToArray())
+            Dim project As String = Path.GetTempFileName()
+            FileAccessClass.Answers.Enqueue(project)
+            f.miSaveAs.PerformClick()
+            Assert.Contains("@1" & vbTab & "0" & vbTab & "0" & vbTab & "Male", File.ReadAllText(project))
+        End Using
+    End Sub
+
+End Class
