@@ -3,11 +3,8 @@ Public Class MainWindowTests
     ' A chip file (.xls) with two no-calls and one heterozygous X SNP.
     Private Shared Function ChipFile() As String
         Dim chip As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
-        File.WriteAllLines(chip, {"SNP ID" & vbTab & "dbSNP RS ID" & vbTab & "Chromosome" & vbTab & "Physical Position" & vbTab & "marshfield avg" & vbTab & "NA01_Call",
-            "SNP_A-1" & vbTab & "rs100" & vbTab & "1" & vbTab & "1000" & vbTab & "0.1" & vbTab & "AA",
-            "SNP_A-2" & vbTab & "rs101" & vbTab & "X" & vbTab & "2000" & vbTab & "0.2" & vbTab & "NoCall",
-            "SNP_A-3" & vbTab & "rs102" & vbTab & "X" & vbTab & "3000" & vbTab & "0.3" & vbTab & "AB",
-            "SNP_A-4" & vbTab & "rs103" & vbTab & "2" & vbTab & "4000" & vbTab & "0.4" & vbTab & "NoCall"})
+        File.WriteAllText(chip, ("SNP ID|dbSNP RS ID|Chromosome|Physical Position|marshfield avg|NA01_Call" & vbLf & "SNP_A-1|rs100|1|1000|0.1|AA" & vbLf &
+            "SNP_A-2|rs101|X|2000|0.2|NoCall" & vbLf & "SNP_A-3|rs102|X|3000|0.3|AB" & vbLf & "SNP_A-4|rs103|2|4000|0.4|NoCall" & vbLf).Replace("|", vbTab))
         Return chip
     End Function
 
@@ -112,14 +109,14 @@ Public Class MainWindowTests
     <Fact>
     Public Sub CheckColumnOrderWritesBesideAPathWithCapitals()
         Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
-                                                                                                    c.btnDone.PerformClick()
-                                                                                                    c.Close()
-                                                                                                End Sub)
+                c.btnDone.PerformClick()
+                c.Close()
+            End Sub)
             f.Show()
             Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "Data")
             Directory.CreateDirectory(dir)
-            Dim rows = Enumerable.Range(1, 6).Select(Function(i) "SNP_A-" & i & vbTab & "rs10" & i & vbTab & "1" & vbTab & i * 1000 & vbTab & "AB")
-            File.WriteAllLines(Path.Combine(dir, "Raw.txt"), {"SNP ID" & vbTab & "dbSNP RS ID" & vbTab & "Chromosome" & vbTab & "Physical Position" & vbTab & "NA01_Call"}.Concat(rows))
+            Dim rows = Enumerable.Range(1, 6).Select(Function(i) "SNP_A-" & i & "|rs10" & i & "|1|" & i * 1000 & "|AB")
+            File.WriteAllText(Path.Combine(dir, "Raw.txt"), String.Join(vbLf, {"SNP ID|dbSNP RS ID|Chromosome|Physical Position|NA01_Call"}.Concat(rows)).Replace("|", vbTab))
             FileAccessClass.Answers.Enqueue(Path.Combine(dir, "Raw.txt"))
             f.miColumn.PerformClick()
             Assert.Contains("rs106", File.ReadAllText(Path.Combine(dir, "Raw-Adjusted.xls")))
