@@ -312,7 +312,7 @@ Public Class Microsatellite
     Public Function Quota(ByVal Info(,) As Integer) As Integer(,)
         Return Info
     End Function
-    Public Function Export(ByVal IDs() As String) As String
+    Public Overrides Function Export(ByVal IDs() As String) As String
         Dim X As Integer, GenotypeStatus As Point, strReturn As String
 
         ' Export line layout is "£" and the marker name, an empty column, chromosome, Mb and cM,

@@ -533,7 +533,7 @@ Unaffect:
         Return Info
     End Function
 
-    Public Function Export(ByVal IDs() As String) As String
+    Public Overridable Function Export(ByVal IDs() As String) As String
         '/ creates the string/tsv line for exporting the information 
         '/ for this SNP for each patient (family members only)
 

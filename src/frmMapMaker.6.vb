@@ -54,7 +54,7 @@ Partial Public Class frmMapMaker
                 ReDim sRegions(0)
                 sTxt = r.ReadLine
                 ' A line starting with "|" names a region. "@" lines hold patients, the "~" line
-                ' holds the genotype column IDs, and "#" and "$" lines hold SNP and microsatellite
+                ' holds the genotype column IDs, and "#" and "£" lines hold SNP and microsatellite
                 ' markers.
                 While sTxt.Substring(0, 1) = "|"
                     ' After ReDim the slot holds Nothing, which VB treats as equal to "". The
@@ -106,7 +106,7 @@ Partial Public Class frmMapMaker
             sTxt = r.ReadLine
             If sTxt = "" Then Exit Sub
 
-            While sTxt.StartsWith("#") OrElse sTxt.StartsWith("$")
+            While sTxt.StartsWith("#") OrElse sTxt.StartsWith("£")
 
                 If sTxt.StartsWith("#") Then
                     sWord = sTxt.Substring(1).Split(vbTab)
@@ -127,7 +127,7 @@ Partial Public Class frmMapMaker
                     cSNP(ID).Add(mSNP, sWord(0))
                     mSNP = Nothing
                     sTxt = r.ReadLine
-                ElseIf sTxt.StartsWith("$") Then
+                ElseIf sTxt.StartsWith("£") Then
                     sWord = sTxt.Substring(1).Split(vbTab)
                     ReDim patientData(sWord.GetUpperBound(0) - 5)
                     Array.Copy(sWord, 5, patientData, 0, sWord.GetUpperBound(0) - 4)
@@ -144,7 +144,7 @@ Partial Public Class frmMapMaker
                     sTxt = r.ReadLine
                 End If
 
-                ' A line that is empty or starts with neither "#" nor "$" also ends the marker
+                ' A line that is empty or starts with neither "#" nor "£" also ends the marker
                 ' section.
                 If sTxt = "" Then Exit While
             End While
