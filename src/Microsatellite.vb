@@ -503,7 +503,7 @@ Public Class Microsatellite
         End Get
     End Property
 
-    Public Function XLS(ByVal PatientID As String) As String
+    Public Overrides Function XLS(ByVal PatientID As String) As String
 
         XLS = "-"
 

@@ -892,7 +892,7 @@ Unaffect:
         End Get
     End Property
 
-    Public Function XLS(ByVal PatientID As String) As String
+    Public Overridable Function XLS(ByVal PatientID As String) As String
         '/ returns the geontypes for this SNP in VB. format for pasting
         '/ into Excel
 
