@@ -284,13 +284,16 @@ Public Class Microsatellite
                 If GenotypeStatus.Y = 0 Then
                     uGenotypes &= ControlChars.Tab & GenotypeStatus.X.ToString
                     UnAffResult(X) = GenotypeStatus.X
+                    ExportStrings.Add("1", UnAffecteds(X).ToString)
                 Else
                     If GenotypeStatus.X > 0 Then
                         uGenotypes &= ControlChars.Tab & GenotypeStatus.X.ToString & "/" & GenotypeStatus.Y.ToString
                         UnAffResult(X) = -1
+                        ExportStrings.Add("3", UnAffecteds(X).ToString)
                     Else
                         uGenotypes &= ControlChars.Tab & "--/--"
                         UnAffResult(X) = -2
+                        ExportStrings.Add("4", UnAffecteds(X).ToString)
                     End If
                 End If
 
@@ -299,10 +302,12 @@ Public Class Microsatellite
                 result.Add(xDefault, UnAffecteds(X).ToString)
                 uGenotypes &= ControlChars.Tab & "--/--"
                 UnAffResult(X) = -2
+                ExportStrings.Add("0", UnAffecteds(X).ToString)
             End If
         Next X
 
-        PushStatus(ExportStrings, Affecteds, UnAffecteds, aGenotypes, uGenotypes, HomoC, HomoAny, BlueCount, RedCount)
+        ' The SNP part gets the codes, so markers read as SNP answer for every patient.
+        PushStatus(ExportStrings, Array.ConvertAll(Affecteds, Function(i) CInt(ExportStrings(i.ToString))), Array.ConvertAll(UnAffecteds, Function(i) CInt(ExportStrings(i.ToString))), aGenotypes, uGenotypes, HomoC, HomoAny, BlueCount, RedCount)
 
         Return LastCount
     End Function
