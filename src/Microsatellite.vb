@@ -296,8 +296,6 @@ Public Class Microsatellite
                         ExportStrings.Add("4", UnAffecteds(X).ToString)
                     End If
                 End If
-
-                uGenotypes &= ControlChars.Tab & UnAffResult(X)
             Else
                 result.Add(xDefault, UnAffecteds(X).ToString)
                 uGenotypes &= ControlChars.Tab & "--/--"
