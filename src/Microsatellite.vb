@@ -47,9 +47,9 @@ Public Class Microsatellite
         End Try
 
 
-        ' Equal alleles are collapsed to (allele, 0). Y = 0 is how every other method recognises a
-        ' homozygote.
-        If GenotypeStatus.Y = GenotypeStatus.X Then
+        ' Equal called alleles are collapsed to (allele, 0). Y = 0 is how every other method
+        ' recognises a homozygote; a missing call stays (-1, -1).
+        If GenotypeStatus.Y = GenotypeStatus.X AndAlso GenotypeStatus.X <> -1 Then
             Status = 1
             GenotypeStatus.Y = 0
         ElseIf GenotypeStatus.X = -1 Then
@@ -99,7 +99,7 @@ Public Class Microsatellite
             End Try
 
 
-            If GenotypeStatus.X = GenotypeStatus.Y Then
+            If GenotypeStatus.X = GenotypeStatus.Y AndAlso GenotypeStatus.X <> -1 Then
                 Status = 1
                 GenotypeStatus.Y = 0
             ElseIf GenotypeStatus.X = -1 Then
@@ -133,7 +133,7 @@ Public Class Microsatellite
         End Try
 
 
-        If GenotypeStatus.Y = GenotypeStatus.X Then
+        If GenotypeStatus.Y = GenotypeStatus.X AndAlso GenotypeStatus.X <> -1 Then
             Status = 1
             GenotypeStatus.Y = 0
         ElseIf GenotypeStatus.X = -1 Then
