@@ -187,7 +187,7 @@ Partial Public Class frmMapMaker
         For i = 0 To Microsatellites.GetUpperBound(0)
             ' Matching at position 0 together with the "|" makes this a whole-number prefix test:
             ' "1|" matches "1|D1S2" but not "11|D11S4", where IndexOf returns 1.
-            If Microsatellites(i).IndexOf(cboChromo.Text & "|") = 0 Then
+            If Microsatellites(i).IndexOf((cboChromo.SelectedIndex + 1) & "|") = 0 Then
                 cboMicro.Items.Add(Microsatellites(i).Substring(Microsatellites(i).IndexOf("|") + 1))
             End If
         Next
@@ -224,7 +224,7 @@ Partial Public Class frmMapMaker
         cboMicroADD.Items.Clear()
         Dim i As Integer
         For i = 0 To Microsatellites.GetUpperBound(0)
-            If Microsatellites(i).IndexOf(cboChromoADD.Text & "|") = 0 Then
+            If Microsatellites(i).IndexOf((cboChromoADD.SelectedIndex + 1) & "|") = 0 Then
                 cboMicroADD.Items.Add(Microsatellites(i).Substring(Microsatellites(i).IndexOf("|") + 1))
             End If
         Next
@@ -410,16 +410,14 @@ Partial Public Class frmMapMaker
             ' If Microsatellites is Nothing, this throws. The combos stay cleared and the buttons
             ' keep their state.
             For i = 0 To Microsatellites.GetUpperBound(0)
-                If Microsatellites(i).IndexOf(cboChromo.Text & "|") = 0 Then
+                If Microsatellites(i).IndexOf((cboChromo.SelectedIndex + 1) & "|") = 0 Then
                     cboMicro.Items.Add(Microsatellites(i).Substring(Microsatellites(i).IndexOf("|") + 1))
-                    cboMicroADD.Items.Add(Microsatellites(i).Substring(Microsatellites(i).IndexOf("|") + 1))
                 End If
             Next
             If cboMicro.Items.Count > 0 Then
                 ' Setting index 0 raises cboMicro_SelectedIndexChanged, which fills in the Mb and
                 ' cM boxes for that marker.
                 cboMicro.SelectedIndex = 0
-                cboMicroADD.SelectedIndex = 0
             Else
                 cboMicro.Text = ""
                 cboMicroADD.Text = ""
@@ -428,6 +426,7 @@ Partial Public Class frmMapMaker
                 btnDelete.Enabled = False
                 btnAddgenotype.Enabled = False
             End If
+            cboChromoAdd_SelectedIndexChanged(cboChromoADD, EventArgs.Empty)
         Catch ex As Exception
             'ignore.
         End Try
@@ -444,7 +443,7 @@ Partial Public Class frmMapMaker
             Dim strOne() As String
             If strGeno.IndexOf("/") = -1 Then
                 tmp.X = CInt(strGeno)
-                tmp.Y = tmp.X
+                tmp.Y = 0
             Else
                 strOne = strGeno.Split(CChar("/"))
                 ' Dashes are stripped first, so "--/--" arrives here as "/" and is stored as
@@ -457,7 +456,7 @@ Partial Public Class frmMapMaker
                     tmp.X = CInt(strOne(0))
                     tmp.Y = CInt(strOne(1))
                     ' A pair like "12/12" is stored as (12, 0), and "0/0" is turned into missing
-                    ' and shown as "--/--". A bare "12" without a slash keeps X = Y = 12.
+                    ' and shown as "--/--". A bare "12" without a slash is stored as (12, 0) too.
                     If tmp.X = tmp.Y Then
                         tmp.Y = 0
                         If tmp.X = 0 Then
@@ -468,9 +467,8 @@ Partial Public Class frmMapMaker
                     End If
                 End If
             End If
-            ' The chromosome key here is the number typed in cboChromoADD, not SelectedIndex + 1.
             ' Any failed conversion or missing marker falls into the single catch.
-            Dim SNP As Microsatellite = DirectCast(cSNP(CInt(cboChromoADD.Text)).Item(cboMicroADD.Text), Microsatellite)
+            Dim SNP As Microsatellite = DirectCast(cSNP(cboChromoADD.SelectedIndex + 1).Item(cboMicroADD.Text), Microsatellite)
             SNP.UpdateGenotype(CInt(cboPatMicro.Text), tmp)
         Catch ex As Exception
             MsgBox("Could not update the patients genotype.", MsgBoxStyle.Information, "Error")

@@ -157,7 +157,7 @@ Partial Public Class frmMapMaker
                         ' Matching at index 0 with the trailing bar keeps chromosome 1 from also
                         ' listing chromosome 11 markers, since "11|" contains "1|" only at index
                         ' 1.
-                        If Microsatellites(x).IndexOf(cboChromo.Text & "|") = 0 Then
+                        If Microsatellites(x).IndexOf((cboChromo.SelectedIndex + 1) & "|") = 0 Then
                             cboMicro.Items.Add(Microsatellites(x).Substring(Microsatellites(x).IndexOf("|") + 1))
                             cboMicroADD.Items.Add(Microsatellites(x).Substring(Microsatellites(x).IndexOf("|") + 1))
                         End If

@@ -106,7 +106,7 @@ Partial Public Class frmMapMaker
 
                     For iChromo = 0 To Microsatellites.GetUpperBound(0)
                         ' The pipe after the chromosome text stops "1|" from matching "11|D11S4".
-                        If Microsatellites(iChromo).IndexOf(cboChromo.Text & "|") = 0 Then 'Only add markers for the selected chromosome. If nothing is selected, nothing will ever be displayed!
+                        If Microsatellites(iChromo).IndexOf((cboChromo.SelectedIndex + 1) & "|") = 0 Then 'Only add markers for the selected chromosome. If nothing is selected, nothing will ever be displayed!
                             cboMicro.Items.Add(Microsatellites(iChromo).Substring(Microsatellites(iChromo).IndexOf("|") + 1))
                             cboMicroADD.Items.Add(Microsatellites(iChromo).Substring(Microsatellites(iChromo).IndexOf("|") + 1))
                         End If
