@@ -47,9 +47,9 @@ Public Class Microsatellite
         End Try
 
 
-        ' Equal alleles are collapsed to (allele, 0). Y = 0 is how every other method recognises a
-        ' homozygote.
-        If GenotypeStatus.Y = GenotypeStatus.X Then
+        ' Equal called alleles are collapsed to (allele, 0). Y = 0 is how every other method
+        ' recognises a homozygote; a missing call stays (-1, -1).
+        If GenotypeStatus.Y = GenotypeStatus.X AndAlso GenotypeStatus.X <> -1 Then
             Status = 1
             GenotypeStatus.Y = 0
         ElseIf GenotypeStatus.X = -1 Then
@@ -99,7 +99,7 @@ Public Class Microsatellite
             End Try
 
 
-            If GenotypeStatus.X = GenotypeStatus.Y Then
+            If GenotypeStatus.X = GenotypeStatus.Y AndAlso GenotypeStatus.X <> -1 Then
                 Status = 1
                 GenotypeStatus.Y = 0
             ElseIf GenotypeStatus.X = -1 Then
@@ -133,7 +133,7 @@ Public Class Microsatellite
         End Try
 
 
-        If GenotypeStatus.Y = GenotypeStatus.X Then
+        If GenotypeStatus.Y = GenotypeStatus.X AndAlso GenotypeStatus.X <> -1 Then
             Status = 1
             GenotypeStatus.Y = 0
         ElseIf GenotypeStatus.X = -1 Then
@@ -284,25 +284,28 @@ Public Class Microsatellite
                 If GenotypeStatus.Y = 0 Then
                     uGenotypes &= ControlChars.Tab & GenotypeStatus.X.ToString
                     UnAffResult(X) = GenotypeStatus.X
+                    ExportStrings.Add("1", UnAffecteds(X).ToString)
                 Else
                     If GenotypeStatus.X > 0 Then
                         uGenotypes &= ControlChars.Tab & GenotypeStatus.X.ToString & "/" & GenotypeStatus.Y.ToString
                         UnAffResult(X) = -1
+                        ExportStrings.Add("3", UnAffecteds(X).ToString)
                     Else
                         uGenotypes &= ControlChars.Tab & "--/--"
                         UnAffResult(X) = -2
+                        ExportStrings.Add("4", UnAffecteds(X).ToString)
                     End If
                 End If
-
-                uGenotypes &= ControlChars.Tab & UnAffResult(X)
             Else
                 result.Add(xDefault, UnAffecteds(X).ToString)
                 uGenotypes &= ControlChars.Tab & "--/--"
                 UnAffResult(X) = -2
+                ExportStrings.Add("0", UnAffecteds(X).ToString)
             End If
         Next X
 
-        PushStatus(ExportStrings, Affecteds, UnAffecteds, aGenotypes, uGenotypes, HomoC, HomoAny, BlueCount, RedCount)
+        ' The SNP part gets the codes, so markers read as SNP answer for every patient.
+        PushStatus(ExportStrings, Array.ConvertAll(Affecteds, Function(i) CInt(ExportStrings(i.ToString))), Array.ConvertAll(UnAffecteds, Function(i) CInt(ExportStrings(i.ToString))), aGenotypes, uGenotypes, HomoC, HomoAny, BlueCount, RedCount)
 
         Return LastCount
     End Function
@@ -312,7 +315,7 @@ Public Class Microsatellite
     Public Function Quota(ByVal Info(,) As Integer) As Integer(,)
         Return Info
     End Function
-    Public Function Export(ByVal IDs() As String) As String
+    Public Overrides Function Export(ByVal IDs() As String) As String
         Dim X As Integer, GenotypeStatus As Point, strReturn As String
 
         ' Export line layout is "£" and the marker name, an empty column, chromosome, Mb and cM,
@@ -503,7 +506,7 @@ Public Class Microsatellite
         End Get
     End Property
 
-    Public Function XLS(ByVal PatientID As String) As String
+    Public Overrides Function XLS(ByVal PatientID As String) As String
 
         XLS = "-"
 
