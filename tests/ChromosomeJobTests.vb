@@ -45,7 +45,7 @@ Public Class ChromosomeJobTests
             Dim v As frmChromosome = View(f), txt As String = Path.GetTempFileName()
             FileAccessClass.Answers.Enqueue(txt)
             ' 6.25 Mb of chromosome 1 (to 20.5 Mb): markers 9 to 12, at 5.5 to 7 Mb, lie within 1 Mb.
-            GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v.p1, {New MouseEventArgs(MouseButtons.Right, 1, 10, CInt(v.p1.Height * 6.25 / 20.5), 0)})
+            Raise(v.p1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 10, CInt(v.p1.Height * 6.25 / 20.5), 0))
             Assert.StartsWith("There are 4 SNPs in a  1.0Mb  region", d.Shown.Last)
             Assert.Equal({"RS109", "RS110", "RS111", "RS112"}, File.ReadAllLines(txt).Skip(2).Where(Function(l) l <> "").Select(Function(l) l.Split(" "c)(0)))
         End Using

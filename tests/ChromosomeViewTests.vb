@@ -7,7 +7,7 @@ Public Class ChromosomeViewTests
 
     ''' <summary>Raises a left-button mouse event (OnMouseDown, OnMouseMove, OnMouseUp) on the picture.</summary>
     Private Sub Mouse(ByVal p As PictureBox, ByVal e As String, ByVal x As Integer, ByVal y As Integer)
-        GetType(Control).GetMethod(e, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Raise(p, e, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
     End Sub
 
     <Fact>

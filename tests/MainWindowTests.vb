@@ -27,17 +27,6 @@ Public Class MainWindowTests
         f.btnFileAdd.PerformClick()
     End Sub
 
-    ' Acts on a modal form of type T once it shows.
-    Private Shared Function WhenShown(Of T As Form)(ByVal act As Action(Of T)) As Timer
-        Dim tm As New Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim fm As T = Application.OpenForms.OfType(Of T).FirstOrDefault()
-                                If fm IsNot Nothing AndAlso fm.Visible Then tm.Stop() : act(fm)
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     <Fact>
     Public Sub OverwriteFromAddAndUpdateFromFindKeepEachIdOnce()
         Using d As New Dialogs(), f As New frmMapMaker

@@ -45,18 +45,13 @@ Public Class MicrosatelliteTests
 
     <Fact>
     Public Sub HomozygousRunViewTakesAMicrosatellite()
-        Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Timer With {.Interval = 50}
+        Dim drawn As Boolean
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As Timer = WhenShown(Of Stats)(Sub(s)
+                                                                                                       drawn = s.Text = "Homozygous regions on 1" AndAlso s.picUnaffected.Image IsNot Nothing
+                                                                                                       s.Close()
+                                                                                                   End Sub)
             AddMarker(f, 0, "D1S100", {"12/14", "12", "12", "--/--"})
-            Dim v As frmChromosome = View(f)
-            Dim drawn As Boolean
-            AddHandler t.Tick, Sub()
-                                   For Each s As Stats In Application.OpenForms.OfType(Of Stats)().ToArray()
-                                       drawn = s.Text = "Homozygous regions on 1" AndAlso s.picUnaffected.Image IsNot Nothing
-                                       s.Close()
-                                   Next
-                               End Sub
-            t.Start()
-            v.miProb.PerformClick()
+            View(f).miProb.PerformClick()
             Assert.True(drawn)
         End Using
     End Sub

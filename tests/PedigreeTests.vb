@@ -4,7 +4,11 @@ Public Class PedigreeTests
     ' modal Pedigree form from its button, runs Work on it from a timer and returns its picture.
     Private Function Chart(ByVal Work As Action(Of Pedigree)) As Bitmap
         Dim pic As Bitmap = Nothing
-        Using d As New Dialogs(), f As New frmMapMaker, t As New Timer
+        Using d As New Dialogs(), f As New frmMapMaker, t As Timer = WhenShown(Of Pedigree)(Sub(ped)
+                                                                                             Work(ped)
+                                                                                             pic = New Bitmap(ped.pPedigree.Image)
+                                                                                             ped.mniDiscard.PerformClick()
+                                                                                         End Sub)
             f.Show()
             f.tabInfo.SelectedTab = f.tbpPatient
             For Each p As String In {"1 0 0 M", "2 0 0 F", "3 1 2 MA", "4 1 2 F", "5 0 0 F", "6 3 5 M"}
@@ -15,16 +19,6 @@ Public Class PedigreeTests
                 f.chkAffected.Checked = v(3).EndsWith("A")
                 f.btnAddP.PerformClick()
             Next
-            AddHandler t.Tick, Sub()
-                                   For Each ped As Pedigree In Application.OpenForms.OfType(Of Pedigree).ToList
-                                       t.Stop()
-                                       Work(ped)
-                                       pic = New Bitmap(ped.pPedigree.Image)
-                                       ped.mniDiscard.PerformClick()
-                                   Next
-                               End Sub
-            t.Interval = 100
-            t.Start()
             f.btnGraphic.PerformClick()
         End Using
         Return pic

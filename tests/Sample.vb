@@ -49,4 +49,20 @@ Public Module Sample
         Return Application.OpenForms.OfType(Of frmChromosome)().Last()
     End Function
 
+    ''' <summary>Acts once on the modal form of type T when it shows, from a timer.</summary>
+    Public Function WhenShown(Of T As Form)(ByVal Act As Action(Of T)) As Timer
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim fm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                If fm IsNot Nothing AndAlso fm.Visible Then tm.Stop() : Act(fm)
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>Raises a control's event as a user would, through its On method (OnMouseDown, OnKeyDown).</summary>
+    Public Sub Raise(ByVal c As Control, ByVal OnEvent As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(OnEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
 End Module

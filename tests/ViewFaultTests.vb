@@ -1,16 +1,5 @@
 Public Class ViewFaultTests
 
-    ''' <summary>Runs Act once on the dialog of type T when it shows; a timer, as the dialog is modal.</summary>
-    Private Shared Function OnShow(Of T As Form)(ByVal Act As Action(Of T)) As Timer
-        Dim tm As New Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                If f IsNot Nothing AndAlso f.Visible Then tm.Stop() : Act(f)
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     <Fact>
     Public Sub GroupedBlocksRunThroughTwoGroups()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
@@ -18,7 +7,7 @@ Public Class ViewFaultTests
             Dim txt As String = Path.GetTempFileName() & ".txt"
             FileAccessClass.Answers.Enqueue(txt)
             ' Each affected patient (rows 0 and 1) in a group of its own.
-            Using tm As Timer = OnShow(Of frmGroups)(Sub(g)
+            Using tm As Timer = WhenShown(Of frmGroups)(Sub(g)
                                                          For i As Integer = 0 To 1
                                                              g.cboID.SelectedIndex = i : g.cboGroupID.SelectedIndex = i : g.btnLink.PerformClick()
                                                          Next
@@ -50,7 +39,7 @@ Public Class ViewFaultTests
             v.mnicM.PerformClick()
             ' Drag from a quarter to three quarters of chromosome 1 (0 to 19.5 cM): 4.9 to 14.6 cM.
             For Each m As String In {"OnMouseDown", "OnMouseUp"}
-                GetType(Control).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v.p1, {New MouseEventArgs(MouseButtons.Left, 1, 10, v.p1.Height * If(m = "OnMouseUp", 3, 1) \ 4, 0)})
+                Raise(v.p1, m, New MouseEventArgs(MouseButtons.Left, 1, 10, v.p1.Height * If(m = "OnMouseUp", 3, 1) \ 4, 0))
             Next
             v.miDraw.PerformClick()
             d.Answers.Enqueue("Yes")
@@ -69,9 +58,9 @@ Public Class ViewFaultTests
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f)
             File.Delete("Cancel")
-            Using tm As Timer = OnShow(Of Stats)(Sub(s)
+            Using tm As Timer = WhenShown(Of Stats)(Sub(s)
                                                      FileAccessClass.Answers.Enqueue("Cancel")
-                                                     GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s, {New KeyEventArgs(Keys.Control Or Keys.A)})
+                                                     Raise(s, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.A))
                                                      s.Close()
                                                  End Sub)
                 v.miProb.PerformClick()
