@@ -312,6 +312,8 @@ Partial Public Class frmChromosome
                 For i = 0 To CurrentSNPs.GetUpperBound(0)
                     y = (If(blnMegabase, CurrentSNPs(i).Mb_Distance, CurrentSNPs(i).cM_Distance) - StartMb) * sngHeight / sngChr_Frag
                     If y < 0 Or y > sngHeight Then Continue For
+                    ' The last marker lies at y = sngHeight, one row below the picture: draw it on the bottom row.
+                    y = Math.Min(y, sngHeight - 1)
                     If CurrentSNPs(i).Type = frmMapMaker.MarkerType.SNP Then
                         If DrawSnp And turn = SnpTurn Then CurrentSNPs(i).DrawLine(g, y, blnMegabase, Average, pCommon, pRare, pHetero, pNoCall, bNoCall)
                         If DrawSnp And turn = 2 And bHeterolast Then CurrentSNPs(i).DrawHeteroLine(g, y, blnMegabase, Average, pHetero)

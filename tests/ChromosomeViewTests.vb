@@ -17,6 +17,8 @@ Public Class ChromosomeViewTests
             ' x falls in the last unaffected column: Eve, heterozygous everywhere but marker 5, a no-call left out.
             Assert.Equal(Color.Yellow.ToArgb, img.GetPixel(x, Row(6, img.Height)).ToArgb)
             Assert.NotEqual(Color.Yellow.ToArgb, img.GetPixel(x, Row(5, img.Height)).ToArgb)
+            ' The last marker, at the chromosome's full length, stays on the picture's bottom row.
+            Assert.Equal(Color.Yellow.ToArgb, img.GetPixel(x, img.Height - 1).ToArgb)
             Mouse(v.p1, "OnMouseMove", x, 50)
             Assert.Contains("Eve Smith", v.ttChromosome.GetToolTip(v.p1))
             Assert.Single(d.Shown)
