@@ -374,9 +374,6 @@ Partial Public Class frmMapMaker
         '
         'gbPateint
         '
-        Me.gbPateint.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-            Or System.Windows.Forms.AnchorStyles.Left) _
-            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.gbPateint.Controls.Add(Me.txtFamPatID)
         Me.gbPateint.Controls.Add(Me.Label9)
         Me.gbPateint.Controls.Add(Me.btnGraphic)

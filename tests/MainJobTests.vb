@@ -26,6 +26,17 @@ Public Class MainJobTests
     End Sub
 
     <Fact>
+    Public Sub PatientButtonsLieInsideTheTab()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            f.tabInfo.SelectedTab = f.tbpPatient
+            For Each b As Button In {f.btnGraphic, f.btnStat, f.btnAddP, f.btnFindP, f.btnDeleteP}
+                Assert.True(f.tbpPatient.ClientRectangle.Contains(f.tbpPatient.RectangleToClient(b.RectangleToScreen(b.ClientRectangle))), b.Text)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ChipFilesLoadListAndClear()
         Dim txt As String = Temp(".txt", "#chip" & vbLf & "Probe Set ID\tdbSNP RS ID\tChromosome\tChromosomal Position\tCall Codes" & vbLf & "SNP_A-1\trs100\t1\t1000\tAA" & vbLf & "SNP_A-2\trs101\tX\t2000\tAB" & vbLf)
         Dim xls As String = Temp(".xls", "SNP ID\tdbSNP RS ID\tChromosome\tPhysical Position\tmarshfield avg\tNA01_Call" & vbLf & "SNP_A-1\trs100\t1\t1000\t0.1\tBB" & vbLf & "SNP_A-2\trs101\tX\t2000\t0.2\tNoCall" & vbLf)
