@@ -337,10 +337,10 @@ Partial Public Class frmMapMaker
     End Sub
 
     Private Sub txtMB_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMB.KeyDown
-        ' Arrow keys and comma pass through. Digit keys are checked through Chr(KeyValue), which
+        ' Arrow keys and comma pass through. Digit keys are checked through Chr(KeyCode), which
         ' only equals '0' to '9' for the top-row keys.
         If e.KeyValue = Keys.Right Or e.KeyValue = Keys.Left Or e.KeyValue = Keys.Oemcomma Then Exit Sub
-        Dim Key As Char = Chr(e.KeyValue)
+        Dim Key As Char = Chr(e.KeyCode)
         If Char.IsNumber(Key) Then
             If e.KeyValue = Keys.OemMinus Or e.KeyValue = Keys.OemPeriod Then e.SuppressKeyPress = True
         ElseIf e.KeyValue <> Keys.Back AndAlso e.KeyValue <> Keys.Delete Then
@@ -350,7 +350,7 @@ Partial Public Class frmMapMaker
 
     Private Sub txtcM_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtcM.KeyDown
         If e.KeyValue = Keys.Right Or e.KeyValue = Keys.Left Or e.KeyValue = Keys.Oemcomma Then Exit Sub
-        Dim Key As Char = Chr(e.KeyValue)
+        Dim Key As Char = Chr(e.KeyCode)
         If Char.IsNumber(Key) Then Exit Sub
         If e.KeyValue <> Keys.Decimal AndAlso e.KeyValue <> Keys.Back AndAlso e.KeyValue <> Keys.Delete Then
             e.SuppressKeyPress = True
@@ -359,7 +359,7 @@ Partial Public Class frmMapMaker
 
     Private Sub txtGenotype_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtGenotype.KeyDown
         If e.KeyValue = Keys.Right Or e.KeyValue = Keys.Left Then Exit Sub
-        Dim Key As Char = Chr(e.KeyValue)
+        Dim Key As Char = Chr(e.KeyCode)
         ' OemQuestion is let through as the "/" between the two alleles.
         If Char.IsNumber(Key) Then
             If e.KeyValue = Keys.OemPeriod Or e.KeyValue = Keys.Oemcomma Then e.SuppressKeyPress = True

@@ -179,7 +179,7 @@ Partial Public Class frmMapMaker
     End Sub
 
     Private Sub txtStart_End_Region_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStartRegion.KeyDown, txtEndregion.KeyDown
-        Dim KeyGUIText As Char = Chr(e.KeyValue)
+        Dim KeyGUIText As Char = Chr(e.KeyCode)
         If Not Char.IsDigit(KeyGUIText) And Not e.KeyCode = Keys.Left And Not e.KeyCode = Keys.Right And Not e.KeyCode = Keys.Back And Not e.KeyCode = Keys.Delete Then
             e.SuppressKeyPress = True
         End If

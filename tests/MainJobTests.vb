@@ -76,6 +76,18 @@ Public Class MainJobTests
     End Sub
 
     <Fact>
+    Public Sub ShiftAndCtrlInTheNumberBoxesAreFiltered()
+        Using d As New Dialogs(), f As New frmMapMaker
+            For Each t As TextBox In {f.txtMB, f.txtcM, f.txtGenotype, f.txtStartRegion}
+                Dim e As New KeyEventArgs(Keys.A Or Keys.Control)
+                Raise(t, "OnKeyDown", e)
+                Raise(t, "OnKeyDown", New KeyEventArgs(Keys.ShiftKey Or Keys.Shift))
+                Assert.True(e.SuppressKeyPress)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TemplateWritesTheImportedMarkers()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             AddMarker(f, "D1S100", "1500")
