@@ -192,6 +192,7 @@ Partial Public Class frmMapMaker
 
             ' This flag gates export and the chromosome view. miClear sets it back to False.
             xmlFile = True
+            strDataBase = sFileAddress
             Me.miReCreate.Enabled = True
         Catch ex As IO.IOException
             MsgBox("Could not open file, it may be open in another programme", MsgBoxStyle.Information, "File error")

@@ -96,6 +96,15 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub SaveAfterOpenWritesTheOpenedFile()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            FileAccessClass.Answers.Enqueue("Cancel")
+            f.miSave.PerformClick()
+            Assert.Equal("Cancel", FileAccessClass.Answers.Dequeue())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CheckColumnOrderWritesBesideAPathWithCapitals()
         Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
                 c.btnDone.PerformClick()
