@@ -356,6 +356,8 @@ Partial Public Class frmMapMaker
         cboPatFile.SelectedIndex = 0
 
         cboPatMicro.Items.Clear()
+        ReDim Microsatellites(-1)
+        UpdateMarkers()
 
     End Sub
 

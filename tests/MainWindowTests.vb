@@ -105,6 +105,16 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub ClearEmptiesTheMicrosatelliteLists()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            f.cboMicro.Text = "D1S100" : f.txtMB.Text = "1500" : Press(f.btnMicroAdd)
+            f.miClear.PerformClick()
+            Assert.Empty(f.cboMicro.Items)
+            Assert.Empty(f.cboMicroADD.Items)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CheckColumnOrderWritesBesideAPathWithCapitals()
         Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
                 c.btnDone.PerformClick()
