@@ -39,8 +39,10 @@ Partial Public Class frmColumns
                 ' is taken as a title. The next line then becomes the first of the three header
                 ' lines scanned.
                 sArray6(0) = SR.ReadLine
+                Heads = 2
             ElseIf sArray1(0) <> "" And sArray1(1) = "" Then
                 sArray6(0) = SR.ReadLine
+                Heads = 2
             End If
             sArray6(1) = SR.ReadLine
             sArray6(2) = SR.ReadLine
@@ -197,6 +199,7 @@ Partial Public Class frmColumns
     Dim Asian, African, European, cM, SNP_ID, SNP_RS, Chromo, Phys, Genotype As Integer
     Dim SaveTo, ReadFrom As String
     Dim bLoad As Boolean = True
+    Dim Heads As Integer = 1
 
 
     Private Sub cbo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbo6.SelectedIndexChanged, cbo4.SelectedIndexChanged,
@@ -251,9 +254,7 @@ Partial Public Class frmColumns
     Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDone.Click
 
         Dim SF As IO.StreamReader = IO.File.OpenText(ReadFrom)
-        ' Append mode: an existing -Adjusted file keeps its old content and the new output follows
-        ' it.
-        Dim sw As IO.StreamWriter = New IO.StreamWriter(SaveTo, True)
+        Dim sw As IO.StreamWriter = New IO.StreamWriter(SaveTo, False)
         Dim OptionData As String = ""
         Dim i As Integer
         Dim sArray6() As String
@@ -276,10 +277,10 @@ Partial Public Class frmColumns
             ' The double tab leaves an empty column before SNP CALL. Each data line writes the
             ' same double tab so the columns stay aligned.
             sw.WriteLine(sArray1(0) + ControlChars.Tab + "SNP ID" + ControlChars.Tab + "dbSNP RS ID" + ControlChars.Tab + "Chromosome" + ControlChars.Tab + "Physical Position" + ControlChars.Tab + ControlChars.Tab + "SNP CALL" + OptionData)
-            ' This skips exactly two lines, whatever number of lines the constructor treated as
-            ' headers.
-            SF.ReadLine()
-            SF.ReadLine()
+            ' Skips the title, if the constructor took one, and the header line.
+            For i = 1 To Heads
+                SF.ReadLine()
+            Next
             While SF.Peek() >= 0
                 OptionData = ""
                 sArray6 = SF.ReadLine.Split(ControlChars.Tab)

@@ -132,6 +132,23 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub CheckColumnOrderKeepsTheFirstRowAndWritesAfresh()
+        Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
+                c.btnDone.PerformClick() : c.btnDone.PerformClick()
+                c.Close()
+            End Sub)
+            f.Show()
+            Dim raw As String = Path.GetTempFileName() & ".txt"
+            File.WriteAllLines(raw, {"SNP ID|dbSNP RS ID|Chromosome|Physical Position|NA01_Call"}.Concat(Enumerable.Range(1, 6).Select(Function(i) "SNP_A-" & i & "|rs10" & i & "|1|" & i * 1000 & "|AB")).Select(Function(l) l.Replace("|", vbTab)))
+            FileAccessClass.Answers.Enqueue(raw)
+            f.miColumn.PerformClick()
+            Dim rows() As String = File.ReadAllLines(raw.Replace(".txt", "-Adjusted.xls"))
+            Assert.Equal(8, rows.Length)
+            Assert.Contains("rs101", rows(2))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PedigreeSaveAndCloseLeavesFoundersAndNewFilePatientsPossible()
         Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of Pedigree)(Sub(p) p.mniSave.PerformClick())
             f.Show()
