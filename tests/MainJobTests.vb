@@ -119,6 +119,17 @@ Public Class MainJobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SingleChromosomeRefusesZeroAndEndsOnCancel()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("0", "")
+            For i As Integer = 1 To 2
+                FileAccessClass.Answers.Enqueue("Cancel") : f.miSingleChromo.PerformClick()
+                Assert.Equal("Cancel", FileAccessClass.Answers.Dequeue())
+            Next
+            Assert.Equal({"You must enter a number between 1 and 22 or X"}, d.Shown.Skip(1))
+        End Using
+    End Sub
+
     Private Sub AddMarker(ByVal f As frmMapMaker, ByVal Name As String, ByVal bp As String)
         f.cboMicro.Text = Name : f.txtMB.Text = bp : f.txtcM.Text = "2.5" : Press(f.btnMicroAdd)
     End Sub
