@@ -26,6 +26,17 @@ Public Class MainJobTests
     End Sub
 
     <Fact>
+    Public Sub PatientButtonsLieInsideTheTab()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            f.tabInfo.SelectedTab = f.tbpPatient
+            For Each b As Button In {f.btnGraphic, f.btnStat, f.btnAddP, f.btnFindP, f.btnDeleteP}
+                Assert.True(f.tbpPatient.ClientRectangle.Contains(f.tbpPatient.RectangleToClient(b.RectangleToScreen(b.ClientRectangle))), b.Text)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ChipFilesLoadListAndClear()
         Dim txt As String = Temp(".txt", "#chip" & vbLf & "Probe Set ID\tdbSNP RS ID\tChromosome\tChromosomal Position\tCall Codes" & vbLf & "SNP_A-1\trs100\t1\t1000\tAA" & vbLf & "SNP_A-2\trs101\tX\t2000\tAB" & vbLf)
         Dim xls As String = Temp(".xls", "SNP ID\tdbSNP RS ID\tChromosome\tPhysical Position\tmarshfield avg\tNA01_Call" & vbLf & "SNP_A-1\trs100\t1\t1000\t0.1\tBB" & vbLf & "SNP_A-2\trs101\tX\t2000\t0.2\tNoCall" & vbLf)
@@ -65,6 +76,18 @@ Public Class MainJobTests
     End Sub
 
     <Fact>
+    Public Sub ShiftAndCtrlInTheNumberBoxesAreFiltered()
+        Using d As New Dialogs(), f As New frmMapMaker
+            For Each t As TextBox In {f.txtMB, f.txtcM, f.txtGenotype, f.txtStartRegion}
+                Dim e As New KeyEventArgs(Keys.A Or Keys.Control)
+                Raise(t, "OnKeyDown", e)
+                Raise(t, "OnKeyDown", New KeyEventArgs(Keys.ShiftKey Or Keys.Shift))
+                Assert.True(e.SuppressKeyPress)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TemplateWritesTheImportedMarkers()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             AddMarker(f, "D1S100", "1500")
@@ -93,6 +116,17 @@ Public Class MainJobTests
             Assert.Equal("5\tRS105\tSNP_A-105\t1\t3500000\t2.5\tBB", rows(6))
             rows = Lines(Path.Combine(one, "4.xls"))
             Assert.Equal({41, 40}, {rows.Length, rows.Count(Function(r) r.Contains("\tX\t"))})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SingleChromosomeRefusesZeroAndEndsOnCancel()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("0", "")
+            For i As Integer = 1 To 2
+                FileAccessClass.Answers.Enqueue("Cancel") : f.miSingleChromo.PerformClick()
+                Assert.Equal("Cancel", FileAccessClass.Answers.Dequeue())
+            Next
+            Assert.Equal({"You must enter a number between 1 and 22 or X"}, d.Shown.Skip(1))
         End Using
     End Sub
 

@@ -96,6 +96,25 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub SaveAfterOpenWritesTheOpenedFile()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            FileAccessClass.Answers.Enqueue("Cancel")
+            f.miSave.PerformClick()
+            Assert.Equal("Cancel", FileAccessClass.Answers.Dequeue())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClearEmptiesTheMicrosatelliteLists()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            f.cboMicro.Text = "D1S100" : f.txtMB.Text = "1500" : Press(f.btnMicroAdd)
+            f.miClear.PerformClick()
+            Assert.Empty(f.cboMicro.Items)
+            Assert.Empty(f.cboMicroADD.Items)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CheckColumnOrderWritesBesideAPathWithCapitals()
         Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
                 c.btnDone.PerformClick()
@@ -109,6 +128,23 @@ Public Class MainWindowTests
             FileAccessClass.Answers.Enqueue(Path.Combine(dir, "Raw.txt"))
             f.miColumn.PerformClick()
             Assert.Contains("rs106", File.ReadAllText(Path.Combine(dir, "Raw-Adjusted.xls")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CheckColumnOrderKeepsTheFirstRowAndWritesAfresh()
+        Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
+                c.btnDone.PerformClick() : c.btnDone.PerformClick()
+                c.Close()
+            End Sub)
+            f.Show()
+            Dim raw As String = Path.GetTempFileName() & ".txt"
+            File.WriteAllLines(raw, {"SNP ID|dbSNP RS ID|Chromosome|Physical Position|NA01_Call"}.Concat(Enumerable.Range(1, 6).Select(Function(i) "SNP_A-" & i & "|rs10" & i & "|1|" & i * 1000 & "|AB")).Select(Function(l) l.Replace("|", vbTab)))
+            FileAccessClass.Answers.Enqueue(raw)
+            f.miColumn.PerformClick()
+            Dim rows() As String = File.ReadAllLines(raw.Replace(".txt", "-Adjusted.xls"))
+            Assert.Equal(8, rows.Length)
+            Assert.Contains("rs101", rows(2))
         End Using
     End Sub
 
