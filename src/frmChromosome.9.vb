@@ -131,9 +131,8 @@ Partial Public Class frmChromosome
 
         For chr = 1 To 22
             thisSNP = SNPArray(chr)
+            ReDim HomozygRuns(intAffected + intUnaffected - 1)
             For cnt = 0 To thisSNP.GetUpperBound(0)
-                ' One counter per individual is passed through every SNP of chromosomes 1 to 22 in
-                ' order and not reset between them.
                 HomozygRuns = thisSNP(cnt).Runlength(HomozygRuns)
 
             Next

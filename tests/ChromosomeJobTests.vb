@@ -27,6 +27,18 @@ Public Class ChromosomeJobTests
     End Sub
 
     <Fact>
+    Public Sub HomozygousRunsStartAfreshOnEachChromosome()
+        ' Without markers 30 to 39 of chromosome 1 and 0 of chromosome 2, the affecteds' run of 21
+        ' ends chromosome 1 and chromosome 2 starts with one homozygous SNP.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "#RS(13\d|200)\t.*\n", ""))
+            Dim xls As String = Path.GetTempFileName()
+            FileAccessClass.Answers.Enqueue(xls)
+            View(f).miHomoRuns.PerformClick()
+            Assert.Equal("0.500 to 0.9999|0|0|0|0||0", File.ReadAllLines(xls)(4).Replace(vbTab, "|"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CutOffRefusesFourAndKeepsTwentyTwo()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("4", "22")
             Dim v As frmChromosome = View(f)

@@ -24,11 +24,12 @@ Public Module Sample
         Return name
     End Function
 
-    ''' <summary>Shows the main form and opens the sample project through File > Open project.</summary>
-    Public Function OpenProject() As frmMapMaker
-        Dim f As New frmMapMaker
+    ''' <summary>Shows the main form and opens the sample project, or a variation of its text, through File > Open project.</summary>
+    Public Function OpenProject(Optional ByVal Vary As Func(Of String, String) = Nothing) As frmMapMaker
+        Dim f As New frmMapMaker, name As String = ProjectFile()
+        If Vary IsNot Nothing Then File.WriteAllText(name, Vary(File.ReadAllText(name)))
         f.Show()
-        FileAccessClass.Answers.Enqueue(ProjectFile())
+        FileAccessClass.Answers.Enqueue(name)
         f.miOpen.PerformClick()
         Return f
     End Function
