@@ -1185,6 +1185,7 @@ Public Class Stats
                 strIndividuals &= ":" & IdNo
             Next
             'Do the higher
+            ML = 0
             For Counter = Higher To 0 Step -1
                 'Analyse Affecteds
                 strIndividuals = CurrentSNPs(Counter).HomozygousIndividuals(strIndividuals)

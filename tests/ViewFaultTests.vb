@@ -71,6 +71,22 @@ Public Class ViewFaultTests
     End Sub
 
     <Fact>
+    Public Sub MouseUpSavesARunReachingTheFirstMarker()
+        ' Ada homozygous from marker 0 through the shared run: the upward scan never empties its list.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(#RS10\d\t.*)3\n", "${1}1" & vbLf))
+            Dim txt As String = Path.GetTempFileName()
+            Using tm As Timer = WhenShown(Of Stats)(Sub(s)
+                                                     FileAccessClass.Answers.Enqueue(txt)
+                                                     Raise(s.picAffected, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 10, s.picAffected.Height \ 2, 0))
+                                                     s.Close()
+                                                 End Sub)
+                View(f).miProb.PerformClick()
+            End Using
+            Assert.Contains("This region is 15000000bps", File.ReadAllText(txt))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UpdateOpensForAPersonWithAFile()
         Using d As New Dialogs(), u As New frmUpdate("Cain", "Smith", "p3.xls", "", True, True, {"N/A."}, "Black.", {"N/A."})
             u.Show()
