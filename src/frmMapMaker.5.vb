@@ -224,6 +224,7 @@ Partial Public Class frmMapMaker
                         ' Patients are addressed by ID strings "1" to NumberOfPatients, so IDs
                         ' outside that range are never checked.
                         xID = CurrPat.ToString
+                        Distance = 0
                         For SnpLoop = 0 To SNPArray(Chromo).GetUpperBound(0)
                             If Not SNPArray(Chromo)(SnpLoop).Heterozygous(xID) Then
                                 Distance += 1

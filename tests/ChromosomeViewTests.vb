@@ -26,6 +26,18 @@ Public Class ChromosomeViewTests
     End Sub
 
     <Fact>
+    Public Sub HeterozygousCallStaysAfterAnotherPatientsRun()
+        ' Cain and Ada homozygous everywhere: 78 SNPs in a row before Adam's first AB on chromosome 2.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) p.Replace("3" & vbTab & "3" & vbLf, "1" & vbTab & "1" & vbLf))
+            Dim v As frmChromosome = View(f)
+            v.TabControl1.SelectedIndex = 1
+            ' x falls in the first unaffected column, Adam's.
+            Dim img As Bitmap = v.p2.Image
+            Assert.Equal(Color.Yellow.ToArgb, img.GetPixel(img.Width \ 2 + 25, Row(0, img.Height)).ToArgb)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DraggedSelectionDrawsAndAddsItsRegion()
         Using d As New Dialogs("Yes"), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f), h As Integer = v.p1.Height, full As Image = v.p1.Image
