@@ -35,10 +35,10 @@ Partial Public Class frmChromosome
         Dim m_Groups As New frmGroups(sIDs)
         If m_Groups.ShowDialog = DialogResult.Cancel Then Exit Sub
 
+        sIDs = m_Groups.Names
+
         ' Leaves quietly when the name list has only one entry or starts blank.
         If sIDs.GetUpperBound(0) = 0 Or sIDs(0) = "" Then Exit Sub
-
-        sIDs = m_Groups.Names
 
         m_Groups = Nothing
 

@@ -20,6 +20,18 @@ Public Class ViewFaultTests
     End Sub
 
     <Fact>
+    Public Sub GroupedBlocksWithNoGroupLeaveQuietly()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            FileAccessClass.Answers.Enqueue("Cancel")
+            Using tm As Timer = WhenShown(Of frmGroups)(Sub(g) g.btnDone.PerformClick())
+                v.miHomoGrouped.PerformClick()
+            End Using
+            Assert.Equal("Cancel", FileAccessClass.Answers.Dequeue())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BlockReportsSaveAsWebPages()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f)
