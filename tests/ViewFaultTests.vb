@@ -20,6 +20,18 @@ Public Class ViewFaultTests
     End Sub
 
     <Fact>
+    Public Sub GroupedBlocksWithNoGroupLeaveQuietly()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            FileAccessClass.Answers.Enqueue("Cancel")
+            Using tm As Timer = WhenShown(Of frmGroups)(Sub(g) g.btnDone.PerformClick())
+                v.miHomoGrouped.PerformClick()
+            End Using
+            Assert.Equal("Cancel", FileAccessClass.Answers.Dequeue())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BlockReportsSaveAsWebPages()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f)
@@ -67,6 +79,22 @@ Public Class ViewFaultTests
             End Using
             Assert.Empty(FileAccessClass.Answers)
             Assert.False(File.Exists("Cancel"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MouseUpSavesARunReachingTheFirstMarker()
+        ' Ada homozygous from marker 0 through the shared run: the upward scan never empties its list.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(#RS10\d\t.*)3\n", "${1}1" & vbLf))
+            Dim txt As String = Path.GetTempFileName()
+            Using tm As Timer = WhenShown(Of Stats)(Sub(s)
+                                                     FileAccessClass.Answers.Enqueue(txt)
+                                                     Raise(s.picAffected, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 10, s.picAffected.Height \ 2, 0))
+                                                     s.Close()
+                                                 End Sub)
+                View(f).miProb.PerformClick()
+            End Using
+            Assert.Contains("This region is 15000000bps", File.ReadAllText(txt))
         End Using
     End Sub
 
