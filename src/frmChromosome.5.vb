@@ -571,16 +571,7 @@ Partial Public Class frmChromosome
         If mniMb.Checked <> blnMegabase Then
             blnMegabase = mniMb.Checked
             Dim intCHromo As Integer = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
-            Try
-                Image_Paint(intCHromo.ToString)
-            Catch ex As Exception
-                MsgBox("CCould not find centimorgan size data, SNPs shown by physical distance.", MsgBoxStyle.Information, "No size data.")
-                mniMb.Checked = True : mnicM.Checked = False
-                mnicM.Enabled = False
-                blnMegabase = mniMb.Checked
-                intCHromo = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
-                Image_Paint(intCHromo.ToString)
-            End Try
+            Image_Paint(intCHromo.ToString)
         End If
     End Sub
 

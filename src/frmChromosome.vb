@@ -266,8 +266,8 @@ Partial Public Class frmChromosome
     ''' <summary>
     ''' Draws chromosome (X as 25) from Start to Length: the top and bottom pixel rows of the full
     ''' view when Pixel, else positions in the current unit. Fills the scale, strNames and Micros
-    ''' that the mouse, tooltip and Selection > Add read. Unusable cM data throws, so
-    ''' DistanceUnits_Click goes back to Mb.
+    ''' that the mouse, tooltip and Selection > Add read. Unusable cM data goes back to Mb
+    ''' and draws the whole chromosome.
     ''' </summary>
     Private Function Draw_BMP(ByVal bmp As Bitmap, ByVal chromosome As Integer, ByVal Start As Integer, ByVal Length As Integer, ByVal Pixel As Boolean) As Bitmap
         Dim i, n, turn As Integer, y As Single, m As Microsatellite
@@ -279,7 +279,13 @@ Partial Public Class frmChromosome
         sngChr_Len = 0
         If Ends.Length > 0 Then
             sngChr_Len = If(blnMegabase, Ends(Ends.Length - 1).Mb_Distance, Ends(Ends.Length - 1).cM_Distance)
-            If sngChr_Len <= 0 Then Throw New InvalidOperationException("No size data.")
+            If sngChr_Len <= 0 And Not blnMegabase Then
+                MsgBox("CCould not find centimorgan size data, SNPs shown by physical distance.", MsgBoxStyle.Information, "No size data.")
+                mniMb.Checked = True : mnicM.Checked = False
+                mnicM.Enabled = False
+                blnMegabase = True
+                Return Draw_BMP(bmp, chromosome)
+            End If
         End If
         If Pixel Then
             StartMb = Start * sngChr_Len / sngHeight : StopMb = Length * sngChr_Len / sngHeight

@@ -71,4 +71,18 @@ Public Class ChromosomeViewTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CentimorganWithoutSizeDataFallsBackToMb()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(True)
+            Dim v As frmChromosome = View(f), bmp As String = Path.GetTempFileName() & ".bmp"
+            v.mnicM.PerformClick()
+            ' Chromosome 3 has no cM positions: it and the rest are saved in Mb.
+            FileAccessClass.Answers.Enqueue(bmp)
+            v.miSaveAll.PerformClick()
+            Assert.True(File.Exists(bmp.Replace(".bmp", "25.bmp")))
+            Assert.StartsWith("CCould not find centimorgan size data", d.Shown.Last)
+            Assert.True(v.mniMb.Checked)
+        End Using
+    End Sub
+
 End Class

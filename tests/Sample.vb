@@ -4,7 +4,8 @@
 ''' </summary>
 Public Module Sample
 
-    Public Function ProjectFile() As String
+    ''' <param name="MbOnly3">Adds chromosome 3 as chromosome 1 but without cM positions.</param>
+    Public Function ProjectFile(Optional ByVal MbOnly3 As Boolean = False) As String
         Dim sb As New Text.StringBuilder
         sb.AppendLine("FAM1" & vbLf & "Disease Y" & vbLf & "Recessive ataxia")
         sb.AppendLine("@1" & vbTab & "0" & vbTab & "0" & vbTab & "Male" & vbTab & "Adam" & vbTab & "Smith" & vbTab & "False" & vbTab & "p1.xls" & vbTab)
@@ -12,11 +13,11 @@ Public Module Sample
         sb.AppendLine("@3" & vbTab & "1" & vbTab & "2" & vbTab & "Male" & vbTab & "Cain" & vbTab & "Smith" & vbTab & "True" & vbTab & "p3.xls" & vbTab)
         sb.AppendLine("@4" & vbTab & "1" & vbTab & "2" & vbTab & "Female" & vbTab & "Ada" & vbTab & "Smith" & vbTab & "True" & vbTab & "p4.xls" & vbTab)
         sb.AppendLine("~1" & vbTab & "2" & vbTab & "3" & vbTab & "4")
-        For Each c As Integer In {1, 2, 23}
+        For Each c As Integer In If(MbOnly3, {1, 2, 3, 23}, {1, 2, 23})
             For i As Integer = 0 To 39
                 Dim run As Boolean = i >= 10 And i < 30
                 Dim aff As String = If(run, "1", If(i Mod 2 = 0, "3", "2"))
-                sb.AppendLine(String.Join(vbTab, "#RS" & (c * 100 + i), "SNP_A-" & (c * 100 + i), c, 1000000 + i * 500000, (i * 0.5).ToString(Globalization.CultureInfo.InvariantCulture), If(i Mod 2 = 0, "3", "1"), If(i = 5, "4", "3"), aff, aff))
+                sb.AppendLine(String.Join(vbTab, "#RS" & (c * 100 + i), "SNP_A-" & (c * 100 + i), c, 1000000 + i * 500000, If(c = 3, 0, i * 0.5).ToString(Globalization.CultureInfo.InvariantCulture), If(i Mod 2 = 0, "3", "1"), If(i = 5, "4", "3"), aff, aff))
             Next
         Next
         Dim name As String = Path.GetTempFileName()
@@ -25,10 +26,10 @@ Public Module Sample
     End Function
 
     ''' <summary>Shows the main form and opens the sample project through File > Open project.</summary>
-    Public Function OpenProject() As frmMapMaker
+    Public Function OpenProject(Optional ByVal MbOnly3 As Boolean = False) As frmMapMaker
         Dim f As New frmMapMaker
         f.Show()
-        FileAccessClass.Answers.Enqueue(ProjectFile())
+        FileAccessClass.Answers.Enqueue(ProjectFile(MbOnly3))
         f.miOpen.PerformClick()
         Return f
     End Function
