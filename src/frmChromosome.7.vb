@@ -183,6 +183,7 @@ Partial Public Class frmChromosome
             ' A tag of 25 is treated as the X chromosome, which SNPArray holds at index 23.
             If intChrNo = 25 Then intChrNo = 23
             CurrentSNPs = SNPArray(intChrNo)
+            If CurrentSNPs.Length = 0 Then Exit Sub
 
             Dim clicked_pos As Double
             Dim size As Double

@@ -51,6 +51,16 @@ Public Class ChromosomeJobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RightClickOnAChromosomeWithoutMarkersListsNone()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f), n As Integer = d.Shown.Count
+            v.TabControl1.SelectedIndex = 2
+            Raise(v.p3, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 10, 10, 0))
+            Assert.Equal(n, d.Shown.Count)
+        End Using
+    End Sub
+
 End Class
 
 ''' <summary>
