@@ -107,7 +107,7 @@ Partial Public Class frmChromosome
     Private Sub p_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles p2.MouseDown, p3.MouseDown, p4.MouseDown, p5.MouseDown, p6.MouseDown, p7.MouseDown, p8.MouseDown, p9.MouseDown, p10.MouseDown, p11.MouseDown, p12.MouseDown, p13.MouseDown, p14.MouseDown, p15.MouseDown, p16.MouseDown, p17.MouseDown, p18.MouseDown, p19.MouseDown, p20.MouseDown, p21.MouseDown, p22.MouseDown, p25.MouseDown, p1.MouseDown
         Dim intChrNo As Integer
         Dim i As Integer
-        Dim intFrom As Integer, intTo As Integer
+        Dim intFrom As Integer = -1, intTo As Integer
 
         ' Each tab's Tag holds its chromosome number; the X chromosome tab uses 23 and draws in
         ' p25.
@@ -223,11 +223,11 @@ Partial Public Class frmChromosome
                 ' window and the loop stops at the first marker beyond it.
                 For i = 0 To CurrentSNPs.GetUpperBound(0)
                     If CurrentSNPs(i).Mb_Distance >= clicked_pos - Me.SelectRegion AndAlso CurrentSNPs(i).Mb_Distance <= clicked_pos + Me.SelectRegion Then
-                        If intFrom = 0 Then intFrom = i
+                        If intFrom = -1 Then intFrom = i
                         txt1 = txt1 & CurrentSNPs(i).RS_Name & " at " & Math.Round(CurrentSNPs(i).Mb_Distance, 0).ToString("N") & "bp and at " & Math.Round(CurrentSNPs(i).cM_Distance, 2) & "cM." & vbNewLine
                     ElseIf CurrentSNPs(i).Mb_Distance >= clicked_pos + Me.SelectRegion Then
                         intTo = i - 1
-                        If intFrom = 0 Then intFrom = i
+                        If intFrom = -1 Then intFrom = i
                         Exit For
                     End If
                 Next
@@ -244,11 +244,11 @@ Partial Public Class frmChromosome
                 Me.SelectRegion = 1
                 For i = 0 To CurrentSNPs.GetUpperBound(0)
                     If CurrentSNPs(i).cM_Distance >= clicked_pos - Me.SelectRegion AndAlso CurrentSNPs(i).cM_Distance <= clicked_pos + Me.SelectRegion Then
-                        If intFrom = 0 Then intFrom = i
+                        If intFrom = -1 Then intFrom = i
                         txt1 = txt1 & CurrentSNPs(i).RS_Name & " at " & Math.Round(CurrentSNPs(i).Mb_Distance, 0).ToString("N") & "bp and at " & Math.Round(CurrentSNPs(i).cM_Distance, 2) & "cM." & vbNewLine
                     ElseIf CurrentSNPs(i).cM_Distance >= clicked_pos + Me.SelectRegion Then
                         intTo = i - 1
-                        If intFrom = 0 Then intFrom = i
+                        If intFrom = -1 Then intFrom = i
                         Exit For
                     End If
                 Next

@@ -61,6 +61,16 @@ Public Class ChromosomeJobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RightClickCountsTheFirstMarker()
+        Using d As New Dialogs("No"), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            ' 1.25 Mb of chromosome 1: markers 0 to 2, at 1 to 2 Mb, lie within 1 Mb.
+            Raise(v.p1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 10, CInt(v.p1.Height * 1.25 / 20.5), 0))
+            Assert.StartsWith("There are 3 SNPs", d.Shown.Last)
+        End Using
+    End Sub
+
 End Class
 
 ''' <summary>
