@@ -353,6 +353,8 @@ Partial Public Class frmChromosome
         Dim sgb As String = ""
         Dim sChromoLab As String
         Dim ichromo As Integer = CInt(sChromosome)
+        ' Its own StartMb and StopMb, so the view's stay as they were.
+        Dim StartMb, StopMb As Single
 
         ' SNPArray keeps X at index 23, while tabs and drawing use 25.
         If ichromo = 25 Then ichromo = 23

@@ -54,6 +54,23 @@ Public Class ViewFaultTests
     End Sub
 
     <Fact>
+    Public Sub WriteToFileLeavesTheCentimorganZoomAsFound()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            v.mnicM.PerformClick()
+            For Each m As String In {"OnMouseDown", "OnMouseUp"}
+                Raise(v.p1, m, New MouseEventArgs(MouseButtons.Left, 1, 10, v.p1.Height * If(m = "OnMouseUp", 3, 1) \ 4, 0))
+            Next
+            v.miDraw.PerformClick()
+            FileAccessClass.Answers.Enqueue(Path.GetTempFileName() & ".txt")
+            v.miWriteFile.PerformClick()
+            d.Answers.Enqueue("Yes")
+            v.miAdd.PerformClick()
+            Assert.Equal("1 at 5 to 15 cM.", v.miSelection.MenuItems(v.miSelection.MenuItems.Count - 1).Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CancelledCtrlAWritesNothing()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f)
