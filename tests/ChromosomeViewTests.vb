@@ -83,4 +83,18 @@ Public Class ChromosomeViewTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CentimorganWithoutSizeDataFallsBackToMb()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(#RS2\d\d\t\S+\t2\t\d+\t)[\d.]+", "${1}0"))
+            Dim v As frmChromosome = View(f), bmp As String = Path.GetTempFileName() & ".bmp"
+            v.mnicM.PerformClick()
+            ' Chromosome 2 has no cM positions: it and the rest are saved in Mb.
+            FileAccessClass.Answers.Enqueue(bmp)
+            v.miSaveAll.PerformClick()
+            Assert.True(File.Exists(bmp.Replace(".bmp", "25.bmp")))
+            Assert.StartsWith("CCould not find centimorgan size data", d.Shown.Last)
+            Assert.True(v.mniMb.Checked)
+        End Using
+    End Sub
+
 End Class

@@ -45,7 +45,7 @@ Public Class ViewFaultTests
     End Sub
 
     <Fact>
-    Public Sub CentimorganSelectionAddsAndWritesItsRows()
+    Public Sub CentimorganSelectionWritesItsRowsAndAdds()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f)
             v.mnicM.PerformClick()
@@ -54,14 +54,15 @@ Public Class ViewFaultTests
                 Raise(v.p1, m, New MouseEventArgs(MouseButtons.Left, 1, 10, v.p1.Height * If(m = "OnMouseUp", 3, 1) \ 4, 0))
             Next
             v.miDraw.PerformClick()
-            d.Answers.Enqueue("Yes")
-            v.miAdd.PerformClick()
-            Assert.Equal("1 at 5 to 15 cM.", v.miSelection.MenuItems(v.miSelection.MenuItems.Count - 1).Text)
             Dim txt As String = Path.GetTempFileName() & ".txt"
             FileAccessClass.Answers.Enqueue(txt)
             v.miWriteFile.PerformClick()
             Dim rows = File.ReadAllLines(txt).Where(Function(l) l.StartsWith("RS")).Select(Function(l) l.Split(" "c)(0))
             Assert.Equal(Enumerable.Range(110, 20).Select(Function(i) "RS" & i), rows)
+            ' Writing leaves the zoom as it was: Add keeps it in cM.
+            d.Answers.Enqueue("Yes")
+            v.miAdd.PerformClick()
+            Assert.Equal("1 at 5 to 15 cM.", v.miSelection.MenuItems(v.miSelection.MenuItems.Count - 1).Text)
         End Using
     End Sub
 
