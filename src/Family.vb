@@ -46,11 +46,16 @@ Public Class Family
         Dim iFirst As Integer = Integer.MaxValue
         Dim iLast As Integer = Integer.MinValue
         Dim Kid As Person
+        Dim iGap As Integer
         rBox = Rectangle.Empty
         For i As Integer = 0 To iKids.GetUpperBound(0)
             If iKids(i) > 0 Then
                 Kid = colPerson.Item(iKids(i).ToString)
-                Kid.Left = iLeft + i * intSegment
+                Kid.Left = iLeft + (i + iGap) * intSegment
+                ' The child-minding partner of a related couple keeps the next slot for its stub.
+                For j As Integer = 0 To Kid.GetPartners.GetUpperBound(0)
+                    If Kid.GetPartners(j) < 0 And Kid.ChildMinder(j) Then iGap += 1 : Exit For
+                Next
                 Kid.Top = iTop
                 rBox = New Rectangle(iLeft, iTop, Kid.Left + Kid.Size - iLeft, Kid.Size)
                 ' Married-in founders have no spur, so the sibship line spans only real children.

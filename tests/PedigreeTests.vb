@@ -1,8 +1,8 @@
 Public Class PedigreeTests
 
-    ' Enters patients 1-6 on the Patient info tab (3 affected, 6 the child of 3 and 5), opens the
-    ' modal Pedigree form from its button, runs Work on it from a timer and returns its picture.
-    Private Function Chart(ByVal Work As Action(Of Pedigree)) As Bitmap
+    ' Enters patients 1-6 on the Patient info tab (3 affected, 6 the child of 3 and 5), or People, opens
+    ' the modal Pedigree form from its button, runs Work on it from a timer and returns its picture.
+    Private Function Chart(ByVal Work As Action(Of Pedigree), Optional ByVal People() As String = Nothing) As Bitmap
         Dim pic As Bitmap = Nothing
         Using d As New Dialogs(), f As New frmMapMaker, t As Timer = WhenShown(Of Pedigree)(Sub(ped)
                                                                                              Work(ped)
@@ -11,7 +11,7 @@ Public Class PedigreeTests
                                                                                          End Sub)
             f.Show()
             f.tabInfo.SelectedTab = f.tbpPatient
-            For Each p As String In {"1 0 0 M", "2 0 0 F", "3 1 2 MA", "4 1 2 F", "5 0 0 F", "6 3 5 M"}
+            For Each p As String In If(People, {"1 0 0 M", "2 0 0 F", "3 1 2 MA", "4 1 2 F", "5 0 0 F", "6 3 5 M"})
                 Dim v() As String = p.Split(" "c)
                 f.cboPatientID.Text = v(0) : f.txtFirstName.Text = "P" & v(0) : f.txtLastName.Text = "Smith"
                 f.cboFather.Text = v(1) : f.cboMother.Text = v(2)
@@ -86,6 +86,29 @@ Public Class PedigreeTests
             Assert.Equal(pic.Size, saved.Size)
             Assert.Equal(Extent(pic), Extent(saved))
         End Using
+    End Sub
+
+    ' The four generations: 1 x 2 with 3, 4, 5; 3 x 6 with 8, 9; 7 x 4 with 10; cousins 8 x 10 with
+    ' 11; and More. Runs Work on the Pedigree and returns it.
+    Private Function Four(ByVal Work As Action(Of Pedigree), ByVal ParamArray More() As String) As Pedigree
+        Dim form As Pedigree = Nothing
+        Chart(Sub(ped)
+                  If Work IsNot Nothing Then Work(ped)
+                  form = ped
+              End Sub, {"1 0 0 M", "2 0 0 F", "3 1 2 M", "4 1 2 F", "5 1 2 M", "6 0 0 F", "7 0 0 M", "8 3 6 M", "9 3 6 F", "10 7 4 F", "11 8 10 M"}.Concat(More).ToArray)
+        Return form
+    End Function
+
+    ' The Pedigree's people (colPeople) or families (colFamily), keyed by ID or "husband-wife".
+    Private Function Field(ByVal ped As Pedigree, ByVal Name As String) As Collection
+        Return GetType(Pedigree).GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(ped)
+    End Function
+
+    <Fact>
+    Public Sub PedigreeConsanguineousStubKeepsTheSiblingBeyond()
+        Dim people As Collection = Field(Four(Nothing, "12 7 4 M"), "colPeople")
+        ' 10 carries the related line: its stub ends one slot right, and her brother 12 stands beyond.
+        Assert.True(people("12").Left > people("10").PseudoKid(-8).Left)
     End Sub
 
 End Class
