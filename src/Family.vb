@@ -79,6 +79,8 @@ Public Class Family
             g.DrawLine(Pens.Black, Math.Min(Husband.Left, Wife.Left) + boxsize, iLineY, Math.Max(Husband.Left, Wife.Left), iLineY)
         End If
         If iFirst > iLast Then Exit Sub
+        ' The box also covers the descent point, where the sibship line may run out to.
+        rBox = Rectangle.Union(rBox, New Rectangle(iLineX, iTop, 1, boxsize))
         g.DrawLine(Pens.Black, iLineX, iLineY, iLineX, iTop - 10)
         g.DrawLine(Pens.Black, Math.Min(iFirst, iLineX), iTop - 10, Math.Max(iLast, iLineX), iTop - 10)
     End Sub
@@ -605,7 +607,7 @@ Public Class Family
         StartPoint = SoFar(i)
         Blocker = New Person(-10, True, True, 0, 0, 0, Person.PersonGender.ghost, TargetMan.Size)
         For Each P In colPerson
-            If P.Left < StartPoint.X And P.Left + P.Size > StartPoint.X Then
+            If P.Left < StartPoint.X And P.Left + P.Size > StartPoint.X And P.Top <= Math.Max(StartPoint.Y, TargetMan.Top) Then
                 If Blocker.Top < P.Top Then Blocker = P
             End If
         Next
@@ -623,7 +625,7 @@ Public Class Family
         Else
             i = SoFar.GetUpperBound(0) + 1
             ReDim Preserve SoFar(0 To i)
-            SoFar(i).Y = P.Top + CInt(TargetMan.Size * 1.25)
+            SoFar(i).Y = Blocker.Top + CInt(TargetMan.Size * 1.25)
 
             SoFar(i).X = StartPoint.X
         End If
@@ -719,7 +721,7 @@ Public Class Family
         Else
             i = SoFar.GetUpperBound(0) + 1
             ReDim Preserve SoFar(0 To i)
-            SoFar(i).Y = P.Top + CInt(TargetMan.Size * 1.25)
+            SoFar(i).Y = Blocker.Top + CInt(TargetMan.Size * 1.25)
 
             SoFar(i).X = startpoint.X
         End If

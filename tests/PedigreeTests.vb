@@ -111,4 +111,30 @@ Public Class PedigreeTests
         Assert.True(people("12").Left > people("10").PseudoKid(-8).Left)
     End Sub
 
+    <Fact>
+    Public Sub PedigreeConsanguineousUncleAndNieceLineAndSibships()
+        Dim route() As Point = Nothing
+        Dim ped As Pedigree = Four(Sub(p)
+                                       p.rboFounder.Checked = True : p.ckCon.Checked = True
+                                       p.cboMale.Text = "5" : p.cboFemale.Text = "9"
+                                       p.btnAdd.PerformClick()
+                                       ' The route DrawConsag takes from the end of 5's stub down to 9.
+                                       Dim Five As Person = Field(p, "colPeople")("5")
+                                       Dim Start As New Point(Five.PseudoKid(-9).Left - 1, Five.Top + CInt(Five.Size / 2) - 1)
+                                       route = GetType(Family).GetMethod("FindRouteDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Field(p, "colFamily")("5-9"), New Object() {Field(p, "colPeople")("9"), Start, New Point() {Start}})
+                                       p.rboChild.Checked = True : p.rbfemale.Checked = True
+                                       p.cboParents.Text = "5-9"
+                                       p.btnAdd.PerformClick()
+                                   End Sub)
+        Dim people As Collection = Field(ped, "colPeople")
+        ' It stays between the rows of 5 and 9 and ends at 9's right side.
+        Dim uncle As Person = people("5"), niece As Person = people("9")
+        Assert.All(route, Sub(r) Assert.InRange(r.Y, uncle.Top, niece.Top + niece.Size))
+        Assert.Equal(niece.Left + niece.Size, route.Last.X)
+        ' The sibship lines of 11 and of the new child 12 run from the child out to the descent
+        ' point in the middle of the stub, and do not meet.
+        Dim Line = Function(Kid As Person, Minder As Person, Other As Integer) {Kid.SpurX1, (Minder.Left + Minder.Size + Minder.PseudoKid(-Other).Left) \ 2}
+        Assert.True(Line(people("11"), people("10"), 8).Max < Line(people("12"), uncle, 9).Min)
+    End Sub
+
 End Class
