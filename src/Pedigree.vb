@@ -1168,7 +1168,7 @@ Public Class Pedigree
 
     End Sub
 
-    Private Sub rboNewFamily_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rboNewFamily.CheckedChanged
+    Private Sub rboNewFamily_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rboNewFamily.Click
         If blnLoad Then Exit Sub
         If rboNewFamily.Checked Then
             ckCon.Enabled = False

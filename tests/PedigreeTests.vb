@@ -137,4 +137,15 @@ Public Class PedigreeTests
         Assert.True(Line(people("11"), people("10"), 8).Max < Line(people("12"), uncle, 9).Min)
     End Sub
 
+    <Fact>
+    Public Sub PedigreeNewFamilyAddsOneCoupleAndDeleteTakesItBack()
+        Dim people As Collection = Field(Four(Sub(p)
+                                                  ' Mono checks the button as it takes the focus, before the click.
+                                                  Raise(p.rboNewFamily, "OnEnter", EventArgs.Empty)
+                                                  p.rboNewFamily.PerformClick()
+                                                  p.btnDelete.PerformClick()
+                                              End Sub), "colPeople")
+        Assert.Equal(11 + 2, people.Count)
+    End Sub
+
 End Class
