@@ -1051,9 +1051,12 @@ Public Class Family
         ReDim TempI(0 To iKids.GetUpperBound(0) + 1)
         Offset = 0
         ' A male founder goes before his spouse and a female founder after. With {3, 7, 9}, spouse
-        ' 7 and new ID 10, this gives {3, 10, 7, 9} or {3, 7, 10, 9}. Any other gender leaves only
+        ' 7 and new ID 10, this gives {3, 10, 7, 9} or {3, 7, 10, 9}. Where the spouse already has
+        ' a partner on that side, the new one goes on the other side. Any other gender leaves only
         ' a trailing 0 slot.
-        If NewPerson.Gender = Person.PersonGender.Male Then
+        i = Array.IndexOf(iKids, iMarriedFounder) + If(NewPerson.Gender = Person.PersonGender.Male, -1, 1)
+        Dim bOther As Boolean = i >= 0 AndAlso i <= iKids.GetUpperBound(0) AndAlso iKids(i) > 0 AndAlso Array.IndexOf(CType(colPerson.Item(iMarriedFounder.ToString), Person).GetPartners, iKids(i)) >= 0
+        If NewPerson.Gender = If(bOther, Person.PersonGender.Female, Person.PersonGender.Male) Then
             For i = 0 To iKids.GetUpperBound(0)
                 If iKids(i) = iMarriedFounder Then
                     TempI(i) = iMe
@@ -1061,7 +1064,7 @@ Public Class Family
                 End If
                 TempI(Offset + i) = iKids(i)
             Next i
-        ElseIf NewPerson.Gender = Person.PersonGender.Female Then
+        ElseIf NewPerson.Gender <> Person.PersonGender.ghost Then
             For i = 0 To iKids.GetUpperBound(0)
                 TempI(Offset + i) = iKids(i)
                 If iKids(i) = iMarriedFounder Then

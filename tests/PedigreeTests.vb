@@ -148,4 +148,23 @@ Public Class PedigreeTests
         Assert.Equal(11 + 2, people.Count)
     End Sub
 
+    <Fact>
+    Public Sub PedigreeRemarriageWifeStandsOnHerHusbandsOtherSide()
+        Dim people As Collection = Field(Four(Sub(p)
+                                                  Using t As Timer = WhenShown(Of frmReMarriage)(Sub(r)
+                                                                                                    r.cboFirstPerson.Text = "3" : r.rboNew.Checked = True
+                                                                                                    r.btnAccept.PerformClick()
+                                                                                                End Sub)
+                                                      p.rboReMarriage.Checked = True
+                                                  End Using
+                                                  For Each parents As String In {"3-6", "3-12"}
+                                                      p.rboChild.Checked = True : p.rbfemale.Checked = True
+                                                      p.cboParents.Text = parents
+                                                      p.btnAdd.PerformClick()
+                                                  Next
+                                              End Sub), "colPeople")
+        ' New wife 12, 3, first wife 6: each marriage's descent leaves from between its own couple.
+        Assert.True(people("12").Left < people("3").Left And people("3").Left < people("6").Left)
+    End Sub
+
 End Class
