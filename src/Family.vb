@@ -46,11 +46,16 @@ Public Class Family
         Dim iFirst As Integer = Integer.MaxValue
         Dim iLast As Integer = Integer.MinValue
         Dim Kid As Person
+        Dim iGap As Integer
         rBox = Rectangle.Empty
         For i As Integer = 0 To iKids.GetUpperBound(0)
             If iKids(i) > 0 Then
                 Kid = colPerson.Item(iKids(i).ToString)
-                Kid.Left = iLeft + i * intSegment
+                Kid.Left = iLeft + (i + iGap) * intSegment
+                ' The child-minding partner of a related couple keeps the next slot for its stub.
+                For j As Integer = 0 To Kid.GetPartners.GetUpperBound(0)
+                    If Kid.GetPartners(j) < 0 And Kid.ChildMinder(j) Then iGap += 1 : Exit For
+                Next
                 Kid.Top = iTop
                 rBox = New Rectangle(iLeft, iTop, Kid.Left + Kid.Size - iLeft, Kid.Size)
                 ' Married-in founders have no spur, so the sibship line spans only real children.
@@ -74,6 +79,8 @@ Public Class Family
             g.DrawLine(Pens.Black, Math.Min(Husband.Left, Wife.Left) + boxsize, iLineY, Math.Max(Husband.Left, Wife.Left), iLineY)
         End If
         If iFirst > iLast Then Exit Sub
+        ' The box also covers the descent point, where the sibship line may run out to.
+        rBox = Rectangle.Union(rBox, New Rectangle(iLineX, iTop, 1, boxsize))
         g.DrawLine(Pens.Black, iLineX, iLineY, iLineX, iTop - 10)
         g.DrawLine(Pens.Black, Math.Min(iFirst, iLineX), iTop - 10, Math.Max(iLast, iLineX), iTop - 10)
     End Sub
@@ -600,7 +607,7 @@ Public Class Family
         StartPoint = SoFar(i)
         Blocker = New Person(-10, True, True, 0, 0, 0, Person.PersonGender.ghost, TargetMan.Size)
         For Each P In colPerson
-            If P.Left < StartPoint.X And P.Left + P.Size > StartPoint.X Then
+            If P.Left < StartPoint.X And P.Left + P.Size > StartPoint.X And P.Top <= Math.Max(StartPoint.Y, TargetMan.Top) Then
                 If Blocker.Top < P.Top Then Blocker = P
             End If
         Next
@@ -618,7 +625,7 @@ Public Class Family
         Else
             i = SoFar.GetUpperBound(0) + 1
             ReDim Preserve SoFar(0 To i)
-            SoFar(i).Y = P.Top + CInt(TargetMan.Size * 1.25)
+            SoFar(i).Y = Blocker.Top + CInt(TargetMan.Size * 1.25)
 
             SoFar(i).X = StartPoint.X
         End If
@@ -714,7 +721,7 @@ Public Class Family
         Else
             i = SoFar.GetUpperBound(0) + 1
             ReDim Preserve SoFar(0 To i)
-            SoFar(i).Y = P.Top + CInt(TargetMan.Size * 1.25)
+            SoFar(i).Y = Blocker.Top + CInt(TargetMan.Size * 1.25)
 
             SoFar(i).X = startpoint.X
         End If
@@ -1044,9 +1051,12 @@ Public Class Family
         ReDim TempI(0 To iKids.GetUpperBound(0) + 1)
         Offset = 0
         ' A male founder goes before his spouse and a female founder after. With {3, 7, 9}, spouse
-        ' 7 and new ID 10, this gives {3, 10, 7, 9} or {3, 7, 10, 9}. Any other gender leaves only
+        ' 7 and new ID 10, this gives {3, 10, 7, 9} or {3, 7, 10, 9}. Where the spouse already has
+        ' a partner on that side, the new one goes on the other side. Any other gender leaves only
         ' a trailing 0 slot.
-        If NewPerson.Gender = Person.PersonGender.Male Then
+        i = Array.IndexOf(iKids, iMarriedFounder) + If(NewPerson.Gender = Person.PersonGender.Male, -1, 1)
+        Dim bOther As Boolean = i >= 0 AndAlso i <= iKids.GetUpperBound(0) AndAlso iKids(i) > 0 AndAlso Array.IndexOf(CType(colPerson.Item(iMarriedFounder.ToString), Person).GetPartners, iKids(i)) >= 0
+        If NewPerson.Gender = If(bOther, Person.PersonGender.Female, Person.PersonGender.Male) Then
             For i = 0 To iKids.GetUpperBound(0)
                 If iKids(i) = iMarriedFounder Then
                     TempI(i) = iMe
@@ -1054,7 +1064,7 @@ Public Class Family
                 End If
                 TempI(Offset + i) = iKids(i)
             Next i
-        ElseIf NewPerson.Gender = Person.PersonGender.Female Then
+        ElseIf NewPerson.Gender <> Person.PersonGender.ghost Then
             For i = 0 To iKids.GetUpperBound(0)
                 TempI(Offset + i) = iKids(i)
                 If iKids(i) = iMarriedFounder Then
