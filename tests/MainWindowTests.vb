@@ -115,9 +115,9 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub CheckColumnOrderWritesBesideAPathWithCapitals()
+    Public Sub CheckColumnOrderWritesAfreshBesideAPathWithCapitals()
         Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
-                c.btnDone.PerformClick()
+                c.btnDone.PerformClick() : c.btnDone.PerformClick()
                 c.Close()
             End Sub)
             f.Show()
@@ -127,24 +127,10 @@ Public Class MainWindowTests
             File.WriteAllText(Path.Combine(dir, "Raw.txt"), String.Join(vbLf, {"SNP ID|dbSNP RS ID|Chromosome|Physical Position|NA01_Call"}.Concat(rows)).Replace("|", vbTab))
             FileAccessClass.Answers.Enqueue(Path.Combine(dir, "Raw.txt"))
             f.miColumn.PerformClick()
-            Assert.Contains("rs106", File.ReadAllText(Path.Combine(dir, "Raw-Adjusted.xls")))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub CheckColumnOrderKeepsTheFirstRowAndWritesAfresh()
-        Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of frmColumns)(Sub(c)
-                c.btnDone.PerformClick() : c.btnDone.PerformClick()
-                c.Close()
-            End Sub)
-            f.Show()
-            Dim raw As String = Path.GetTempFileName() & ".txt"
-            File.WriteAllLines(raw, {"SNP ID|dbSNP RS ID|Chromosome|Physical Position|NA01_Call"}.Concat(Enumerable.Range(1, 6).Select(Function(i) "SNP_A-" & i & "|rs10" & i & "|1|" & i * 1000 & "|AB")).Select(Function(l) l.Replace("|", vbTab)))
-            FileAccessClass.Answers.Enqueue(raw)
-            f.miColumn.PerformClick()
-            Dim rows() As String = File.ReadAllLines(raw.Replace(".txt", "-Adjusted.xls"))
-            Assert.Equal(8, rows.Length)
-            Assert.Contains("rs101", rows(2))
+            ' Done twice: one block of the two header lines and all six rows.
+            Dim written() As String = File.ReadAllLines(Path.Combine(dir, "Raw-Adjusted.xls"))
+            Assert.Equal(8, written.Length)
+            Assert.Contains("rs101", written(2))
         End Using
     End Sub
 
