@@ -952,7 +952,8 @@ Public Class Pedigree
             ' Ghost space is added in the birth family of the left-hand family's non-founder
             ' parent. blnOne tells AddGhost whether that was the right-most parent (True) or the
             ' left-most.
-            If ThisFamily.Box.Left < Thatfamily.Box.Left Then
+            ' The left-hand family is the one whose box ends first, so a box inside another moves.
+            If ThisFamily.Box.Right < Thatfamily.Box.Right Then
                 P = ThisFamily.RightMostParent
                 blnOne = True
                 If P.Founder Then

@@ -167,4 +167,49 @@ Public Class PedigreeTests
         Assert.True(people("12").Left < people("3").Left And people("3").Left < people("6").Left)
     End Sub
 
+    ' Opens the issue's family (as Four, 5 affected, no 12) with File > Open project, runs Work on
+    ' the Pedigree, and checks that no spacing message shows, no two people overlap on a row and
+    ' the second row stays one segment apart.
+    Private Sub OpenedChartStaysApart(ByVal Work As Action(Of Pedigree))
+        Dim ped As Pedigree = Nothing
+        Dim lines() As String = {"FAM9", "Disease P", "Recessive test", "@1 0 0 Male Adam Smith False p1.xls ", "@2 0 0 Female Eve Smith False p2.xls ",
+            "@3 1 2 Male Cain Smith False p3.xls ", "@4 1 2 Female Ada Smith False p4.xls ", "@5 1 2 Male Abel Smith True p5.xls ", "@6 0 0 Female Mary Jones False  ",
+            "@7 0 0 Male Tom Brown False  ", "@8 3 6 Male Ben Smith False  ", "@9 3 6 Female Ann Smith True  ", "@10 7 4 Female Sue Brown False  ",
+            "@11 8 10 Male Kit Smith True  ", "~1 2 3 4 5", "#RS100 SNP_A-1 1 1000 0.5 1 3 1 3 1", "#RS101 SNP_A-2 2 2000 0.7 3 3 1 2 2"}
+        Using d As New Dialogs(), t As Timer = WhenShown(Of Pedigree)(Sub(p)
+                                                                          Work(p)
+                                                                          ped = p
+                                                                          p.mniDiscard.PerformClick()
+                                                                      End Sub)
+            Press(OpenProject(Function(s) String.Join(vbLf, lines).Replace(" ", vbTab)).btnGraphic)
+            Assert.DoesNotContain("Problem spacing families so stopped before falling over", d.Shown)
+        End Using
+        Dim people = Field(ped, "colPeople").Cast(Of Person)().Where(Function(p) p.ID < 10000).ToList
+        Assert.DoesNotContain(people, Function(a) people.Any(Function(b) b IsNot a AndAlso b.Top = a.Top AndAlso Math.Abs(b.Left - a.Left) < a.Size))
+        Dim row = people.Where(Function(p) p.Top = people.First(Function(q) q.ID = 3).Top).Select(Function(p) p.Left).OrderBy(Function(x) x).ToList
+        Assert.Equal(Enumerable.Range(0, row.Count).Select(Function(i) row(0) + 90 * i), row)
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeOpenedMarriagesAndChildrenStayApart()
+        ' 12 marries 9, 13 marries 5, then daughter 14 of 12-9 and son 15 of 5-13.
+        OpenedChartStaysApart(Sub(p)
+                                  p.rboFounder.Checked = True : p.rbMale.Checked = True : p.cboFemale.Text = "9" : p.btnAdd.PerformClick()
+                                  p.rboFounder.Checked = True : p.rbfemale.Checked = True : p.cboMale.Text = "5" : p.btnAdd.PerformClick()
+                                  p.rboChild.Checked = True : p.rbfemale.Checked = True : p.cboParents.Text = "12-9" : p.btnAdd.PerformClick()
+                                  p.rboChild.Checked = True : p.rbMale.Checked = True : p.cboParents.Text = "5-13" : p.btnAdd.PerformClick()
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeOpenedCousinsMarriageStaysApart()
+        ' 12 marries 9, their daughter 13 marries her cousin 11, and they have a son.
+        OpenedChartStaysApart(Sub(p)
+                                  p.rboFounder.Checked = True : p.rbMale.Checked = True : p.cboFemale.Text = "9" : p.btnAdd.PerformClick()
+                                  p.rboChild.Checked = True : p.rbfemale.Checked = True : p.cboParents.Text = "12-9" : p.btnAdd.PerformClick()
+                                  p.rboFounder.Checked = True : p.ckCon.Checked = True : p.cboMale.Text = "11" : p.cboFemale.Text = "13" : p.btnAdd.PerformClick()
+                                  p.rboChild.Checked = True : p.rbMale.Checked = True : p.cboParents.Text = "11-13" : p.btnAdd.PerformClick()
+                              End Sub)
+    End Sub
+
 End Class
