@@ -146,12 +146,26 @@ Public Class Input_Form
                     MsgBox("You entered a number out of the required range" & vbNewLine & "(" & CSng(dmin) & " - " & CSng(dmax) & ")", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Input Error")
                 End Try
 
+            Case Value_Type.tDouble
+                Try
+                    Dim i As Double = CDbl(txtInput.Text.Trim)
+                    If i < dmin Or i > dmax Then
+                        Throw New Exception("Range")
+                    Else
+                        sValue = txtInput.Text.Trim
+                        Me.DialogResult = Windows.Forms.DialogResult.OK
+                        Me.Close()
+                    End If
+                Catch ep As Exception
+                    MsgBox("You entered a number out of the required range" & vbNewLine & "(" & dmin & " - " & dmax & ")", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Input Error")
+                End Try
+
             Case Value_Type.tString
                 Try
                     ' "  ab  " counts as 2.
                     Dim i As Integer = txtInput.Text.Trim.Length
                     sValue = txtInput.Text.Trim
-                    If i < 1 Or i > dmax Then
+                    If i < dmin Or i > dmax Then
                         Throw New Exception("Range")
                     Else
                         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -163,9 +177,12 @@ Public Class Input_Form
 
             Case Value_Type.email
                 Try
+                    ' MailAddress throws on text that is not an e-mail address.
+                    sValue = New Net.Mail.MailAddress(txtInput.Text.Trim).Address
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                     Me.Close()
                 Catch ep As Exception
+                    MsgBox("You entered an invalid e-mail address.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Input Error")
                 End Try
         End Select
     End Sub

@@ -52,6 +52,20 @@ Public Class ChromosomeJobTests
     End Sub
 
     <Fact>
+    Public Sub InputFormChecksTextDoubleAndEmail()
+        Using d As New Dialogs()
+            Dim Typed = Function(i As Input_Form, Text As String)
+                            i.Show() : i.txtInput.Text = Text : i.OK_Button.PerformClick()
+                            Return If(i.DialogResult = DialogResult.OK, i.TextToString, "refused")
+                        End Function
+            Assert.Equal("refused", Typed(New Input_Form("Name", "", 20, 5, "Name"), "ab"))
+            Assert.Equal("2.5", Typed(New Input_Form("Value", "1", "Value", 10, 0, Input_Form.Value_Type.tDouble), "2.5"))
+            Assert.Equal("ann@example.org", Typed(New Input_Form("E-mail", "", "E-mail", 0, 0, Input_Form.Value_Type.email), "ann@example.org"))
+            Assert.Equal("refused", Typed(New Input_Form("E-mail", "", "E-mail", 0, 0, Input_Form.Value_Type.email), "no address"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RightClickListsTheMarkersWithinOneMb()
         Using d As New Dialogs("Yes"), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f), txt As String = Path.GetTempFileName()
