@@ -1142,7 +1142,7 @@ Public Class Stats
             'Search for the first value in Lowest to Highest order above the mouse up point.
             For Counter = 1 To CurrentSNPs.GetUpperBound(0)
                 If CurrentSNPs(Counter).cM_Distance > dMouse Then
-                    Higher = Counter - (CurrentSNPs(Counter).HomozygousRun + 1)
+                    Higher = Counter - (CurrentSNPs(Counter).HomozygousRun - 1)
 
                     'This may not be the top of that run. Check to top here and step up to the top which might
                     'be this snp again (true, a single). The top is the last snp (lowest) resulting in an n of 0.
@@ -1184,9 +1184,9 @@ Public Class Stats
             For Each IdNo In AffectedIDs
                 strIndividuals &= ":" & IdNo
             Next
-            'Do the higher
+            'Do the higher, from within the array: a heterozygous last SNP puts Higher one past it.
             ML = 0
-            For Counter = Higher To 0 Step -1
+            For Counter = Math.Min(Higher, CurrentSNPs.GetUpperBound(0)) To 0 Step -1
                 'Analyse Affecteds
                 strIndividuals = CurrentSNPs(Counter).HomozygousIndividuals(strIndividuals)
                 'Probes showing heterozygotes are remove, probes with only sameness remain

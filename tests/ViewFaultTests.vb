@@ -87,15 +87,25 @@ Public Class ViewFaultTests
     Public Sub MouseUpSavesARunReachingTheFirstMarker()
         ' Ada homozygous from marker 0 through the shared run: the upward scan never empties its list.
         Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(#RS10\d\t.*)3\n", "${1}1" & vbLf))
-            Dim txt As String = Path.GetTempFileName()
-            Using tm As Timer = WhenShown(Of Stats)(Sub(s)
-                                                     FileAccessClass.Answers.Enqueue(txt)
-                                                     Raise(s.picAffected, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 10, s.picAffected.Height \ 2, 0))
-                                                     s.Close()
-                                                 End Sub)
-                View(f).miProb.PerformClick()
-            End Using
-            Assert.Contains("This region is 15000000bps", File.ReadAllText(txt))
+            Assert.Contains("This region is 15000000bps", MouseUpRegion(View(f), 0.5))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CentimorganMouseUpSavesTheRunUnderTheClick()
+        ' Half way down chromosome 1 (9.75 cM) lies in the affecteds' run; markers 8 and 30 (5 and 16 Mb) end it.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f)
+            v.mnicM.PerformClick()
+            Assert.Contains("This region is 11000000bps", MouseUpRegion(v, 0.5))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MouseUpOnAHeterozygousLastMarkerSavesTheRegion()
+        ' Marker 39 heterozygous in the affecteds: a click just above it starts the upward scan after the last marker.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(#RS139\t.*\t)2\t2\n", "${1}3" & vbTab & "3" & vbLf))
+            Assert.Contains("This region is", MouseUpRegion(View(f), 20.3 / 20.5))
         End Using
     End Sub
 
@@ -106,5 +116,18 @@ Public Class ViewFaultTests
             Assert.Equal({"Cain", "p3.xls"}, {u.txtFirst.Text, u.lblFile1.Text})
         End Using
     End Sub
+
+    ''' <summary>Homozygous run of the view's chromosome: a left mouse-up at the share of the affected picture's height, and the region file it saves.</summary>
+    Private Function MouseUpRegion(ByVal v As frmChromosome, ByVal Share As Double) As String
+        Dim txt As String = Path.GetTempFileName()
+        Using tm As Timer = WhenShown(Of Stats)(Sub(s)
+                                                 FileAccessClass.Answers.Enqueue(txt)
+                                                 Raise(s.picAffected, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 10, CInt(s.picAffected.Height * Share), 0))
+                                                 s.Close()
+                                             End Sub)
+            v.miProb.PerformClick()
+        End Using
+        Return File.ReadAllText(txt)
+    End Function
 
 End Class
