@@ -39,6 +39,7 @@ Public Class Stats
     Private ThisJob As frmChromosome.SNPJob
     Private ThisChromo As Integer
     Private ThisCentromere As Single
+    Private CentromereOf As Func(Of Integer, Single)
     Private ThisAffected As Integer
     Private ThisUnaffected As Integer
 
@@ -58,7 +59,7 @@ Public Class Stats
 
     End Sub
 
-    Public Sub New(ByVal SNPs()() As SNP, ByVal Chromo As Integer, ByVal Centromere As Single, ByVal Affected As Integer, ByVal Unaffected As Integer, ByVal pCommon As Pen, ByVal prare As Pen, ByVal pHetero As Pen, ByVal pNoCall As Pen, ByVal intFounder As Integer, ByVal dP As Double, ByVal Job As frmChromosome.SNPJob, ByVal CutOff As Integer, ByVal ShowBlock As Boolean, ByVal Megabase As Boolean, ByVal ShowRun As Boolean, ByVal bKey As Boolean, ByVal PicHeight As Integer, ByVal AffectedID() As Integer, ByVal UnAffectedID() As Integer)
+    Public Sub New(ByVal SNPs()() As SNP, ByVal Chromo As Integer, ByVal Centromere As Func(Of Integer, Single), ByVal Affected As Integer, ByVal Unaffected As Integer, ByVal pCommon As Pen, ByVal prare As Pen, ByVal pHetero As Pen, ByVal pNoCall As Pen, ByVal intFounder As Integer, ByVal dP As Double, ByVal Job As frmChromosome.SNPJob, ByVal CutOff As Integer, ByVal ShowBlock As Boolean, ByVal Megabase As Boolean, ByVal ShowRun As Boolean, ByVal bKey As Boolean, ByVal PicHeight As Integer, ByVal AffectedID() As Integer, ByVal UnAffectedID() As Integer)
         Me.New()
 
         'Now adjust the picture box to fit the orginal view, depending on the size.
@@ -116,7 +117,8 @@ Public Class Stats
 
         End If
         ThisChromo = Chromo
-        ThisCentromere = Centromere
+        ThisCentromere = Centromere(Chromo)
+        CentromereOf = Centromere
         intFirst = intFounder
         dProd = dP
         Me.StartPosition = FormStartPosition.CenterScreen
@@ -1537,6 +1539,7 @@ Public Class Stats
                     ' chromosome. Any key not handled above also lands here and redraws the
                     ' current one.
                     CurrentSNPs = AllSNPs(Chromosome)
+                    ThisCentromere = CentromereOf(Chromosome)
                     If ThisJob = frmChromosome.SNPJob.Patient Then
                         ThisJob = frmChromosome.SNPJob.Patient
                         Me.Text = "Homozygous regions on " & strChromo & "."

@@ -333,9 +333,9 @@ Partial Public Class frmChromosome
         Dim SC As Stats
         intChromo = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
         ' All the Stats dialogs get the same state and differ only in the SNPJob they pass.
-        ' The centromere is passed in the current unit, and blnMegabase is passed with it so
-        ' the two agree.
-        SC = New Stats(SNPArray, intChromo, Centromere(intChromo), intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPJob.HomoSNP, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
+        ' Centromere gives each chromosome's centromere in the current unit, and blnMegabase is
+        ' passed with it so the two agree.
+        SC = New Stats(SNPArray, intChromo, AddressOf Centromere, intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPJob.HomoSNP, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
         SC.ShowDialog()
     End Sub
 
@@ -345,7 +345,7 @@ Partial Public Class frmChromosome
         'show all snps in chromosome;
         Dim SC As Stats
         intChromo = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
-        SC = New Stats(SNPArray, intChromo, Centromere(intChromo), intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPJob.Average, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
+        SC = New Stats(SNPArray, intChromo, AddressOf Centromere, intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPJob.Average, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
         SC.ShowDialog()
     End Sub
 
@@ -369,7 +369,7 @@ Partial Public Class frmChromosome
         Dim intColours As Integer = 1
         Dim SC As Stats
         intChromo = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
-        SC = New Stats(SNPArray, intChromo, Centromere(intChromo), intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPMk, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
+        SC = New Stats(SNPArray, intChromo, AddressOf Centromere, intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPMk, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
         SC.ShowDialog()
     End Sub
 
@@ -457,7 +457,7 @@ Partial Public Class frmChromosome
         If CType(sender, MenuItem).Text = "Patient frequencies." Then SNPMk = SNPJob.Patient
         Dim SC As Stats
         intChromo = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
-        SC = New Stats(SNPArray, intChromo, Centromere(intChromo), intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPMk, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
+        SC = New Stats(SNPArray, intChromo, AddressOf Centromere, intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPMk, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
         SC.ShowDialog()
     End Sub
 
@@ -467,7 +467,7 @@ Partial Public Class frmChromosome
         Dim intColours As Integer = 1
         Dim SC As Stats
         intChromo = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
-        SC = New Stats(SNPArray, intChromo, Centromere(intChromo), intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPMk, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
+        SC = New Stats(SNPArray, intChromo, AddressOf Centromere, intAffected, intUnaffected, pCommon, pRare, pHetero, pNoCall, intFounder, dP, SNPMk, intCutOff, blnShowBlocks, blnMegabase, blnShowRun, False, p1.Height, AffectedIDs, UnAffectedIDs)
         SC.ShowDialog()
     End Sub
 

@@ -102,6 +102,25 @@ Public Class ViewFaultTests
     End Sub
 
     <Fact>
+    Public Sub RightArrowDrawsTheNextChromosomesCentromere()
+        ' Chromosomes 1 and 2 renamed 21 and 22, whose centromeres (12.3 and 11.8 Mb) fall inside their 20.5 Mb.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(SNP_A-\d+\t)([12])\t", "${1}2${2}" & vbTab))
+            Dim v As frmChromosome = View(f)
+            v.TabControl1.SelectedIndex = 20
+            Dim dots As Integer
+            Using tm As Timer = WhenShown(Of Stats)(Sub(s)
+                                                     Raise(s, "OnKeyDown", New KeyEventArgs(Keys.Right))
+                                                     Dim b As Bitmap = CType(s.picAffected.Image, Bitmap), y As Integer = CInt(b.Height * 11.8 / 20.5)
+                                                     dots = Enumerable.Range(0, b.Width).Count(Function(x) b.GetPixel(x, y).ToArgb = Color.Black.ToArgb Or b.GetPixel(x, y - 1).ToArgb = Color.Black.ToArgb)
+                                                     s.Close()
+                                                 End Sub)
+                v.miProb.PerformClick()
+            End Using
+            Assert.InRange(dots, 40, 1000)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MouseUpOnAHeterozygousLastMarkerSavesTheRegion()
         ' Marker 39 heterozygous in the affecteds: a click just above it starts the upward scan after the last marker.
         Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(#RS139\t.*\t)2\t2\n", "${1}3" & vbTab & "3" & vbLf))
