@@ -1091,6 +1091,7 @@ Public Class Stats
         End If
         If CurrentSNPs.Length = 0 Then
             MsgBox("Data for this chromosome.", MsgBoxStyle.Information, "No data")
+            streamer.Close()
             Exit Sub
         End If
         If blnMegabase Then
@@ -1231,10 +1232,11 @@ Public Class Stats
         Chr_String = Chromosome.ToString
         If Chr_String = "23" Then Chr_String = "X"
         ' "N" groups digits and adds two decimals in the current culture, so 1234567 becomes
-        ' "1,234,567.00" under en-US. The text lines use "F0", which gives "1234567".
+        ' "1,234,567.00" under en-US; only the page title uses it. The links and the text lines use
+        ' "F0", which gives "1234567".
         ChrIDA = "chr" & Chr_String & ":" & dTempH.ToString("N") & "-" & dTempL.ToString("N")
-        Str_Href = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("N") & "&end=" & dTempL.ToString("N") & "' target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chromosome.ToString & "&Region=&start=" & dTempH.ToString("N") & "&end=" & dTempL.ToString("N") & "</a>"
-        Str_GoldPathed = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & Chromosome.ToString & ":" & dTempH.ToString("N") & "-" & dTempL.ToString("N")
+        Str_Href = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "' target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chromosome.ToString & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "</a>"
+        Str_GoldPathed = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & Chromosome.ToString & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0")
         streamer.WriteLine(vbCrLf & "Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0"))
         streamer.WriteLine("GoldenPath string: chr" & Chr_String & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0") & " at http://genome.ucsc.edu/cgi-bin/hgTracks")
         ' The region length is a difference of Mb_Distance values, which are base pairs.
