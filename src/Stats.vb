@@ -1235,8 +1235,8 @@ Public Class Stats
         ' "1,234,567.00" under en-US; only the page title uses it. The links and the text lines use
         ' "F0", which gives "1234567".
         ChrIDA = "chr" & Chr_String & ":" & dTempH.ToString("N") & "-" & dTempL.ToString("N")
-        Str_Href = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "' target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chromosome.ToString & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "</a>"
-        Str_GoldPathed = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & Chromosome.ToString & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0")
+        Str_Href = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "' target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "</a>"
+        Str_GoldPathed = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & Chr_String & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0")
         streamer.WriteLine(vbCrLf & "Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0"))
         streamer.WriteLine("GoldenPath string: chr" & Chr_String & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0") & " at http://genome.ucsc.edu/cgi-bin/hgTracks")
         ' The region length is a difference of Mb_Distance values, which are base pairs.
