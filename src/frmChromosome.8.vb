@@ -96,9 +96,9 @@ Partial Public Class frmChromosome
             strHomoBlock = strHomoBlock & dummy(i) & vbCrLf & vbCrLf
         Next
         ' "N" gives two decimals and group separators, e.g. 12345678 becomes "12,345,678.00" in a
-        ' culture using "." as the decimal point. Removing ".00" leaves "12,345,678", and it also
-        ' removes ".00" from any other text in the block.
-        Return strHomoBlock.Replace(".00", "")
+        ' culture using "." as the decimal point. Removing a ".00" that no digit follows leaves
+        ' "12,345,678" and keeps SNP values such as 7.005 whole.
+        Return System.Text.RegularExpressions.Regex.Replace(strHomoBlock, "\.00(?!\d)", "")
     End Function
 
     ''' <summary>
@@ -200,7 +200,7 @@ Partial Public Class frmChromosome
             strCutBlock = ""
         End If
 
-        Return strBlock.Replace(".00", "")
+        Return System.Text.RegularExpressions.Regex.Replace(strBlock, "\.00(?!\d)", "")
     End Function
 
     ''' <summary>
@@ -265,7 +265,7 @@ Partial Public Class frmChromosome
         For i = dummy.GetUpperBound(0) - 1 To 0 Step -1
             strHomoBlock = strHomoBlock & dummy(i) & vbCrLf & vbCrLf
         Next
-        Return strHomoBlock.Replace(".00", "")
+        Return System.Text.RegularExpressions.Regex.Replace(strHomoBlock, "\.00(?!\d)", "")
     End Function
 
     'Quota count and output.

@@ -53,6 +53,31 @@ Public Class ChromosomeViewTests
     End Sub
 
     <Fact>
+    Public Sub BlockReportsKeepEachSNPValueAndTellWhenNotSaved()
+        ' RS115, in the affecteds' shared run, at 7.005 cM.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(#RS115\t.*\t)7\.5\t", "${1}7.005" & vbTab))
+            Dim v As frmChromosome = View(f), txt As String = Path.GetTempFileName() & ".txt"
+            For Each mi As MenuItem In {v.miHomoSNP, v.miHomoBlocksNoIdentical, v.miHomoGrouped}
+                ' Saved once as asked, once into a folder that does not exist.
+                For Each name As String In {txt, Path.Combine(txt & ".none", "r.txt")}
+                    FileAccessClass.Answers.Enqueue(name)
+                    Using tm As Timer = WhenShown(Of frmGroups)(Sub(g)
+                                                                 For i As Integer = 0 To 1
+                                                                     g.cboID.SelectedIndex = i : g.cboGroupID.SelectedIndex = i : g.btnLink.PerformClick()
+                                                                 Next
+                                                                 g.btnDone.PerformClick()
+                                                             End Sub)
+                        mi.PerformClick()
+                    End Using
+                Next
+                Assert.Contains("RS115  " & vbTab & "8500000  " & vbTab & "7.005  " & vbTab, File.ReadAllText(txt))
+                Assert.Equal("Could not save the file", d.Shown.Last)
+                d.Shown.Clear()
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CentimorganUnitsAndNoSizeMarkersRepaint()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f), h As Integer = v.p1.Height, x As Integer = v.p1.Width - 25
