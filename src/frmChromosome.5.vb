@@ -424,7 +424,7 @@ Partial Public Class frmChromosome
                 SReader.Close()
             End If
         Catch ex As Exception
-
+            MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
         End Try
     End Sub
 
@@ -625,7 +625,7 @@ Partial Public Class frmChromosome
                 SReader.Close()
             End If
         Catch ex As Exception
-
+            MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
         End Try
     End Sub
 

@@ -106,7 +106,7 @@ Partial Public Class frmChromosome
                 srOPName.Close()
             End If
         Catch ex As Exception
-
+            MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
         End Try
 
     End Sub
@@ -464,7 +464,7 @@ Partial Public Class frmChromosome
             MsgBox("AutoSNP as run out of working memory.", MsgBoxStyle.Information, "Error")
 
         Catch ex As Exception
-
+            MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
         End Try
         sOP.WriteLine(vbCrLf)
 
