@@ -327,6 +327,7 @@ Partial Public Class frmChromosome
             miDraw.Enabled = False
         End If
 
+        If gMouse IsNot Nothing Then gMouse.Dispose()
         gMouse = Nothing
         ' Returning blnDrawing to False puts MouseMove back into tooltip mode.
         blnDrawing = False
@@ -352,11 +353,14 @@ Partial Public Class frmChromosome
             ' A fresh copy of CurrentBmp is drawn on at each move, so the previous rectangle is
             ' not left behind and CurrentBmp itself stays unmarked.
             bmpOrg = CurrentBmp.Clone(r, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+            ' The previous Graphics is released; MouseUp draws only with this move's.
+            If gMouse IsNot Nothing Then gMouse.Dispose()
             gMouse = Graphics.FromImage(bmpOrg)
             If intMouseDown < e.Y Then
                 gMouse.DrawRectangle(pMouse, 1, intMouseDown, CurrentBmp.Width - 5, e.Y - intMouseDown)
 
                 intChrNo = CInt(TabControl1.TabPages.Item(TabControl1.SelectedIndex).Tag)
+                Dim imgShown As Image = CType(sender, PictureBox).Image
                 Select Case intChrNo
                     Case 1
                         p1.Image = bmpOrg
@@ -405,6 +409,8 @@ Partial Public Class frmChromosome
                     Case 23
                         p25.Image = bmpOrg
                 End Select
+                ' The copy the previous move showed is released once replaced; CurrentBmp stays.
+                If imgShown IsNot CurrentBmp AndAlso imgShown IsNot CType(sender, PictureBox).Image Then imgShown.Dispose()
             End If
 
         Else

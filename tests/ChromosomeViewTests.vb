@@ -42,6 +42,11 @@ Public Class ChromosomeViewTests
         Using d As New Dialogs("Yes"), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f), h As Integer = v.p1.Height, full As Image = v.p1.Image
             Mouse(v.p1, "OnMouseDown", 20, h \ 4)
+            Mouse(v.p1, "OnMouseMove", 20, h \ 3)
+            Dim dragged As Image = v.p1.Image
+            Mouse(v.p1, "OnMouseMove", 20, h \ 2)
+            ' The copy the first move showed is released once the next move replaces it.
+            Assert.Throws(Of ArgumentException)(Function() dragged.Width)
             Mouse(v.p1, "OnMouseUp", 20, h \ 2)
             Assert.True(v.miDraw.Enabled)
             v.miDraw.PerformClick()
