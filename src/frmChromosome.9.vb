@@ -209,7 +209,7 @@ Partial Public Class frmChromosome
                                 r = CType(Math.Abs((CurrentSnp(ps).Position - last_SNP_pos(cnt) - LastRunLength) * 1000 \ (interval * 1000)), Integer)
 
 
-                                If last_null_pos(cnt) > intCutOff Then
+                                If last_null_pos(cnt) >= intCutOff Then
                                     If r > NoIntervals Then
                                         Bp(NoIntervals, cnt) += 1
                                     Else
