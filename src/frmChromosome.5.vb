@@ -278,7 +278,12 @@ Partial Public Class frmChromosome
 
         tmpBmp = getChromoImage()
         If SaveString = "Cancel" Or SaveString = "" Or tmpBmp Is Nothing Then Exit Sub
-        tmpBmp.Save(SaveString)
+        Try
+            tmpBmp.Save(SaveString)
+        Catch ex As Exception
+            MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
+        End Try
+        tmpBmp.Dispose()
     End Sub
 
     Private Sub miSaveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miSaveAll.Click
@@ -303,7 +308,12 @@ Partial Public Class frmChromosome
             ' Every saved image takes p1's size, whichever chromosome it shows.
             tmpBmp = New Bitmap(p1.Width, p1.Height, PixelFormat.Format32bppArgb)
             tmpBmp = Draw_BMP(tmpBmp, I)
-            If tmpBmp IsNot Nothing Then tmpBmp.Save(tmpString)
+            Try
+                If tmpBmp IsNot Nothing Then tmpBmp.Save(tmpString) : tmpBmp.Dispose()
+            Catch ex As Exception
+                MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
+                Exit Sub
+            End Try
         Next
     End Sub
 

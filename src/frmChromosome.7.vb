@@ -285,11 +285,15 @@ Partial Public Class frmChromosome
                     Exit Sub
                 Else
                     ' Opened for append, so repeated saves build up in one file.
-                    sw = New StreamWriter(FSTXT, True)
-                    sw.WriteLine(txt)
-                    sw.WriteLine()
-                    sw.WriteLine(txt1)
-                    sw.Close()
+                    Try
+                        sw = New StreamWriter(FSTXT, True)
+                        sw.WriteLine(txt)
+                        sw.WriteLine()
+                        sw.WriteLine(txt1)
+                        sw.Close()
+                    Catch ex As Exception
+                        MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
+                    End Try
                 End If
 
             End If

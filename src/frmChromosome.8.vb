@@ -306,12 +306,16 @@ Partial Public Class frmChromosome
             strFileName = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Homozygous count.", "Text (*.txt)|*.txt")
             ' If file name is cancel then leave.
             If strFileName = "Cancel" Or strFileName = "" Then Exit Sub
-            'Open the file ready for writing.
-            SWFile = New StreamWriter(strFileName, False)
-            'Write the counts.
-            SWFile.Write(strOutput)
-            'Close file writer
-            SWFile.Close()
+            Try
+                'Open the file ready for writing.
+                SWFile = New StreamWriter(strFileName, False)
+                'Write the counts.
+                SWFile.Write(strOutput)
+                'Close file writer
+                SWFile.Close()
+            Catch ex As Exception
+                MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
+            End Try
         End If
     End Sub
     ''' <summary>

@@ -276,7 +276,13 @@ Partial Public Class frmChromosome
 
         Next
 
-        Dim IO As IO.StreamWriter = New IO.StreamWriter(sExcel)
+        Dim IO As IO.StreamWriter
+        Try
+            IO = New System.IO.StreamWriter(sExcel)
+        Catch ex As Exception
+            MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
+            Exit Sub
+        End Try
         IO.WriteLine("Each homozygous run had at least " & intCutOff.ToString & " SNPs to be included." & vbCrLf & "At the moment a SNP with a nocall genotype is counted.")
         ' The ID columns must number intAffected + intUnaffected, or the header and the data rows
         ' fall out of line.

@@ -83,6 +83,21 @@ Public Class ChromosomeViewTests
     End Sub
 
     <Fact>
+    Public Sub SavesIntoAMissingFolderSayTheyFailed()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f), bad As String = Path.Combine(Path.GetTempFileName() & ".none", "r.bmp")
+            For Each save As Action In {Sub() v.miSaveCurrent.PerformClick(), Sub() v.miSaveAll.PerformClick(), Sub() v.miQuota.PerformClick(), Sub() v.miHomoRuns.PerformClick(),
+                                        Sub() Raise(v.p1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 10, 10, 0))}
+                d.Answers.Enqueue("Yes")
+                FileAccessClass.Answers.Enqueue(bad)
+                save()
+                Assert.Equal("Could not save the file", d.Shown.Last)
+                d.Shown.Clear()
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CentimorganUnitsAndNoSizeMarkersRepaint()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f), h As Integer = v.p1.Height, x As Integer = v.p1.Width - 25
