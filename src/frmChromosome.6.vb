@@ -430,10 +430,10 @@ Partial Public Class frmChromosome
         sEnsemble = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & sChromoLab & _
         "&Region=&start=" & StartMb.ToString("F0") & "&end=" & StopMb.ToString("F0") & "'" & _
         " target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & _
-        ichromo.ToString & "&Region=&start=" & StartMb.ToString("F0") & "&end=" & _
+        sChromoLab & "&Region=&start=" & StartMb.ToString("F0") & "&end=" & _
         StopMb.ToString("F0") & "</a>"
 
-        sgb = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & ichromo.ToString & ":" & _
+        sgb = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & sChromoLab & ":" & _
         StartMb.ToString("F0") & "-" & StopMb.ToString("F0")
 
         If intFounder <> 0 Then

@@ -98,6 +98,18 @@ Public Class ChromosomeViewTests
     End Sub
 
     <Fact>
+    Public Sub WebPageOfTheXChromosomeNamesItX()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f), htm As String = Path.GetTempFileName() & ".htm"
+            v.TabControl1.SelectedIndex = 22
+            FileAccessClass.Answers.Enqueue(htm)
+            v.miWriteFile.PerformClick()
+            Assert.Contains("Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=X&", File.ReadAllText(htm))
+            Assert.Contains("GoldenPath string: chrX:", File.ReadAllText(htm))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CentimorganUnitsAndNoSizeMarkersRepaint()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f), h As Integer = v.p1.Height, x As Integer = v.p1.Width - 25
