@@ -106,7 +106,7 @@ Partial Public Class frmChromosome
                 srOPName.Close()
             End If
         Catch ex As Exception
-
+            MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
         End Try
 
     End Sub
@@ -430,10 +430,10 @@ Partial Public Class frmChromosome
         sEnsemble = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & sChromoLab & _
         "&Region=&start=" & StartMb.ToString("F0") & "&end=" & StopMb.ToString("F0") & "'" & _
         " target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & _
-        ichromo.ToString & "&Region=&start=" & StartMb.ToString("F0") & "&end=" & _
+        sChromoLab & "&Region=&start=" & StartMb.ToString("F0") & "&end=" & _
         StopMb.ToString("F0") & "</a>"
 
-        sgb = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & ichromo.ToString & ":" & _
+        sgb = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & sChromoLab & ":" & _
         StartMb.ToString("F0") & "-" & StopMb.ToString("F0")
 
         If intFounder <> 0 Then
@@ -464,7 +464,7 @@ Partial Public Class frmChromosome
             MsgBox("AutoSNP as run out of working memory.", MsgBoxStyle.Information, "Error")
 
         Catch ex As Exception
-
+            MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
         End Try
         sOP.WriteLine(vbCrLf)
 

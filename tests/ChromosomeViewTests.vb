@@ -42,6 +42,11 @@ Public Class ChromosomeViewTests
         Using d As New Dialogs("Yes"), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f), h As Integer = v.p1.Height, full As Image = v.p1.Image
             Mouse(v.p1, "OnMouseDown", 20, h \ 4)
+            Mouse(v.p1, "OnMouseMove", 20, h \ 3)
+            Dim dragged As Image = v.p1.Image
+            Mouse(v.p1, "OnMouseMove", 20, h \ 2)
+            ' The copy the first move showed is released once the next move replaces it.
+            Assert.Throws(Of ArgumentException)(Function() dragged.Width)
             Mouse(v.p1, "OnMouseUp", 20, h \ 2)
             Assert.True(v.miDraw.Enabled)
             v.miDraw.PerformClick()
@@ -49,6 +54,58 @@ Public Class ChromosomeViewTests
             v.miAdd.PerformClick()
             Dim region As String = v.miSelection.MenuItems(v.miSelection.MenuItems.Count - 1).Text
             Assert.Equal("1 at " & CInt(CSng((h \ 4) * 20500000.0 / h)) & " to " & CInt(CSng((h \ 2) * 20500000.0 / h)) & " Mb.", region)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BlockReportsKeepEachSNPValueAndTellWhenNotSaved()
+        ' RS115, in the affecteds' shared run, at 7.005 cM.
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) Text.RegularExpressions.Regex.Replace(p, "(#RS115\t.*\t)7\.5\t", "${1}7.005" & vbTab))
+            Dim v As frmChromosome = View(f), txt As String = Path.GetTempFileName() & ".txt"
+            For Each mi As MenuItem In {v.miHomoSNP, v.miHomoBlocksNoIdentical, v.miHomoGrouped}
+                ' Saved once as asked, once into a folder that does not exist.
+                For Each name As String In {txt, Path.Combine(txt & ".none", "r.txt")}
+                    FileAccessClass.Answers.Enqueue(name)
+                    Using tm As Timer = WhenShown(Of frmGroups)(Sub(g)
+                                                                 For i As Integer = 0 To 1
+                                                                     g.cboID.SelectedIndex = i : g.cboGroupID.SelectedIndex = i : g.btnLink.PerformClick()
+                                                                 Next
+                                                                 g.btnDone.PerformClick()
+                                                             End Sub)
+                        mi.PerformClick()
+                    End Using
+                Next
+                Assert.Contains("RS115  " & vbTab & "8500000  " & vbTab & "7.005  " & vbTab, File.ReadAllText(txt))
+                Assert.Equal("Could not save the file", d.Shown.Last)
+                d.Shown.Clear()
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavesIntoAMissingFolderSayTheyFailed()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f), bad As String = Path.Combine(Path.GetTempFileName() & ".none", "r.bmp")
+            For Each save As Action In {Sub() v.miSaveCurrent.PerformClick(), Sub() v.miSaveAll.PerformClick(), Sub() v.miQuota.PerformClick(), Sub() v.miHomoRuns.PerformClick(),
+                                        Sub() Raise(v.p1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 10, 10, 0))}
+                d.Answers.Enqueue("Yes")
+                FileAccessClass.Answers.Enqueue(bad)
+                save()
+                Assert.Equal("Could not save the file", d.Shown.Last)
+                d.Shown.Clear()
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WebPageOfTheXChromosomeNamesItX()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim v As frmChromosome = View(f), htm As String = Path.GetTempFileName() & ".htm"
+            v.TabControl1.SelectedIndex = 22
+            FileAccessClass.Answers.Enqueue(htm)
+            v.miWriteFile.PerformClick()
+            Assert.Contains("Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=X&", File.ReadAllText(htm))
+            Assert.Contains("GoldenPath string: chrX:", File.ReadAllText(htm))
         End Using
     End Sub
 
