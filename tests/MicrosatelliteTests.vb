@@ -40,6 +40,10 @@ Public Class MicrosatelliteTests
             Assert.Equal(" 12/14 12/12 --/-- 12/12", Calls(g, 0, "D1S100"))
             Assert.Equal(" 7/7 7/9 8/8 --/--", Calls(g, 22, "DXS10"))
             Assert.DoesNotContain("Could not update the patients genotype.", d.Shown)
+            ' The missing call, saved as "-1/-1", opens as missing, not as a homozygote of -1.
+            Dim v As frmChromosome = View(g)
+            Raise(v.p1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 30, CInt(1500000.0 * v.p1.Image.Height / 20500000), 0))
+            Assert.EndsWith("cM), --/--, 12/12, 12/14, 12/12.", v.ttChromosome.GetToolTip(v.p1))
         End Using
     End Sub
 
