@@ -343,7 +343,7 @@ Public Class Microsatellite
     End Function
     Public Function Heterozygous(ByVal PatientID As String) As Boolean
         If result.Contains(PatientID) Then
-            If CType(result.Item(PatientID.ToString), Integer())(0) > 0 Then
+            If CType(result.Item(PatientID.ToString), Point).Y > 0 Then
                 Return True
             Else
                 Return False
@@ -353,14 +353,14 @@ Public Class Microsatellite
         End If
     End Function
     Public Function NoCall(ByVal PatientID As String) As Boolean
-        If CType(result.Item(PatientID.ToString), Integer())(0) < 1 Then
+        If CType(result.Item(PatientID.ToString), Point).X < 1 Then
             Return True
         Else
             Return False
         End If
     End Function
     Public Function Homozygous(ByVal PatientID As String) As Boolean
-        If CType(result.Item(PatientID.ToString), Integer())(1) = 0 Then
+        If CType(result.Item(PatientID.ToString), Point).Y = 0 Then
             Return True
         Else
             Return False
@@ -372,7 +372,7 @@ Public Class Microsatellite
         For X = 0 To GroupIDs.GetUpperBound(0)
             Temp = GroupIDs(X).Split(":"c)
             For Y = 0 To Temp.GetUpperBound(0)
-                If CType(result.Item(Temp(Y)), Integer())(1) = 3 Then Return False
+                If CType(result.Item(Temp(Y)), Point).Y > 0 Then Return False
             Next
         Next
 
@@ -388,7 +388,7 @@ Public Class Microsatellite
 
         For Each X In Temp
             If result.Contains(X) Then
-                If CType(result.Item(X), Integer())(0) <> 0 Then
+                If CType(result.Item(X), Point).Y < 1 Then
                     HomozygousIndividuals &= ":" & X
                 End If
             End If
