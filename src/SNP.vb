@@ -343,7 +343,9 @@ Public Class SNP
                 AffNosGenotype(Genotype) += 1
             Else : UnAffNosGenotype(Genotype) += 1
             End If
-            Missing = True
+            If Genotype = 4 OrElse Genotype = 0 Then 'nocall
+                Missing = True
+            End If
         End If
 
     End Sub
