@@ -17,6 +17,7 @@ Partial Public Class frmColumns
 
         Dim sArray6(2) As String
         Dim i, n As Integer
+        Dim SR As IO.StreamReader = Nothing
 
         If sFileString = "Cancel" Or sFileString = "" Then Exit Sub
 
@@ -27,7 +28,7 @@ Partial Public Class frmColumns
             ' "c:\data\run1-Adjusted.xls". A path under four characters throws and lands in the
             ' Catch.
             SaveTo = sFileString.Substring(0, sFileString.Length - 4) + "-Adjusted.xls"
-            Dim SR As IO.StreamReader = IO.File.OpenText(sFileString)
+            SR = IO.File.OpenText(sFileString)
 
             'reads first line regardless:
             sArray6(0) = SR.ReadLine
@@ -186,6 +187,7 @@ Partial Public Class frmColumns
             If cM > 0 Then chkcM.Enabled = True
 
         Catch ex As Exception
+            If SR IsNot Nothing Then SR.Close()
             MsgBox("An error occured reading this file." + ControlChars.NewLine + ex.Message, MsgBoxStyle.Information, "File error")
         End Try
 
@@ -253,12 +255,14 @@ Partial Public Class frmColumns
 
     Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDone.Click
 
-        Dim SF As IO.StreamReader = IO.File.OpenText(ReadFrom)
-        Dim sw As IO.StreamWriter = New IO.StreamWriter(SaveTo, False)
+        Dim SF As IO.StreamReader = Nothing
+        Dim sw As IO.StreamWriter = Nothing
         Dim OptionData As String = ""
         Dim i As Integer
         Dim sArray6() As String
         Try
+            SF = IO.File.OpenText(ReadFrom)
+            sw = New IO.StreamWriter(SaveTo, False)
 
             ' The SNP index is always column 0, so the disabled cbo0 is not read.
             SNP_ID = cbo1.SelectedIndex
@@ -295,10 +299,9 @@ Partial Public Class frmColumns
             End While
 
         Catch ex As Exception
-
+            MsgBox("An error occured writing the adjusted file, it may be incomplete." + ControlChars.NewLine + ex.Message, MsgBoxStyle.Information, "File error")
         Finally
-            ' Any error in the loop ends writing without a message. Closing here still flushes the
-            ' rows already written.
+            ' Closing here still flushes the rows already written.
             Try
                 sw.Close()
             Catch ex2 As Exception

@@ -135,6 +135,29 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub CheckColumnOrderTellsOfAShortRowAndOfAnAdjustedFileItCannotWrite()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            Dim raw As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".txt")
+            Dim adjusted As String = raw.Replace(".txt", "-Adjusted.xls")
+            Dim rows = Enumerable.Range(1, 6).Select(Function(i) "SNP_A-" & i & "|rs10" & i & "|1|" & i * 1000 & "|AB")
+            File.WriteAllText(raw, String.Join(vbLf, {"SNP ID|dbSNP RS ID|Chromosome|Physical Position|NA01_Call"}.Concat(rows).Concat({"SNP_A-7|rs107"})).Replace("|", vbTab))
+            For Each blocked As Boolean In {False, True}
+                If blocked Then File.Delete(adjusted) : Directory.CreateDirectory(adjusted)
+                Using tm As Timer = WhenShown(Of frmColumns)(Sub(c)
+                        c.btnDone.PerformClick()
+                        c.Close()
+                    End Sub)
+                    FileAccessClass.Answers.Enqueue(raw)
+                    f.miColumn.PerformClick()
+                End Using
+                If Not blocked Then Assert.Equal(8, File.ReadAllLines(adjusted).Length)
+            Next
+            Assert.Equal(2, d.Shown.Where(Function(s) s.StartsWith("An error occured writing the adjusted file")).Count())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PedigreeSaveAndCloseLeavesFoundersAndNewFilePatientsPossible()
         Using d As New Dialogs(), f As New frmMapMaker, tm As Timer = WhenShown(Of Pedigree)(Sub(p) p.mniSave.PerformClick())
             f.Show()
