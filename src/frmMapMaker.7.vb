@@ -41,7 +41,7 @@ Partial Public Class frmMapMaker
                 ReDim boolAffected(IDs.GetUpperBound(0))
                 For iID As Integer = 0 To IDs.GetUpperBound(0)
                     ' Every sample code on the "~" line must be a key in ColKids. Otherwise the
-                    ' lookup fails and the outer Catch ends the import without a message.
+                    ' lookup fails and the outer Catch ends the import with a message.
                     boolAffected(iID) = CType(ColKids(IDs(iID)), Person).Affected
                 Next
             Else
@@ -81,7 +81,7 @@ Partial Public Class frmMapMaker
                 ' in the collection.
                 SNP.Place = cSNP(iChromo).Count 'Mark where it was added to the collection, so we can find it when we right click and remove
                 ' The key is the upper-cased marker name. If that name already exists on the same
-                ' chromosome, Add throws and the import ends in the outer Catch with no message.
+                ' chromosome, Add throws and the import ends in the outer Catch with a message.
                 cSNP(iChromo).Add(SNP, markerInfo(0).ToUpper) 'Add it the the collection
 
                 SNP = Nothing 'Cleanup
@@ -149,7 +149,7 @@ Partial Public Class frmMapMaker
 
             MsgBox("Could not open file, it may be open in another programme", MsgBoxStyle.Information, "File error")
         Catch ex As Exception
-
+            MsgBox("An error occured importing this file, the microsatellites may be incomplete." & vbNewLine & ex.Message, MsgBoxStyle.Information, "File error")
         Finally
             Try
                 ' If the file never opened, sReader is Nothing, and the error from Close is
@@ -311,6 +311,7 @@ Partial Public Class frmMapMaker
                 cboPicDraw.SelectedIndex = 0
             End If
         Catch ex As Exception
+            MsgBox("Could not read the regions file." & vbNewLine & ex.Message, MsgBoxStyle.Information, "File error")
         Finally
             Try
                 sReader.Close()
@@ -339,6 +340,7 @@ Partial Public Class frmMapMaker
                 sWrite.WriteLine(cboPicDraw.Items.Item(RegionCount).ToString)
             Next
         Catch ex As Exception
+            MsgBox("Could not save the regions file." & vbNewLine & ex.Message, MsgBoxStyle.Information, "File error")
         Finally
             Try
                 sWrite.Close()

@@ -68,6 +68,21 @@ Public Class MainWindowTests
             FileAccessClass.Answers.Enqueue(regions)
             f.btnImportRegions.PerformClick()
             Assert.Equal({"7 at 10 to 20 cM.", "X at 5 to 9 Mb."}, f.cboPicDraw.Items.Cast(Of String).ToArray())
+            ' Export to a path it cannot write: a folder.
+            FileAccessClass.Answers.Enqueue(Path.GetTempPath())
+            f.btnExportregions.PerformClick()
+            Assert.Contains(d.Shown, Function(s) s.StartsWith("Could not save the regions file."))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportOfARepeatedMarkerTellsThatItStopped()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim gen As String = Path.GetTempFileName()
+            File.WriteAllText(gen, ("~3|4" & vbLf & "£D2S50||2|4000|2|88/90|88/88" & vbLf & "£D2S50||2|5000|3|88/90|88/88" & vbLf).Replace("|", vbTab))
+            FileAccessClass.Answers.Enqueue(gen)
+            Press(f.btnMicoImport)
+            Assert.Contains(d.Shown, Function(s) s.StartsWith("An error occured importing this file"))
         End Using
     End Sub
 
