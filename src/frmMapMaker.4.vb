@@ -468,6 +468,8 @@ Partial Public Class frmMapMaker
             ' returned, distinct from the -1 for missing columns or a wrong extension.
             If strDT = "" Then MsgBox("Could not get data from file!" & vbNewLine & ex.Message, MsgBoxStyle.Information, "Error.")
             Return 1
+        Finally
+            f.Close()
         End Try
     End Function
 
