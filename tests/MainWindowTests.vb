@@ -68,6 +68,21 @@ Public Class MainWindowTests
             FileAccessClass.Answers.Enqueue(regions)
             f.btnImportRegions.PerformClick()
             Assert.Equal({"7 at 10 to 20 cM.", "X at 5 to 9 Mb."}, f.cboPicDraw.Items.Cast(Of String).ToArray())
+            ' Export to a path it cannot write: a folder.
+            FileAccessClass.Answers.Enqueue(Path.GetTempPath())
+            f.btnExportregions.PerformClick()
+            Assert.Contains(d.Shown, Function(s) s.StartsWith("Could not save the regions file."))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportOfARepeatedMarkerTellsThatItStopped()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject()
+            Dim gen As String = Path.GetTempFileName()
+            File.WriteAllText(gen, ("~3|4" & vbLf & "£D2S50||2|4000|2|88/90|88/88" & vbLf & "£D2S50||2|5000|3|88/90|88/88" & vbLf).Replace("|", vbTab))
+            FileAccessClass.Answers.Enqueue(gen)
+            Press(f.btnMicoImport)
+            Assert.Contains(d.Shown, Function(s) s.StartsWith("An error occured importing this file"))
         End Using
     End Sub
 
@@ -131,6 +146,29 @@ Public Class MainWindowTests
             Dim written() As String = File.ReadAllLines(Path.Combine(dir, "Raw-Adjusted.xls"))
             Assert.Equal(8, written.Length)
             Assert.Contains("rs101", written(2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CheckColumnOrderTellsOfAShortRowAndOfAnAdjustedFileItCannotWrite()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            Dim raw As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".txt")
+            Dim adjusted As String = raw.Replace(".txt", "-Adjusted.xls")
+            Dim rows = Enumerable.Range(1, 6).Select(Function(i) "SNP_A-" & i & "|rs10" & i & "|1|" & i * 1000 & "|AB")
+            File.WriteAllText(raw, String.Join(vbLf, {"SNP ID|dbSNP RS ID|Chromosome|Physical Position|NA01_Call"}.Concat(rows).Concat({"SNP_A-7|rs107"})).Replace("|", vbTab))
+            For Each blocked As Boolean In {False, True}
+                If blocked Then File.Delete(adjusted) : Directory.CreateDirectory(adjusted)
+                Using tm As Timer = WhenShown(Of frmColumns)(Sub(c)
+                        c.btnDone.PerformClick()
+                        c.Close()
+                    End Sub)
+                    FileAccessClass.Answers.Enqueue(raw)
+                    f.miColumn.PerformClick()
+                End Using
+                If Not blocked Then Assert.Equal(8, File.ReadAllLines(adjusted).Length)
+            Next
+            Assert.Equal(2, d.Shown.Where(Function(s) s.StartsWith("An error occured writing the adjusted file")).Count())
         End Using
     End Sub
 
