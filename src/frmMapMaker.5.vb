@@ -78,6 +78,8 @@ Partial Public Class frmMapMaker
                             Case "NOCALL", "NOCALLS" 'NoCall Genotype
                                 NoCalls += 1
                                 Gen = 4
+                            Case Else 'Unknown call, stored as missing
+                                Gen = 0
                         End Select
 
                         'Chromo. as integer

@@ -38,7 +38,7 @@ Public Class MainJobTests
 
     <Fact>
     Public Sub ChipFilesLoadListAndClear()
-        Dim txt As String = Temp(".txt", "#chip" & vbLf & "Probe Set ID\tdbSNP RS ID\tChromosome\tChromosomal Position\tCall Codes" & vbLf & "SNP_A-1\trs100\t1\t1000\tAA" & vbLf & "SNP_A-2\trs101\tX\t2000\tAB" & vbLf)
+        Dim txt As String = Temp(".txt", "#chip" & vbLf & "Probe Set ID\tdbSNP RS ID\tChromosome\tChromosomal Position\tCall Codes" & vbLf & "SNP_A-1\trs100\t1\t1000\tAA" & vbLf & "SNP_A-2\trs101\tX\t2000\tAB" & vbLf & "SNP_A-3\trs102\t1\t3000\t--" & vbLf)
         Dim xls As String = Temp(".xls", "SNP ID\tdbSNP RS ID\tChromosome\tPhysical Position\tmarshfield avg\tNA01_Call" & vbLf & "SNP_A-1\trs100\t1\t1000\t0.1\tBB" & vbLf & "SNP_A-2\trs101\tX\t2000\t0.2\tNoCall" & vbLf)
         Using d As New Dialogs(), f As New frmMapMaker
             f.Show()
@@ -52,7 +52,7 @@ Public Class MainJobTests
             Dim project As String = Temp(".SNP", "")
             FileAccessClass.Answers.Enqueue(project)
             f.miSaveAs.PerformClick()
-            Assert.Equal({"~1\t2", "#RS100\tSNP_A-1\t1\t1000\t0\t1\t2", "#RS101\tSNP_A-2\t23\t2000\t0\t3\t4"}, Lines(project).Skip(5))
+            Assert.Equal({"~1\t2", "#RS100\tSNP_A-1\t1\t1000\t0\t1\t2", "#RS102\tSNP_A-3\t1\t3000\t0\t0\t0", "#RS101\tSNP_A-2\t23\t2000\t0\t3\t4"}, Lines(project).Skip(5))
         End Using
     End Sub
 
