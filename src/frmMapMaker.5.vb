@@ -50,7 +50,7 @@ Partial Public Class frmMapMaker
                 buffer = fi.ReadLine.Split(CChar(ControlChars.Tab))
 
                 'Make sure line is complete - more than for items and physical postion is not blank
-                If buffer.Length > 4 AndAlso Not buffer(Phys).Trim = "" AndAlso Not buffer(SNP_RS).Trim = "" Then
+                If buffer.Length > 4 AndAlso buffer.Length > Phys AndAlso buffer.Length > SNP_RS AndAlso Not buffer(Phys).Trim = "" AndAlso Not buffer(SNP_RS).Trim = "" Then
                     Try
 
                         'SNP RS number
