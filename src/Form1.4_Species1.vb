@@ -542,8 +542,8 @@ Partial Public Class frmMapMaker
             For i = 0 To strArray.GetUpperBound(0)
                 strLine &= vbTab & strArray(i)
             Next
-            ' With no such people, strLine stays "" and Substring(1) throws. The Catch then exits
-            ' before any markers are written.
+            ' With no such people, strLine stays "" and Substring(1) throws. The Catch passes the
+            ' error to the caller, which says the template was not saved.
             file.WriteLine("~" & strLine.Substring(1))
             'save microsatellites
             SortArrays(-1)
@@ -559,7 +559,7 @@ Partial Public Class frmMapMaker
                 Next
             Next
         Catch ex As Exception
-            Exit Sub
+            Throw
         Finally
             Try
                 ' If the StreamWriter was never created, file is Nothing and this Close throws.

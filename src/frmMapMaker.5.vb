@@ -582,8 +582,9 @@ Partial Public Class frmMapMaker
                 tmpstr = tmpstr & Chr(9) & Files(Count)
             Next Count
 
-            ' Substring(1) drops the leading tab added before the first ID.
-            tempFile.WriteLine("~" & tmpstr.Substring(1))
+            ' Mid(tmpstr, 2) drops the leading tab added before the first ID; with no patient files
+            ' the line is a bare "~".
+            tempFile.WriteLine("~" & Mid(tmpstr, 2))
 
             ' Passing -1 keeps every SNP and skips the discard pass, because the patient loop 1 To
             ' -1 never runs. The saved file therefore holds all markers, only sorted.
@@ -599,6 +600,7 @@ Partial Public Class frmMapMaker
             Next loop1
 
         Catch excp As Exception
+            Throw
         Finally
             Try
                 tempFile.Close()

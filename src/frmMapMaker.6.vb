@@ -95,6 +95,8 @@ Partial Public Class frmMapMaker
                 Exit Sub
             Else
                 word = sTxt.Substring(1).Split(vbTab)
+                ' A bare "~" is a project without patient files: no genotype columns.
+                If sTxt = "~" Then ReDim word(-1)
                 ReDim blnAffection(word.GetUpperBound(0))
                 For x = 0 To word.GetUpperBound(0)
                     ' Each patient ID on this line must already be a key in ColKids from an "@"
@@ -209,7 +211,7 @@ Partial Public Class frmMapMaker
         Me.miReCreate.Enabled = True
         Me.cboMother.SelectedIndex = 0
         Me.cboFather.SelectedIndex = 0
-        Me.cboPatientID.SelectedIndex = 0
+        If cboPatientID.Items.Count > 0 Then Me.cboPatientID.SelectedIndex = 0
     End Sub
 
 #End Region

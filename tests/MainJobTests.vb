@@ -103,6 +103,23 @@ Public Class MainJobTests
     End Sub
 
     <Fact>
+    Public Sub SavingWithoutPatientFiles()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            AddMarker(f, "D1S100", "1500")
+            Dim project As String = Temp(".SNP", "")
+            FileAccessClass.Answers.Enqueue(project) : f.miSaveAs.PerformClick()
+            Assert.Equal({"~", "£D1S100\t\t1\t1500\t2.5"}, Lines(project).Skip(3))
+            f.miClear.PerformClick()
+            FileAccessClass.Answers.Enqueue(project) : f.miOpen.PerformClick()
+            Assert.Equal({"D1S100"}, f.cboMicro.Items.Cast(Of String))
+            FileAccessClass.Answers.Enqueue(Path.GetTempPath()) : f.miSaveAs.PerformClick()
+            FileAccessClass.Answers.Enqueue(Temp(".gen", "")) : Press(f.btnMicroTemplate)
+            Assert.Equal({"Data base not save due to an error.", "Template not saved due to an error."}, d.Shown.Skip(1))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReCreateXlsFiles()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("X")
             Dim whole As String = Temp("", ""), one As String = Temp("", "")
