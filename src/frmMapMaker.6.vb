@@ -125,7 +125,7 @@ Partial Public Class frmMapMaker
                     ' within its chromosome.
                     mSNP.Place = cSNP(ID).Count
                     ' The marker name is the key. A repeat name on the same chromosome throws and
-                    ' reaches the outer Catch, which stops reading the rest of the file.
+                    ' reaches the outer Catch, which stops reading the rest of the file and says so.
                     cSNP(ID).Add(mSNP, sWord(0))
                     mSNP = Nothing
                     sTxt = r.ReadLine
@@ -200,6 +200,8 @@ Partial Public Class frmMapMaker
             MsgBox("Could not open file, it may be open in another programme", MsgBoxStyle.Information, "File error")
             Exit Sub
         Catch ex As Exception
+            MsgBox("Could not read the whole file, the project may be incomplete." & vbCrLf & ex.Message, MsgBoxStyle.Information, "File error")
+            Exit Sub
         Finally
             Try
                 ' r is Nothing when the StreamReader constructor failed; the Try absorbs the

@@ -120,6 +120,14 @@ Public Class MainJobTests
     End Sub
 
     <Fact>
+    Public Sub OpenProjectTellsOfARepeatedMarker()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) p.Replace("#RS101" & vbTab, "#RS100" & vbTab))
+            Assert.StartsWith("Could not read the whole file", d.Shown.Last)
+            Assert.False(f.miReCreate.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReCreateXlsFiles()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("X")
             Dim whole As String = Temp("", ""), one As String = Temp("", "")
