@@ -469,7 +469,7 @@ Partial Public Class frmMapMaker
         X = InputBox("Enter the chromosome (1 to 22 or X) you want SNP data for." & vbCrLf & _
         "If you want to include multiple chromosomes, repeat this step saving to the same folder.", "Create SNP subset data file")
         If X = "" Then Exit Sub
-        If ";1;2;3;4;5;6;7;8;9;10;11;12;13;14;15;16;17;18;19;20;21;22;23;X;".IndexOf(";" & X.ToUpper & ";") = -1 Then
+        If X.Contains(";") OrElse ";1;2;3;4;5;6;7;8;9;10;11;12;13;14;15;16;17;18;19;20;21;22;23;X;".IndexOf(";" & X.ToUpper & ";") = -1 Then
             MsgBox("You must enter a number between 1 and 22 or X", MsgBoxStyle.Information, "Selection error")
             Exit Sub
         End If
