@@ -257,7 +257,7 @@ Partial Public Class frmMapMaker
             If mPerson.Father <> 0 Then
 
                 ' Both parents must appear on earlier "@" lines. Otherwise the lookup throws and
-                ' the Catch drops this patient entirely.
+                ' the Catch drops this patient entirely, with a message.
                 ColKids.Item(mPerson.Father.ToString).AddPartner = mPerson.Mother
                 ColKids.Item(mPerson.Mother.ToString).AddPartner = mPerson.Father
 
@@ -297,6 +297,7 @@ Partial Public Class frmMapMaker
             lblFileName1.Tag = ""
             lblFileName1.Text = ""
         Catch ex As Exception
+            MsgBox("Patient " & sID & " was not added: its parents must come before it in the file and its ID must be new.", MsgBoxStyle.Information, "File error")
         End Try
     End Sub
 
