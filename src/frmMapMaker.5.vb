@@ -214,7 +214,7 @@ Partial Public Class frmMapMaker
             SNPArray(Chromo) = tmpNodes
         Next Chromo
 
-        If chkDiscard.Checked Then 'Turn aberrent recombinants into NoCalls
+        If chkDiscard.Checked And NumberOfPatients > -1 Then 'Turn aberrent recombinants into NoCalls
             Dim SnpLoop As Integer
             Dim xID As String
             Dim Distance As Integer
@@ -222,10 +222,10 @@ Partial Public Class frmMapMaker
             For Chromo = 1 To 23
                 ' At least two SNPs are needed before any run can be judged.
                 If SNPArray(Chromo).GetUpperBound(0) > 0 Then
-                    For CurrPat As Integer = 1 To NumberOfPatients
-                        ' Patients are addressed by ID strings "1" to NumberOfPatients, so IDs
-                        ' outside that range are never checked.
-                        xID = CurrPat.ToString
+                    For Each CurrPat As Person In ColKids
+                        ' Every patient is checked by its own ID; one without genotypes is never
+                        ' heterozygous, so nothing of it changes.
+                        xID = CurrPat.ID.ToString
                         Distance = 0
                         For SnpLoop = 0 To SNPArray(Chromo).GetUpperBound(0)
                             If Not SNPArray(Chromo)(SnpLoop).Heterozygous(xID) Then
@@ -586,8 +586,8 @@ Partial Public Class frmMapMaker
             ' the line is a bare "~".
             tempFile.WriteLine("~" & Mid(tmpstr, 2))
 
-            ' Passing -1 keeps every SNP and skips the discard pass, because the patient loop 1 To
-            ' -1 never runs. The saved file therefore holds all markers, only sorted.
+            ' Passing -1 keeps every SNP and skips the discard pass. The saved file therefore holds
+            ' all markers, only sorted.
             SortArrays(-1)
 
             'Work through SNPs

@@ -128,6 +128,19 @@ Public Class MainJobTests
     End Sub
 
     <Fact>
+    Public Sub DiscardReachesEveryPatientID()
+        ' Ada becomes ID 5, past the count of patients with files, with 41 homozygous SNPs on
+        ' chromosome 22 before an AB that the discard option turns into a missing call.
+        Dim extra As String = String.Concat(Enumerable.Range(0, 42).Select(Function(i) String.Join(vbTab, "#RS" & (9100 + i), "SNP_A-" & (9100 + i), 22, 1000000 + i * 500000, 0, 1, 1, 1, If(i = 41, 3, 1)) & vbLf))
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) p.Replace("@4", "@5").Replace(vbTab & "4" & vbLf, vbTab & "5" & vbLf) & extra)
+            View(f)
+            Dim project As String = Temp(".SNP", "")
+            FileAccessClass.Answers.Enqueue(project) : f.miSaveAs.PerformClick()
+            Assert.EndsWith("\t1\t1\t1\t0", Lines(project).Single(Function(l) l.StartsWith("#RS9141")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReCreateXlsFiles()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject(), t As New Typist("X")
             Dim whole As String = Temp("", ""), one As String = Temp("", "")
