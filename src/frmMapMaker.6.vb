@@ -40,6 +40,8 @@ Partial Public Class frmMapMaker
             Dim mMicro As Microsatellite
             Dim mSNP As SNP
             miClear.PerformClick()
+            ' Save writes back to this file from here on, even where a short file ends the load early.
+            strDataBase = sFileAddress
             Try 'first get FamilyID and patient data....
 
                 FamilyID = r.ReadLine
@@ -194,7 +196,6 @@ Partial Public Class frmMapMaker
 
             ' This flag gates export and the chromosome view. miClear sets it back to False.
             xmlFile = True
-            strDataBase = sFileAddress
             Me.miReCreate.Enabled = True
         Catch ex As IO.IOException
             MsgBox("Could not open file, it may be open in another programme", MsgBoxStyle.Information, "File error")
