@@ -40,6 +40,8 @@ Partial Public Class frmMapMaker
             Dim mMicro As Microsatellite
             Dim mSNP As SNP
             miClear.PerformClick()
+            ' Save writes back to this file from here on, even where a short file ends the load early.
+            strDataBase = sFileAddress
             Try 'first get FamilyID and patient data....
 
                 FamilyID = r.ReadLine
@@ -95,6 +97,8 @@ Partial Public Class frmMapMaker
                 Exit Sub
             Else
                 word = sTxt.Substring(1).Split(vbTab)
+                ' A bare "~" is a project without patient files: no genotype columns.
+                If sTxt = "~" Then ReDim word(-1)
                 ReDim blnAffection(word.GetUpperBound(0))
                 For x = 0 To word.GetUpperBound(0)
                     ' Each patient ID on this line must already be a key in ColKids from an "@"
@@ -123,7 +127,7 @@ Partial Public Class frmMapMaker
                     ' within its chromosome.
                     mSNP.Place = cSNP(ID).Count
                     ' The marker name is the key. A repeat name on the same chromosome throws and
-                    ' reaches the outer Catch, which stops reading the rest of the file.
+                    ' reaches the outer Catch, which stops reading the rest of the file and says so.
                     cSNP(ID).Add(mSNP, sWord(0))
                     mSNP = Nothing
                     sTxt = r.ReadLine
@@ -192,12 +196,13 @@ Partial Public Class frmMapMaker
 
             ' This flag gates export and the chromosome view. miClear sets it back to False.
             xmlFile = True
-            strDataBase = sFileAddress
             Me.miReCreate.Enabled = True
         Catch ex As IO.IOException
             MsgBox("Could not open file, it may be open in another programme", MsgBoxStyle.Information, "File error")
             Exit Sub
         Catch ex As Exception
+            MsgBox("Could not read the whole file, the project may be incomplete." & vbCrLf & ex.Message, MsgBoxStyle.Information, "File error")
+            Exit Sub
         Finally
             Try
                 ' r is Nothing when the StreamReader constructor failed; the Try absorbs the
@@ -209,7 +214,7 @@ Partial Public Class frmMapMaker
         Me.miReCreate.Enabled = True
         Me.cboMother.SelectedIndex = 0
         Me.cboFather.SelectedIndex = 0
-        Me.cboPatientID.SelectedIndex = 0
+        If cboPatientID.Items.Count > 0 Then Me.cboPatientID.SelectedIndex = 0
     End Sub
 
 #End Region
@@ -253,7 +258,7 @@ Partial Public Class frmMapMaker
             If mPerson.Father <> 0 Then
 
                 ' Both parents must appear on earlier "@" lines. Otherwise the lookup throws and
-                ' the Catch drops this patient entirely.
+                ' the Catch drops this patient entirely, with a message.
                 ColKids.Item(mPerson.Father.ToString).AddPartner = mPerson.Mother
                 ColKids.Item(mPerson.Mother.ToString).AddPartner = mPerson.Father
 
@@ -293,6 +298,7 @@ Partial Public Class frmMapMaker
             lblFileName1.Tag = ""
             lblFileName1.Text = ""
         Catch ex As Exception
+            MsgBox("Patient " & sID & " was not added: its parents must come before it in the file and its ID must be new.", MsgBoxStyle.Information, "File error")
         End Try
     End Sub
 
@@ -465,7 +471,7 @@ Partial Public Class frmMapMaker
         X = InputBox("Enter the chromosome (1 to 22 or X) you want SNP data for." & vbCrLf & _
         "If you want to include multiple chromosomes, repeat this step saving to the same folder.", "Create SNP subset data file")
         If X = "" Then Exit Sub
-        If ";1;2;3;4;5;6;7;8;9;10;11;12;13;14;15;16;17;18;19;20;21;22;23;X;".IndexOf(";" & X.ToUpper & ";") = -1 Then
+        If X.Contains(";") OrElse ";1;2;3;4;5;6;7;8;9;10;11;12;13;14;15;16;17;18;19;20;21;22;23;X;".IndexOf(";" & X.ToUpper & ";") = -1 Then
             MsgBox("You must enter a number between 1 and 22 or X", MsgBoxStyle.Information, "Selection error")
             Exit Sub
         End If

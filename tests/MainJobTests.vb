@@ -38,7 +38,7 @@ Public Class MainJobTests
 
     <Fact>
     Public Sub ChipFilesLoadListAndClear()
-        Dim txt As String = Temp(".txt", "#chip" & vbLf & "Probe Set ID\tdbSNP RS ID\tChromosome\tChromosomal Position\tCall Codes" & vbLf & "SNP_A-1\trs100\t1\t1000\tAA" & vbLf & "SNP_A-2\trs101\tX\t2000\tAB" & vbLf)
+        Dim txt As String = Temp(".txt", "#chip" & vbLf & "Probe Set ID\tdbSNP RS ID\tChromosome\tChromosomal Position\tCall Codes" & vbLf & "SNP_A-1\trs100\t1\t1000\tAA" & vbLf & "SNP_A-2\trs101\tX\t2000\tAB" & vbLf & "SNP_A-3\trs102\t1\t3000\t--" & vbLf)
         Dim xls As String = Temp(".xls", "SNP ID\tdbSNP RS ID\tChromosome\tPhysical Position\tmarshfield avg\tNA01_Call" & vbLf & "SNP_A-1\trs100\t1\t1000\t0.1\tBB" & vbLf & "SNP_A-2\trs101\tX\t2000\t0.2\tNoCall" & vbLf)
         Using d As New Dialogs(), f As New frmMapMaker
             f.Show()
@@ -52,7 +52,7 @@ Public Class MainJobTests
             Dim project As String = Temp(".SNP", "")
             FileAccessClass.Answers.Enqueue(project)
             f.miSaveAs.PerformClick()
-            Assert.Equal({"~1\t2", "#RS100\tSNP_A-1\t1\t1000\t0\t1\t2", "#RS101\tSNP_A-2\t23\t2000\t0\t3\t4"}, Lines(project).Skip(5))
+            Assert.Equal({"~1\t2", "#RS100\tSNP_A-1\t1\t1000\t0\t1\t2", "#RS102\tSNP_A-3\t1\t3000\t0\t0\t0", "#RS101\tSNP_A-2\t23\t2000\t0\t3\t4"}, Lines(project).Skip(5))
         End Using
     End Sub
 
@@ -99,6 +99,48 @@ Public Class MainJobTests
             Dim rows() As String = Lines(gen)
             Assert.Equal(":3\t1\t2\tMale\tCain\tSmith\tTrue\tp3.xls\t", rows(2))
             Assert.Equal({"~1\t2\t3\t4", "£D2S50\t\t2\t4000\t2\t-1/-1\t-1/-1\t88/90\t88/88"}, rows.Skip(4))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavingWithoutPatientFiles()
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            AddMarker(f, "D1S100", "1500")
+            Dim project As String = Temp(".SNP", "")
+            FileAccessClass.Answers.Enqueue(project) : f.miSaveAs.PerformClick()
+            Assert.Equal({"~", "£D1S100\t\t1\t1500\t2.5"}, Lines(project).Skip(3))
+            f.miClear.PerformClick()
+            FileAccessClass.Answers.Enqueue(project) : f.miOpen.PerformClick()
+            Assert.Equal({"D1S100"}, f.cboMicro.Items.Cast(Of String))
+            Dim other As String = Temp(".SNP", "FAM2\nD\nI\n@1\t0\t0\tMale\tAdam\tSmith\tFalse\t\t\n~\n".Replace("\n", vbLf))
+            FileAccessClass.Answers.Enqueue(other) : f.miOpen.PerformClick()
+            f.miSave.PerformClick()
+            Assert.Equal("£D1S100\t\t1\t1500\t2.5", Lines(project).Last)
+            FileAccessClass.Answers.Enqueue(Path.GetTempPath()) : f.miSaveAs.PerformClick()
+            FileAccessClass.Answers.Enqueue(Temp(".gen", "")) : Press(f.btnMicroTemplate)
+            Assert.Equal({"Data base not save due to an error.", "Template not saved due to an error."}, d.Shown.Skip(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpenProjectTellsOfARepeatedMarker()
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) p.Replace("#RS101" & vbTab, "#RS100" & vbTab))
+            Assert.StartsWith("Could not read the whole file", d.Shown.Last)
+            Assert.False(f.miReCreate.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DiscardReachesEveryPatientID()
+        ' Ada becomes ID 5, past the count of patients with files, with 41 homozygous SNPs on
+        ' chromosome 22 before an AB that the discard option turns into a missing call.
+        Dim extra As String = String.Concat(Enumerable.Range(0, 42).Select(Function(i) String.Join(vbTab, "#RS" & (9100 + i), "SNP_A-" & (9100 + i), 22, 1000000 + i * 500000, 0, 1, 1, 1, If(i = 41, 3, 1)) & vbLf))
+        Using d As New Dialogs(), f As frmMapMaker = OpenProject(Function(p) p.Replace("@4", "@5").Replace(vbTab & "4" & vbLf, vbTab & "5" & vbLf) & extra)
+            View(f)
+            Dim project As String = Temp(".SNP", "")
+            FileAccessClass.Answers.Enqueue(project) : f.miSaveAs.PerformClick()
+            Assert.EndsWith("\t1\t1\t1\t0", Lines(project).Single(Function(l) l.StartsWith("#RS9141")))
         End Using
     End Sub
 
