@@ -632,13 +632,13 @@ Public Class Pedigree
 
 
             Familykeys &= ":" & F.Key & ":"
+            strLastFamily = F.Key
             F.Dispose()
             F = CType(colFamily.Item(P.MyFamily), Family)
             F.AddFounder(SomeOne)
 
 
             strLastMan = SomeOne.ID.ToString
-            strLastFamily = F.Key
             JobDone = FunctionDone.Marriage
             btnDelete.Enabled = True
         Else

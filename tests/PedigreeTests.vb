@@ -10,19 +10,24 @@ Public Class PedigreeTests
                                                                                              ped.mniDiscard.PerformClick()
                                                                                          End Sub)
             f.Show()
-            f.tabInfo.SelectedTab = f.tbpPatient
-            For Each p As String In If(People, {"1 0 0 M", "2 0 0 F", "3 1 2 MA", "4 1 2 F", "5 0 0 F", "6 3 5 M"})
-                Dim v() As String = p.Split(" "c)
-                f.cboPatientID.Text = v(0) : f.txtFirstName.Text = "P" & v(0) : f.txtLastName.Text = "Smith"
-                f.cboFather.Text = v(1) : f.cboMother.Text = v(2)
-                f.rboMale.Checked = v(3).StartsWith("M") : f.rboFemale.Checked = v(3) = "F"
-                f.chkAffected.Checked = v(3).EndsWith("A")
-                f.btnAddP.PerformClick()
-            Next
+            Enter(f, If(People, {"1 0 0 M", "2 0 0 F", "3 1 2 MA", "4 1 2 F", "5 0 0 F", "6 3 5 M"}))
             f.btnGraphic.PerformClick()
         End Using
         Return pic
     End Function
+
+    ' Enters each "ID father mother sex" patient on the Patient info tab and presses Add.
+    Private Sub Enter(ByVal f As frmMapMaker, ByVal People() As String)
+        f.tabInfo.SelectedTab = f.tbpPatient
+        For Each p As String In People
+            Dim v() As String = p.Split(" "c)
+            f.cboPatientID.Text = v(0) : f.txtFirstName.Text = "P" & v(0) : f.txtLastName.Text = "Smith"
+            f.cboFather.Text = v(1) : f.cboMother.Text = v(2)
+            f.rboMale.Checked = v(3).StartsWith("M") : f.rboFemale.Checked = v(3) = "F"
+            f.chkAffected.Checked = v(3).EndsWith("A")
+            f.btnAddP.PerformClick()
+        Next
+    End Sub
 
     ' Asserts black pixels at (x, y) pairs, x taken from the picture's centre (the root couple's
     ' midpoint; at scale 1 slots are 90 apart, rows 90 apart from Top 59, symbols 30).
@@ -95,9 +100,27 @@ Public Class PedigreeTests
         Chart(Sub(ped)
                   If Work IsNot Nothing Then Work(ped)
                   form = ped
-              End Sub, {"1 0 0 M", "2 0 0 F", "3 1 2 M", "4 1 2 F", "5 1 2 M", "6 0 0 F", "7 0 0 M", "8 3 6 M", "9 3 6 F", "10 7 4 F", "11 8 10 M"}.Concat(More).ToArray)
+              End Sub, Generations.Concat(More).ToArray)
         Return form
     End Function
+
+    Private ReadOnly Generations() As String = {"1 0 0 M", "2 0 0 F", "3 1 2 M", "4 1 2 F", "5 1 2 M", "6 0 0 F", "7 0 0 M", "8 3 6 M", "9 3 6 F", "10 7 4 F", "11 8 10 M"}
+
+    ' Enters the four generations, runs Work on the Pedigree and keeps the chart with Save and
+    ' close, then runs After on the main window.
+    Private Sub Saved(ByVal Work As Action(Of Pedigree), ByVal After As Action(Of frmMapMaker))
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            Enter(f, Generations)
+            Using t As Timer = WhenShown(Of Pedigree)(Sub(ped)
+                                                          Work(ped)
+                                                          ped.mniSave.PerformClick()
+                                                      End Sub)
+                f.btnGraphic.PerformClick()
+            End Using
+            After(f)
+        End Using
+    End Sub
 
     ' The Pedigree's people (colPeople) or families (colFamily), keyed by ID or "husband-wife".
     Private Function Field(ByVal ped As Pedigree, ByVal Name As String) As Collection
@@ -165,6 +188,35 @@ Public Class PedigreeTests
                                               End Sub), "colPeople")
         ' New wife 12, 3, first wife 6: each marriage's descent leaves from between its own couple.
         Assert.True(people("12").Left < people("3").Left And people("3").Left < people("6").Left)
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeDeleteAfterReopeningTakesBackTheSavedMarriage()
+        Dim people, families As Collection
+        Saved(Sub(p)
+                  p.rboFounder.Checked = True : p.rbMale.Checked = True : p.cboFemale.Text = "9" : p.btnAdd.PerformClick()
+              End Sub, Sub(f)
+                           Using t As Timer = WhenShown(Of Pedigree)(Sub(p)
+                                                                         p.btnDelete.PerformClick()
+                                                                         people = Field(p, "colPeople") : families = Field(p, "colFamily")
+                                                                         p.mniDiscard.PerformClick()
+                                                                     End Sub)
+                               f.btnGraphic.PerformClick()
+                           End Using
+                       End Sub)
+        ' Reopened, 9's husband 12 is placed last, so Delete takes back his marriage, not 3-6.
+        Assert.True(families.Contains("3-6") And people.Contains("6"))
+        Assert.False(families.Contains("12-9") Or people.Contains("12"))
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeSavedCousinsTakeTwoChildrenInTheMainWindow()
+        ' The chart marks cousins 8 and 10 related; the main window then adds two more of their children.
+        Saved(Sub(p)
+              End Sub, Sub(f)
+                           Enter(f, {"12 8 10 M", "13 8 10 F"})
+                           Assert.Contains("13", f.cboPatientID.Items.Cast(Of String))
+                       End Sub)
     End Sub
 
     ' Opens the issue's family (as Four, 5 affected, no 12) with File > Open project, runs Work on
