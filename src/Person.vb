@@ -521,9 +521,8 @@ Public Class Person
                     If value < 0 Then iPartner(x) = value
                     NewPartner.Key = value.ToString
                     ' Keys are the signed value as text, so 5 and -5 get separate
-                    ' ConSangParentLine entries. Adding a key the Collection already holds raises
-                    ' an error.
-                    colF.Add(NewPartner, NewPartner.Key)
+                    ' ConSangParentLine entries. A key the Collection already holds is kept.
+                    If Not colF.Contains(NewPartner.Key) Then colF.Add(NewPartner, NewPartner.Key)
                     Exit Property
                 End If
             Next
