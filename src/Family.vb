@@ -586,7 +586,7 @@ Public Class Family
             SoFar(i).Y = StartPoint.Y
             'lets work out around wich side to go 
             'if the end point is locatedalongaside
-            If SoFar(i - 1).X > Blocker.Top And SoFar(i - 1).X < Blocker.Top + Blocker.Size Then
+            If SoFar(i - 1).X > Blocker.Left And SoFar(i - 1).X < Blocker.Left + Blocker.Size Then
                 'the last run would, if followed, travale alongaside the obsticle
                 SoFar(i).X = Blocker.Left - CInt(TargetMan.Size * 0.5)
             Else
@@ -682,7 +682,7 @@ Public Class Family
             SoFar(i).Y = startpoint.Y
             'lets work out around wich side to go 
             'if the end point is locatedalongaside
-            If SoFar(i - 1).X > Blocker.Top And SoFar(i - 1).X < Blocker.Top + Blocker.Size Then
+            If SoFar(i - 1).X > Blocker.Left And SoFar(i - 1).X < Blocker.Left + Blocker.Size Then
                 'the last run would, if followed, travale alongaside the obsticle
                 SoFar(i).X = Blocker.Left - CInt(TargetMan.Size * 0.5)
             Else

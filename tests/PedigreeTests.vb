@@ -141,10 +141,7 @@ Public Class PedigreeTests
                                        p.rboFounder.Checked = True : p.ckCon.Checked = True
                                        p.cboMale.Text = "5" : p.cboFemale.Text = "9"
                                        p.btnAdd.PerformClick()
-                                       ' The route DrawConsag takes from the end of 5's stub down to 9.
-                                       Dim Five As Person = Field(p, "colPeople")("5")
-                                       Dim Start As New Point(Five.PseudoKid(-9).Left - 1, Five.Top + CInt(Five.Size / 2) - 1)
-                                       route = GetType(Family).GetMethod("FindRouteDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Field(p, "colFamily")("5-9"), New Object() {Field(p, "colPeople")("9"), Start, New Point() {Start}})
+                                       route = NieceRoute(p)
                                        p.rboChild.Checked = True : p.rbfemale.Checked = True
                                        p.cboParents.Text = "5-9"
                                        p.btnAdd.PerformClick()
@@ -158,6 +155,31 @@ Public Class PedigreeTests
         ' point in the middle of the stub, and do not meet.
         Dim Line = Function(Kid As Person, Minder As Person, Other As Integer) {Kid.SpurX1, (Minder.Left + Minder.Size + Minder.PseudoKid(-Other).Left) \ 2}
         Assert.True(Line(people("11"), people("10"), 8).Max < Line(people("12"), uncle, 9).Min)
+    End Sub
+
+    ' The route DrawConsag takes from the end of 5's stub down to 9.
+    Private Function NieceRoute(ByVal p As Pedigree) As Point()
+        Dim Five As Person = Field(p, "colPeople")("5")
+        Dim Start As New Point(Five.PseudoKid(-9).Left - 1, Five.Top + CInt(Five.Size / 2) - 1)
+        Return GetType(Family).GetMethod("FindRouteDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Field(p, "colFamily")("5-9"), New Object() {Field(p, "colPeople")("9"), Start, New Point() {Start}})
+    End Function
+
+    <Fact>
+    Public Sub PedigreeDraggedConsanguineousLineKeepsItsRoute()
+        Dim before(), after() As Point
+        Four(Sub(p)
+                 p.rboFounder.Checked = True : p.ckCon.Checked = True
+                 p.cboMale.Text = "5" : p.cboFemale.Text = "9"
+                 p.btnAdd.PerformClick()
+                 before = NieceRoute(p)
+                 ' Four drags of 85 pixels to the left move the whole chart 340 pixels.
+                 For i As Integer = 1 To 4
+                     Raise(p.pPedigree, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 600, 5, 0))
+                     Raise(p.pPedigree, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 515, 5, 0))
+                 Next
+                 after = NieceRoute(p)
+             End Sub)
+        Assert.Equal(before.Select(Function(r) New Point(r.X - 340, r.Y)), after)
     End Sub
 
     <Fact>
