@@ -403,15 +403,15 @@ Public Class Family
                 If NoOneH(.BottumX - 1, leftmD.Top, rightmD.Left) Then ' Bounce back is clear
                     iXP = .TopX : iXC = rightmD.Left
                     iYP = .TopY : iYC = iYP
-                    g.DrawLine(blackpen, iXP - 1, iYP + 1, iXC, iYC + 1)
+                    g.DrawLine(blackpen, iXP - 1, iYP + 1 + iY, iXC, iYC + 1 + iY)
                     If bRelated Then
-                        g.DrawLine(blackpen, iXP + 1, iYP - 1, iXC, iYC - 1)
+                        g.DrawLine(blackpen, iXP + 1, iYP - 1 + iY, iXC, iYC - 1 + iY)
                     End If
 
                 Else
-                    g.DrawLine(p, .BottumX, .BottumY - 1, .BottumX - 11, .BottumY - 1)
+                    g.DrawLine(p, .BottumX, .BottumY - 1 + iY, .BottumX - 11, .BottumY - 1 + iY)
                     If bRelated Then
-                        g.DrawLine(p, .BottumX, .BottumY + 1, .BottumX - 9, .BottumY + 1)
+                        g.DrawLine(p, .BottumX, .BottumY + 1 + iY, .BottumX - 9, .BottumY + 1 + iY)
                     End If
                     'down
                     iXP = .BottumX - 10 : iXC = iXP
@@ -440,6 +440,7 @@ Public Class Family
                 End If
             End If
         End With
+        bPen.Dispose() : BorderPen.Dispose() : boxPen.Dispose() : p.Dispose() : blackpen.Dispose() : f.Dispose()
     End Sub
 
     Private Function Related(ByVal RightMan As Person, ByVal LeftMan As Person) As Boolean
@@ -823,7 +824,7 @@ Public Class Family
 
     Public Property YShift() As Integer
         Get
-            YShift = iYShift
+            YShift = iY
         End Get
         Set(ByVal Value As Integer)
             ' Clamped to plus or minus 15, so a value of 40 shifts every drawn y by 15.
