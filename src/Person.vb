@@ -256,7 +256,7 @@ Public Class Person
         End If
 
         If Not bId Then
-            If Not (strFirst = iID.ToString And strLast = iID.ToString) Or Not (strFirst = "" And strLast = "") Then
+            If Not (strFirst = iID.ToString And strLast = iID.ToString) And Not (strFirst = "" And strLast = "") Then
                 strFirstString = strFirst
                 strLastString = strLast
             Else
@@ -402,6 +402,7 @@ Public Class Person
                 End If
             End If
         End If
+        MyBrush.Dispose() : MyBrush2.Dispose() : MyFont.Dispose()
     End Sub
     ''' <summary>
     ''' Expects exactly one slot to match ExPartner in either sign. The new arrays are one shorter,
