@@ -111,12 +111,12 @@ Public Class frmReMarriage
                 End If
             End If
 
-            ' These branches only ever clear bIgnore. Otherwise it keeps what Accept or Cancel
-            ' set, and stays False if the form is closed another way.
+            ' An invalid couple sets bIgnore. Otherwise it keeps what Accept or Cancel set, and
+            ' stays False if the form is closed another way.
             If (strHus = "0") And (strWife = "0") And rboNew.Checked Then
-                bIgnore = False
+                bIgnore = True
             ElseIf ((strHus = "0") Or (strWife = "0")) And rboExisting.Checked Then
-                bIgnore = False
+                bIgnore = True
             End If
 
 
