@@ -755,8 +755,6 @@ Public Class Pedigree
         Dim intTries As Integer
         Dim Husb As Person = CType(colPeople.Item(Husband.ToString), Person)
         Dim Wif As Person = CType(colPeople.Item(Wife.ToString), Person)
-        Husb.AddPartner = -Wife
-        Wif.AddPartner = -Husband
         Dim intLoop As Integer
         Dim HLeft As Integer = Husb.Left
         Dim WLeft As Integer = Wif.Left
@@ -767,11 +765,13 @@ Public Class Pedigree
             fm = New Family(pPedigree.BackColor, colPeople, Husband, Wife)
             fm.Consanguineous = True
             ' Collection.Add throws on a key already present, for example the same couple joined
-            ' twice. The method then stops here without drawing.
+            ' twice. The method then stops here without drawing or recording the partners.
             colFamily.Add(fm, fm.Key)
         Catch ex As Exception
             Exit Sub
         End Try
+        Husb.AddPartner = -Wife
+        Wif.AddPartner = -Husband
         btm = New Bitmap(pPedigree.Width, pPedigree.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Dim G As Graphics = Graphics.FromImage(btm)
         ' The partner further right carries the children line. If both partners are at the same
@@ -932,7 +932,7 @@ Public Class Pedigree
             strFamily = ThisFamily.LeftMostParent.LivingWith
             Fmly = CType(colFamily.Item(strFamily), Family)
             Fmly.AddSecondMarriageSpace(ThisFamily.LeftMostParent.ID, Thatfamily.LeftMostParent.ID)
-        ElseIf ThisFamily.LeftMostParent.LivingWith = Thatfamily.RightMostParent.LivingWith And ThisFamily.GetHasChildren Is ThisFamily.LeftMostParent And Thatfamily.GetHasChildren Is Thatfamily.LeftMostParent Then
+        ElseIf ThisFamily.LeftMostParent.LivingWith = Thatfamily.RightMostParent.LivingWith And ThisFamily.GetHasChildren Is ThisFamily.LeftMostParent And Thatfamily.GetHasChildren Is Thatfamily.RightMostParent Then
             strFamily = ThisFamily.LeftMostParent.LivingWith
             Fmly = CType(colFamily.Item(strFamily), Family)
             Fmly.AddSecondMarriageSpace(ThisFamily.LeftMostParent.ID, Thatfamily.RightMostParent.ID)
@@ -1004,7 +1004,7 @@ Public Class Pedigree
                 If intScanRight > Fmly.Box.Left And intScanRight < Fmly.Box.Right Then
                     strFamily = Calculate(Fmly.Husband) & ":"
                     If strFamily.IndexOf(":" & ThisPerson & ":") <> -1 AndAlso strFamily.IndexOf(":" & ThatPerson & ":") <> -1 Then
-
+                        intScan = 0
                         For intloop = 0 To Fmly.Kids.GetUpperBound(0)
                             If Fmly.Kids(intloop) <> -1 Then
                                 strFamily = Calculate(Fmly.Kids(intloop)) & ":"
