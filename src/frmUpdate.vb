@@ -75,7 +75,7 @@ Partial Public Class frmUpdate
             OpenFileDialog1.Filter = "SNP data file (tab file *.xls)|*.xls"
 
             OpenFileDialog1.FileName = strFile1
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
             strFile1 = OpenFileDialog1.FileName
             lblFile1.Text = strFile1.Substring(strFile1.LastIndexOf("\") + 1)
@@ -92,7 +92,7 @@ Partial Public Class frmUpdate
             OpenFileDialog1.Filter = "SNP data file (tab file *.xls)|*.xls"
 
             OpenFileDialog1.FileName = strFile2
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
             strFile2 = OpenFileDialog1.FileName
             lblFile2.Text = strFile2.Substring(strFile2.LastIndexOf("\") + 1)
