@@ -423,9 +423,12 @@ Public Class Pedigree
         Dim intTries As Integer
         ' New IDs are Count - 1 because the collection also holds the two root people 10000 and
         ' 20000. With only the root pair present, Count is 2 and the first real person gets ID 1.
-        ' With people 1 to 4 plus the root pair, Count is 6 and the next ID is 5. This only works
-        ' while the real IDs run from 1 with no gaps.
+        ' With people 1 to 4 plus the root pair, Count is 6 and the next ID is 5. Where the real
+        ' IDs leave a gap, an ID already in use moves on to the next free one.
         Dim intnextID As Integer = colPeople.Count - 1
+        Do While colPeople.Contains(intnextID.ToString)
+            intnextID += 1
+        Loop
         Dim Child As New Person
         Dim P As New Person
         Dim Father As Integer
@@ -439,11 +442,13 @@ Public Class Pedigree
                 P = CType(colPeople.Item(intPartner.ToString), Person)
                 P.AddPartner = intnextID
             Catch ex As Exception
+                MsgBox("Please select partner.", MsgBoxStyle.Information, "Missing data.")
+                Exit Sub
             End Try
 
 
             ' A new founder marries an existing person. If no person has the partner ID, the
-            ' lookup error is swallowed and P is left Nothing.
+            ' lookup error is shown and nobody is added.
             Child = New Person(intnextID, chkAlive.Checked, ckAffected.Checked, True, intPartner, iGender, CInt(30 * sngScale))
             Child.Size = CInt(30 * sngScale)
             Child.LivingWith = P.MyFamily

@@ -62,6 +62,18 @@ Public Class PedigreeTests
         Black(pic, 100, 164, 105, 200, 105, 235, -75, 235)
     End Sub
 
+    <Fact>
+    Public Sub PedigreeMarriagePastAGapInTheIDsTakesAFreeID()
+        Dim people As Collection = Nothing
+        Chart(Sub(p)
+                  p.rboFounder.Checked = True : p.rbfemale.Checked = True : p.cboMale.Text = "3" : p.btnAdd.PerformClick()
+                  people = Field(p, "colPeople")
+              End Sub, {"1 0 0 M", "2 0 0 F", "3 1 2 M", "5 1 2 F"})
+        ' Six people with the root pair would give ID 5, which 3's sister holds: the wife is 6.
+        Assert.Equal(3, CType(people("6"), Person).Family)
+        Assert.Equal(0, CType(people("5"), Person).Family)
+    End Sub
+
     ' The width of the chart's black pixels.
     Private Function Extent(ByVal pic As Bitmap) As Integer
         Dim xs As New List(Of Integer)
