@@ -391,8 +391,8 @@ Public Class Family
                 R(0).X = .TopX : R(0).Y = .TopY + 1
                 R = FindRouteBack(leftmD, R(0), R)
                 If bRelated Then
-                    ' DrawLines draws the route without the iY shift.
-                    g.DrawLines(blackpen, R)
+                    ' DrawLines draws the route shifted by iY, as the strokes beside it are.
+                    g.TranslateTransform(0, iY) : g.DrawLines(blackpen, R) : g.TranslateTransform(0, -iY)
                 End If
                 For i = 0 To R.GetUpperBound(0) - 1
                     g.DrawLine(blackpen, R(i).X + 2, R(i).Y - 2 + iY, R(i + 1).X + 2, R(i + 1).Y - 2 + iY)
