@@ -391,8 +391,8 @@ Public Class Family
                 R(0).X = .TopX : R(0).Y = .TopY + 1
                 R = FindRouteBack(leftmD, R(0), R)
                 If bRelated Then
-                    ' DrawLines draws the route without the iY shift.
-                    g.DrawLines(blackpen, R)
+                    ' DrawLines draws the route shifted by iY, as the strokes beside it are.
+                    g.TranslateTransform(0, iY) : g.DrawLines(blackpen, R) : g.TranslateTransform(0, -iY)
                 End If
                 For i = 0 To R.GetUpperBound(0) - 1
                     g.DrawLine(blackpen, R(i).X + 2, R(i).Y - 2 + iY, R(i + 1).X + 2, R(i + 1).Y - 2 + iY)
@@ -403,15 +403,15 @@ Public Class Family
                 If NoOneH(.BottumX - 1, leftmD.Top, rightmD.Left) Then ' Bounce back is clear
                     iXP = .TopX : iXC = rightmD.Left
                     iYP = .TopY : iYC = iYP
-                    g.DrawLine(blackpen, iXP - 1, iYP + 1, iXC, iYC + 1)
+                    g.DrawLine(blackpen, iXP - 1, iYP + 1 + iY, iXC, iYC + 1 + iY)
                     If bRelated Then
-                        g.DrawLine(blackpen, iXP + 1, iYP - 1, iXC, iYC - 1)
+                        g.DrawLine(blackpen, iXP + 1, iYP - 1 + iY, iXC, iYC - 1 + iY)
                     End If
 
                 Else
-                    g.DrawLine(p, .BottumX, .BottumY - 1, .BottumX - 11, .BottumY - 1)
+                    g.DrawLine(p, .BottumX, .BottumY - 1 + iY, .BottumX - 11, .BottumY - 1 + iY)
                     If bRelated Then
-                        g.DrawLine(p, .BottumX, .BottumY + 1, .BottumX - 9, .BottumY + 1)
+                        g.DrawLine(p, .BottumX, .BottumY + 1 + iY, .BottumX - 9, .BottumY + 1 + iY)
                     End If
                     'down
                     iXP = .BottumX - 10 : iXC = iXP
@@ -440,6 +440,7 @@ Public Class Family
                 End If
             End If
         End With
+        bPen.Dispose() : BorderPen.Dispose() : boxPen.Dispose() : p.Dispose() : blackpen.Dispose() : f.Dispose()
     End Sub
 
     Private Function Related(ByVal RightMan As Person, ByVal LeftMan As Person) As Boolean
@@ -586,7 +587,7 @@ Public Class Family
             SoFar(i).Y = StartPoint.Y
             'lets work out around wich side to go 
             'if the end point is locatedalongaside
-            If SoFar(i - 1).X > Blocker.Top And SoFar(i - 1).X < Blocker.Top + Blocker.Size Then
+            If SoFar(i - 1).X > Blocker.Left And SoFar(i - 1).X < Blocker.Left + Blocker.Size Then
                 'the last run would, if followed, travale alongaside the obsticle
                 SoFar(i).X = Blocker.Left - CInt(TargetMan.Size * 0.5)
             Else
@@ -682,7 +683,7 @@ Public Class Family
             SoFar(i).Y = startpoint.Y
             'lets work out around wich side to go 
             'if the end point is locatedalongaside
-            If SoFar(i - 1).X > Blocker.Top And SoFar(i - 1).X < Blocker.Top + Blocker.Size Then
+            If SoFar(i - 1).X > Blocker.Left And SoFar(i - 1).X < Blocker.Left + Blocker.Size Then
                 'the last run would, if followed, travale alongaside the obsticle
                 SoFar(i).X = Blocker.Left - CInt(TargetMan.Size * 0.5)
             Else
@@ -823,7 +824,7 @@ Public Class Family
 
     Public Property YShift() As Integer
         Get
-            YShift = iYShift
+            YShift = iY
         End Get
         Set(ByVal Value As Integer)
             ' Clamped to plus or minus 15, so a value of 40 shifts every drawn y by 15.

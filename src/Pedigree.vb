@@ -423,9 +423,12 @@ Public Class Pedigree
         Dim intTries As Integer
         ' New IDs are Count - 1 because the collection also holds the two root people 10000 and
         ' 20000. With only the root pair present, Count is 2 and the first real person gets ID 1.
-        ' With people 1 to 4 plus the root pair, Count is 6 and the next ID is 5. This only works
-        ' while the real IDs run from 1 with no gaps.
+        ' With people 1 to 4 plus the root pair, Count is 6 and the next ID is 5. Where the real
+        ' IDs leave a gap, an ID already in use moves on to the next free one.
         Dim intnextID As Integer = colPeople.Count - 1
+        Do While colPeople.Contains(intnextID.ToString)
+            intnextID += 1
+        Loop
         Dim Child As New Person
         Dim P As New Person
         Dim Father As Integer
@@ -439,11 +442,13 @@ Public Class Pedigree
                 P = CType(colPeople.Item(intPartner.ToString), Person)
                 P.AddPartner = intnextID
             Catch ex As Exception
+                MsgBox("Please select partner.", MsgBoxStyle.Information, "Missing data.")
+                Exit Sub
             End Try
 
 
             ' A new founder marries an existing person. If no person has the partner ID, the
-            ' lookup error is swallowed and P is left Nothing.
+            ' lookup error is shown and nobody is added.
             Child = New Person(intnextID, chkAlive.Checked, ckAffected.Checked, True, intPartner, iGender, CInt(30 * sngScale))
             Child.Size = CInt(30 * sngScale)
             Child.LivingWith = P.MyFamily
@@ -632,13 +637,13 @@ Public Class Pedigree
 
 
             Familykeys &= ":" & F.Key & ":"
+            strLastFamily = F.Key
             F.Dispose()
             F = CType(colFamily.Item(P.MyFamily), Family)
             F.AddFounder(SomeOne)
 
 
             strLastMan = SomeOne.ID.ToString
-            strLastFamily = F.Key
             JobDone = FunctionDone.Marriage
             btnDelete.Enabled = True
         Else
@@ -755,8 +760,6 @@ Public Class Pedigree
         Dim intTries As Integer
         Dim Husb As Person = CType(colPeople.Item(Husband.ToString), Person)
         Dim Wif As Person = CType(colPeople.Item(Wife.ToString), Person)
-        Husb.AddPartner = -Wife
-        Wif.AddPartner = -Husband
         Dim intLoop As Integer
         Dim HLeft As Integer = Husb.Left
         Dim WLeft As Integer = Wif.Left
@@ -767,11 +770,13 @@ Public Class Pedigree
             fm = New Family(pPedigree.BackColor, colPeople, Husband, Wife)
             fm.Consanguineous = True
             ' Collection.Add throws on a key already present, for example the same couple joined
-            ' twice. The method then stops here without drawing.
+            ' twice. The method then stops here without drawing or recording the partners.
             colFamily.Add(fm, fm.Key)
         Catch ex As Exception
             Exit Sub
         End Try
+        Husb.AddPartner = -Wife
+        Wif.AddPartner = -Husband
         btm = New Bitmap(pPedigree.Width, pPedigree.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Dim G As Graphics = Graphics.FromImage(btm)
         ' The partner further right carries the children line. If both partners are at the same
@@ -932,7 +937,7 @@ Public Class Pedigree
             strFamily = ThisFamily.LeftMostParent.LivingWith
             Fmly = CType(colFamily.Item(strFamily), Family)
             Fmly.AddSecondMarriageSpace(ThisFamily.LeftMostParent.ID, Thatfamily.LeftMostParent.ID)
-        ElseIf ThisFamily.LeftMostParent.LivingWith = Thatfamily.RightMostParent.LivingWith And ThisFamily.GetHasChildren Is ThisFamily.LeftMostParent And Thatfamily.GetHasChildren Is Thatfamily.LeftMostParent Then
+        ElseIf ThisFamily.LeftMostParent.LivingWith = Thatfamily.RightMostParent.LivingWith And ThisFamily.GetHasChildren Is ThisFamily.LeftMostParent And Thatfamily.GetHasChildren Is Thatfamily.RightMostParent Then
             strFamily = ThisFamily.LeftMostParent.LivingWith
             Fmly = CType(colFamily.Item(strFamily), Family)
             Fmly.AddSecondMarriageSpace(ThisFamily.LeftMostParent.ID, Thatfamily.RightMostParent.ID)
@@ -1004,7 +1009,7 @@ Public Class Pedigree
                 If intScanRight > Fmly.Box.Left And intScanRight < Fmly.Box.Right Then
                     strFamily = Calculate(Fmly.Husband) & ":"
                     If strFamily.IndexOf(":" & ThisPerson & ":") <> -1 AndAlso strFamily.IndexOf(":" & ThatPerson & ":") <> -1 Then
-
+                        intScan = 0
                         For intloop = 0 To Fmly.Kids.GetUpperBound(0)
                             If Fmly.Kids(intloop) <> -1 Then
                                 strFamily = Calculate(Fmly.Kids(intloop)) & ":"

@@ -256,7 +256,7 @@ Public Class Person
         End If
 
         If Not bId Then
-            If Not (strFirst = iID.ToString And strLast = iID.ToString) Or Not (strFirst = "" And strLast = "") Then
+            If Not (strFirst = iID.ToString And strLast = iID.ToString) And Not (strFirst = "" And strLast = "") Then
                 strFirstString = strFirst
                 strLastString = strLast
             Else
@@ -402,6 +402,7 @@ Public Class Person
                 End If
             End If
         End If
+        MyBrush.Dispose() : MyBrush2.Dispose() : MyFont.Dispose()
     End Sub
     ''' <summary>
     ''' Expects exactly one slot to match ExPartner in either sign. The new arrays are one shorter,
@@ -521,9 +522,8 @@ Public Class Person
                     If value < 0 Then iPartner(x) = value
                     NewPartner.Key = value.ToString
                     ' Keys are the signed value as text, so 5 and -5 get separate
-                    ' ConSangParentLine entries. Adding a key the Collection already holds raises
-                    ' an error.
-                    colF.Add(NewPartner, NewPartner.Key)
+                    ' ConSangParentLine entries. A key the Collection already holds is kept.
+                    If Not colF.Contains(NewPartner.Key) Then colF.Add(NewPartner, NewPartner.Key)
                     Exit Property
                 End If
             Next

@@ -10,19 +10,24 @@ Public Class PedigreeTests
                                                                                              ped.mniDiscard.PerformClick()
                                                                                          End Sub)
             f.Show()
-            f.tabInfo.SelectedTab = f.tbpPatient
-            For Each p As String In If(People, {"1 0 0 M", "2 0 0 F", "3 1 2 MA", "4 1 2 F", "5 0 0 F", "6 3 5 M"})
-                Dim v() As String = p.Split(" "c)
-                f.cboPatientID.Text = v(0) : f.txtFirstName.Text = "P" & v(0) : f.txtLastName.Text = "Smith"
-                f.cboFather.Text = v(1) : f.cboMother.Text = v(2)
-                f.rboMale.Checked = v(3).StartsWith("M") : f.rboFemale.Checked = v(3) = "F"
-                f.chkAffected.Checked = v(3).EndsWith("A")
-                f.btnAddP.PerformClick()
-            Next
+            Enter(f, If(People, {"1 0 0 M", "2 0 0 F", "3 1 2 MA", "4 1 2 F", "5 0 0 F", "6 3 5 M"}))
             f.btnGraphic.PerformClick()
         End Using
         Return pic
     End Function
+
+    ' Enters each "ID father mother sex" patient on the Patient info tab and presses Add.
+    Private Sub Enter(ByVal f As frmMapMaker, ByVal People() As String)
+        f.tabInfo.SelectedTab = f.tbpPatient
+        For Each p As String In People
+            Dim v() As String = p.Split(" "c)
+            f.cboPatientID.Text = v(0) : f.txtFirstName.Text = "P" & v(0) : f.txtLastName.Text = "Smith"
+            f.cboFather.Text = v(1) : f.cboMother.Text = v(2)
+            f.rboMale.Checked = v(3).StartsWith("M") : f.rboFemale.Checked = v(3) = "F"
+            f.chkAffected.Checked = v(3).EndsWith("A")
+            f.btnAddP.PerformClick()
+        Next
+    End Sub
 
     ' Asserts black pixels at (x, y) pairs, x taken from the picture's centre (the root couple's
     ' midpoint; at scale 1 slots are 90 apart, rows 90 apart from Top 59, symbols 30).
@@ -55,6 +60,18 @@ Public Class PedigreeTests
                                   End Sub)
         ' New man 7 stands left of 4, their line, the descent to daughter 8 and her spur; 6 moved left.
         Black(pic, 100, 164, 105, 200, 105, 235, -75, 235)
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeMarriagePastAGapInTheIDsTakesAFreeID()
+        Dim people As Collection = Nothing
+        Chart(Sub(p)
+                  p.rboFounder.Checked = True : p.rbfemale.Checked = True : p.cboMale.Text = "3" : p.btnAdd.PerformClick()
+                  people = Field(p, "colPeople")
+              End Sub, {"1 0 0 M", "2 0 0 F", "3 1 2 M", "5 1 2 F"})
+        ' Six people with the root pair would give ID 5, which 3's sister holds: the wife is 6.
+        Assert.Equal(3, CType(people("6"), Person).Family)
+        Assert.Equal(0, CType(people("5"), Person).Family)
     End Sub
 
     ' The width of the chart's black pixels.
@@ -95,9 +112,27 @@ Public Class PedigreeTests
         Chart(Sub(ped)
                   If Work IsNot Nothing Then Work(ped)
                   form = ped
-              End Sub, {"1 0 0 M", "2 0 0 F", "3 1 2 M", "4 1 2 F", "5 1 2 M", "6 0 0 F", "7 0 0 M", "8 3 6 M", "9 3 6 F", "10 7 4 F", "11 8 10 M"}.Concat(More).ToArray)
+              End Sub, Generations.Concat(More).ToArray)
         Return form
     End Function
+
+    Private ReadOnly Generations() As String = {"1 0 0 M", "2 0 0 F", "3 1 2 M", "4 1 2 F", "5 1 2 M", "6 0 0 F", "7 0 0 M", "8 3 6 M", "9 3 6 F", "10 7 4 F", "11 8 10 M"}
+
+    ' Enters the four generations, runs Work on the Pedigree and keeps the chart with Save and
+    ' close, then runs After on the main window.
+    Private Sub Saved(ByVal Work As Action(Of Pedigree), ByVal After As Action(Of frmMapMaker))
+        Using d As New Dialogs(), f As New frmMapMaker
+            f.Show()
+            Enter(f, Generations)
+            Using t As Timer = WhenShown(Of Pedigree)(Sub(ped)
+                                                          Work(ped)
+                                                          ped.mniSave.PerformClick()
+                                                      End Sub)
+                f.btnGraphic.PerformClick()
+            End Using
+            After(f)
+        End Using
+    End Sub
 
     ' The Pedigree's people (colPeople) or families (colFamily), keyed by ID or "husband-wife".
     Private Function Field(ByVal ped As Pedigree, ByVal Name As String) As Collection
@@ -118,10 +153,7 @@ Public Class PedigreeTests
                                        p.rboFounder.Checked = True : p.ckCon.Checked = True
                                        p.cboMale.Text = "5" : p.cboFemale.Text = "9"
                                        p.btnAdd.PerformClick()
-                                       ' The route DrawConsag takes from the end of 5's stub down to 9.
-                                       Dim Five As Person = Field(p, "colPeople")("5")
-                                       Dim Start As New Point(Five.PseudoKid(-9).Left - 1, Five.Top + CInt(Five.Size / 2) - 1)
-                                       route = GetType(Family).GetMethod("FindRouteDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Field(p, "colFamily")("5-9"), New Object() {Field(p, "colPeople")("9"), Start, New Point() {Start}})
+                                       route = NieceRoute(p)
                                        p.rboChild.Checked = True : p.rbfemale.Checked = True
                                        p.cboParents.Text = "5-9"
                                        p.btnAdd.PerformClick()
@@ -135,6 +167,31 @@ Public Class PedigreeTests
         ' point in the middle of the stub, and do not meet.
         Dim Line = Function(Kid As Person, Minder As Person, Other As Integer) {Kid.SpurX1, (Minder.Left + Minder.Size + Minder.PseudoKid(-Other).Left) \ 2}
         Assert.True(Line(people("11"), people("10"), 8).Max < Line(people("12"), uncle, 9).Min)
+    End Sub
+
+    ' The route DrawConsag takes from the end of 5's stub down to 9.
+    Private Function NieceRoute(ByVal p As Pedigree) As Point()
+        Dim Five As Person = Field(p, "colPeople")("5")
+        Dim Start As New Point(Five.PseudoKid(-9).Left - 1, Five.Top + CInt(Five.Size / 2) - 1)
+        Return GetType(Family).GetMethod("FindRouteDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Field(p, "colFamily")("5-9"), New Object() {Field(p, "colPeople")("9"), Start, New Point() {Start}})
+    End Function
+
+    <Fact>
+    Public Sub PedigreeDraggedConsanguineousLineKeepsItsRoute()
+        Dim before(), after() As Point
+        Four(Sub(p)
+                 p.rboFounder.Checked = True : p.ckCon.Checked = True
+                 p.cboMale.Text = "5" : p.cboFemale.Text = "9"
+                 p.btnAdd.PerformClick()
+                 before = NieceRoute(p)
+                 ' Four drags of 85 pixels to the left move the whole chart 340 pixels.
+                 For i As Integer = 1 To 4
+                     Raise(p.pPedigree, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 600, 5, 0))
+                     Raise(p.pPedigree, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 515, 5, 0))
+                 Next
+                 after = NieceRoute(p)
+             End Sub)
+        Assert.Equal(before.Select(Function(r) New Point(r.X - 340, r.Y)), after)
     End Sub
 
     <Fact>
@@ -165,6 +222,35 @@ Public Class PedigreeTests
                                               End Sub), "colPeople")
         ' New wife 12, 3, first wife 6: each marriage's descent leaves from between its own couple.
         Assert.True(people("12").Left < people("3").Left And people("3").Left < people("6").Left)
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeDeleteAfterReopeningTakesBackTheSavedMarriage()
+        Dim people, families As Collection
+        Saved(Sub(p)
+                  p.rboFounder.Checked = True : p.rbMale.Checked = True : p.cboFemale.Text = "9" : p.btnAdd.PerformClick()
+              End Sub, Sub(f)
+                           Using t As Timer = WhenShown(Of Pedigree)(Sub(p)
+                                                                         p.btnDelete.PerformClick()
+                                                                         people = Field(p, "colPeople") : families = Field(p, "colFamily")
+                                                                         p.mniDiscard.PerformClick()
+                                                                     End Sub)
+                               f.btnGraphic.PerformClick()
+                           End Using
+                       End Sub)
+        ' Reopened, 9's husband 12 is placed last, so Delete takes back his marriage, not 3-6.
+        Assert.True(families.Contains("3-6") And people.Contains("6"))
+        Assert.False(families.Contains("12-9") Or people.Contains("12"))
+    End Sub
+
+    <Fact>
+    Public Sub PedigreeSavedCousinsTakeTwoChildrenInTheMainWindow()
+        ' The chart marks cousins 8 and 10 related; the main window then adds two more of their children.
+        Saved(Sub(p)
+              End Sub, Sub(f)
+                           Enter(f, {"12 8 10 M", "13 8 10 F"})
+                           Assert.Contains("13", f.cboPatientID.Items.Cast(Of String))
+                       End Sub)
     End Sub
 
     ' Opens the issue's family (as Four, 5 affected, no 12) with File > Open project, runs Work on
