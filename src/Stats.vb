@@ -1395,14 +1395,14 @@ Public Class Stats
         If e.Modifiers = Keys.Control Then
             'look for actions.
             If e.KeyCode = Keys.A Then
-                ' Saving needs an image that has already been drawn. A failed save is swallowed.
+                ' Saving needs an image that has already been drawn. A failed save says so.
                 If btmA Is Nothing Then Exit Sub
                 Try
                     Dim FileName As String = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save image of affecteds", "Save image as (*.bmp)|*.bmp")
                     If FileName = "Cancel" Or FileName = "" Then Exit Sub
                     btmA.Save(FileName)
                 Catch ex As Exception
-                    'To Bad it did not work!
+                    MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
                 End Try
             ElseIf e.KeyCode = Keys.U Then
                 If btmU Is Nothing Then Exit Sub
@@ -1411,7 +1411,7 @@ Public Class Stats
                     If FileName = "Cancel" Or FileName = "" Then Exit Sub
                     btmU.Save(FileName)
                 Catch ex As Exception
-                    'To Bad it did not work!
+                    MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
                 End Try
             ElseIf e.KeyCode = Keys.C Then
                 'Set the full deflection value.

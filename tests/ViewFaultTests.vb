@@ -67,19 +67,22 @@ Public Class ViewFaultTests
     End Sub
 
     <Fact>
-    Public Sub CancelledCtrlAWritesNothing()
+    Public Sub CancelledCtrlAWritesNothingAndAFailedCtrlUSaysSo()
         Using d As New Dialogs(), f As frmMapMaker = OpenProject()
             Dim v As frmChromosome = View(f)
             File.Delete("Cancel")
             Using tm As Timer = WhenShown(Of Stats)(Sub(s)
                                                      FileAccessClass.Answers.Enqueue("Cancel")
                                                      Raise(s, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.A))
+                                                     FileAccessClass.Answers.Enqueue(Path.Combine(Path.GetTempFileName() & ".none", "u.bmp"))
+                                                     Raise(s, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.U))
                                                      s.Close()
                                                  End Sub)
                 v.miProb.PerformClick()
             End Using
             Assert.Empty(FileAccessClass.Answers)
             Assert.False(File.Exists("Cancel"))
+            Assert.Equal("Could not save the file", d.Shown.Last)
         End Using
     End Sub
 
