@@ -108,7 +108,7 @@ Public Class Microsatellite
                 Status = 3
             End If
 
-            result.Add(GenotypeStatus, PatientID(X).ToString)
+            result.Add(GenotypeStatus, PatientID(X))
             GenotypeStatus = dflt
 
             If Affected(X) Then AffNosGenotype(Status) += 1 Else UnAffNosGenotype(Status) += 1
@@ -343,7 +343,7 @@ Public Class Microsatellite
     End Function
     Public Function Heterozygous(ByVal PatientID As String) As Boolean
         If result.Contains(PatientID) Then
-            If CType(result.Item(PatientID.ToString), Point).Y > 0 Then
+            If CType(result.Item(PatientID), Point).Y > 0 Then
                 Return True
             Else
                 Return False
@@ -353,14 +353,14 @@ Public Class Microsatellite
         End If
     End Function
     Public Function NoCall(ByVal PatientID As String) As Boolean
-        If CType(result.Item(PatientID.ToString), Point).X < 1 Then
+        If CType(result.Item(PatientID), Point).X < 1 Then
             Return True
         Else
             Return False
         End If
     End Function
     Public Function Homozygous(ByVal PatientID As String) As Boolean
-        If CType(result.Item(PatientID.ToString), Point).Y = 0 Then
+        If CType(result.Item(PatientID), Point).Y = 0 Then
             Return True
         Else
             Return False

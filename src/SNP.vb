@@ -563,7 +563,7 @@ Unaffect:
         '/ returns if a patient is heterozygous
 
         If result.Contains(PatientID) Then
-            If CInt(result.Item(PatientID.ToString)) = 3 Then
+            If CInt(result.Item(PatientID)) = 3 Then
                 Return True
             Else : Return False
             End If
@@ -579,7 +579,7 @@ Unaffect:
     Public Function NoCall(ByVal PatientID As String) As Boolean
         '/ returns if the patient is a no call
 
-        If CInt(result.Item(PatientID.ToString)) = 4 Then
+        If CInt(result.Item(PatientID)) = 4 Then
             Return True
         Else : Return False
         End If
@@ -588,7 +588,7 @@ Unaffect:
     Public Function Homozygous(ByVal PatientID As String) As Boolean
         '/ returns if the patient is homozygous
 
-        Select Case CInt(result.Item(PatientID.ToString))
+        Select Case CInt(result.Item(PatientID))
             Case 1, 2
                 Return True
             Case Else
@@ -603,8 +603,8 @@ Unaffect:
     Public Sub SetToNOCall(ByVal patientID As String)
         '/ sets the genotype to notcall (used in kinship testing)
 
-        result.Remove(patientID.ToString)
-        result.Add(0, patientID.ToString)
+        result.Remove(patientID)
+        result.Add(0, patientID)
     End Sub
 
     Public Function HomozygousGroups(ByVal GroupIDs() As String) As Boolean
