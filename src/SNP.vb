@@ -611,14 +611,13 @@ Unaffect:
         '/ returns if each family group is homozygous within themselves
 
         Dim J, K, Blues, Reds As Integer
-        Dim strLine, strReturns() As String
+        Dim strReturns() As String
         Dim strHomoCAny As String
 
         strHomoCAny = aGenotypes & " " & Mb_Dist.ToString
 
         For J = 0 To GroupIDs.GetUpperBound(0)
-            strLine = GroupIDs(J)
-            strReturns = strLine.Split(":")
+            strReturns = GroupIDs(J).Split(":")
             ' Group members are separated by ':'. Within a group, a heterozygote fails the whole
             ' test, as does a mix of 1 and 2, while missing and no-call members are ignored. Every
             ' ID must be present, since Item throws otherwise.
@@ -663,13 +662,12 @@ Unaffect:
 
         Dim strReturn As String
         Dim strReturns() As String
-        Dim patID, strLine As String
+        Dim patID As String
 
         ' The first character is dropped, so Group must begin with a separator, e.g. ":12:15" is
         ' read as IDs 12 and 15.
-        strLine = Group.Substring(1)
+        strReturns = Group.Substring(1).Split(":")
 
-        strReturns = strLine.Split(":")
         strReturn = ""
 
         For Each patID In strReturns
