@@ -283,8 +283,8 @@ Public Class Person
                     MyRect.Y = iTop + 5 + (iSize / 3)
                     g.DrawString(strLastString, MyFont, MyBrush2, MyRect)
                 End If
-                g.DrawString(strPhase.ToString, MyFont, MyBrush, iLeft, iTop + iSize / 1)
-                g.DrawString(strPhase2.ToString, MyFont, MyBrush, iLeft, iTop + iSize + 10)
+                g.DrawString(strPhase, MyFont, MyBrush, iLeft, iTop + iSize / 1)
+                g.DrawString(strPhase2, MyFont, MyBrush, iLeft, iTop + iSize + 10)
                 If Not bAlive Then
 
                     ' The deceased slash runs from bottom-left to top-right, 2 pixels past the
@@ -313,8 +313,8 @@ Public Class Person
                     MyRect.Y = iTop + 5 + (iSize / 3)
                     g.DrawString(strLastString, MyFont, MyBrush2, MyRect)
                 End If
-                g.DrawString(strPhase.ToString, MyFont, MyBrush, iLeft, iTop + iSize / 1)
-                g.DrawString(strPhase2.ToString, MyFont, MyBrush, iLeft, iTop + iSize + 10)
+                g.DrawString(strPhase, MyFont, MyBrush, iLeft, iTop + iSize / 1)
+                g.DrawString(strPhase2, MyFont, MyBrush, iLeft, iTop + iSize + 10)
                 If Not bAlive Then
 
                     g.DrawLine(Pens.Black, iLeft + iSize + 2, iTop - 2, iLeft - 2, iTop + iSize + 2)
@@ -332,8 +332,8 @@ Public Class Person
                     g.DrawString(strLastString, MyFont, MyBrush, iLeft, iTop + CInt(iSize / 3) + 5)
 
                 End If
-                g.DrawString(strPhase.ToString, MyFont, MyBrush, iLeft, iTop + iSize / 1)
-                g.DrawString(strPhase2.ToString, MyFont, MyBrush, iLeft, iTop + iSize + 10)
+                g.DrawString(strPhase, MyFont, MyBrush, iLeft, iTop + iSize / 1)
+                g.DrawString(strPhase2, MyFont, MyBrush, iLeft, iTop + iSize + 10)
                 If Not bAlive Then
                     g.DrawLine(Pens.Black, iLeft + iSize + 2, iTop - 2, iLeft - 2, iTop + iSize + 2)
                 End If
@@ -355,8 +355,8 @@ Public Class Person
                     MyRect.Y = iTop + 5 + (iSize / 3)
                     g.DrawString(strLastString, MyFont, MyBrush2, MyRect)
                 End If
-                g.DrawString(strPhase.ToString, MyFont, MyBrush, iLeft, iTop + iSize)
-                g.DrawString(strPhase2.ToString, MyFont, MyBrush, iLeft, iTop + iSize + 10)
+                g.DrawString(strPhase, MyFont, MyBrush, iLeft, iTop + iSize)
+                g.DrawString(strPhase2, MyFont, MyBrush, iLeft, iTop + iSize + 10)
                 If Not bAlive Then
                     g.DrawLine(Pens.Black, iLeft + iSize + 2, iTop - 2, iLeft - 2, iTop + iSize + 2)
                     g.DrawLine(Pens.White, iLeft + iSize, iTop, iLeft, iTop + iSize)
@@ -377,8 +377,8 @@ Public Class Person
                     MyRect.Y = iTop + 5 + (iSize / 3)
                     g.DrawString(strLastString, MyFont, MyBrush2, MyRect)
                 End If
-                g.DrawString(strPhase.ToString, MyFont, MyBrush, iLeft, iTop + iSize / 1)
-                g.DrawString(strPhase2.ToString, MyFont, MyBrush, iLeft, iTop + iSize + 10)
+                g.DrawString(strPhase, MyFont, MyBrush, iLeft, iTop + iSize / 1)
+                g.DrawString(strPhase2, MyFont, MyBrush, iLeft, iTop + iSize + 10)
                 If Not bAlive Then
                     g.DrawLine(Pens.Black, iLeft + iSize + 2, iTop - 2, iLeft - 2, iTop + iSize + 2)
                     g.DrawLine(Pens.White, iLeft + iHalfSize, iTop + iHalfSize, iLeft, iTop + iSize)
@@ -394,8 +394,8 @@ Public Class Person
 
                 End If
 
-                g.DrawString(strPhase.ToString, MyFont, MyBrush, iLeft, iTop + iSize / 1)
-                g.DrawString(strPhase2.ToString, MyFont, MyBrush, iLeft, iTop + iSize + 10)
+                g.DrawString(strPhase, MyFont, MyBrush, iLeft, iTop + iSize / 1)
+                g.DrawString(strPhase2, MyFont, MyBrush, iLeft, iTop + iSize + 10)
                 If Not bAlive Then
                     g.DrawLine(Pens.Black, iLeft + iSize + 2, iTop - 2, iLeft - 2, iTop + iSize + 2)
 
