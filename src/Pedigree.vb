@@ -295,7 +295,7 @@ Public Class Pedigree
         If rboChild.Checked Then
             blnFounder = False
             Try
-                strParents = cboParents.Text.ToString
+                strParents = cboParents.Text
                 Dim strP() As String = strParents.Split(CChar("-"))
                 If (strP.GetUpperBound(0)) = 0 Or strP.GetUpperBound(0) > 1 Then
                     MsgBox("Please select partners.", MsgBoxStyle.Information, "Missing data.")
@@ -313,8 +313,8 @@ Public Class Pedigree
             If ckCon.Checked Then
                 Dim H, W As Integer
                 Try
-                    W = CInt(cboFemale.Text.ToString)
-                    H = CInt(cboMale.Text.ToString)
+                    W = CInt(cboFemale.Text)
+                    H = CInt(cboMale.Text)
                     If W = 0 Or H = 0 Then
                         MsgBox("Please select both parents.", MsgBoxStyle.Information, "Missing data.")
                         ResetForm()
@@ -335,9 +335,9 @@ Public Class Pedigree
                     ' A new man marries a woman picked from the female list, and the reverse for a
                     ' new woman.
                     If Gender = Person.PersonGender.Male Then
-                        intPartner = CInt(cboFemale.Text.ToString)
+                        intPartner = CInt(cboFemale.Text)
                     Else
-                        intPartner = CInt(cboMale.Text.ToString)
+                        intPartner = CInt(cboMale.Text)
                     End If
                 Catch ex As Exception
                     MsgBox("Please select partner.", MsgBoxStyle.Information, "Missing data.")
@@ -1537,14 +1537,14 @@ Public Class Pedigree
         ElseIf Wife = "0" Then
             ADDPerson(Person.PersonGender.Female, True, "", CInt(Husband))
         Else
-            Dim P As Person = CType(colPeople.Item(Husband.ToString), Person)
+            Dim P As Person = CType(colPeople.Item(Husband), Person)
             Dim Str As String
             Dim Marriage As String
             For Each Marriage In P.Marriages
                 Str = ":" & Marriage & ":"
                 ' Marriage keys are "husband-wife", so a match here means this couple already
                 ' exists.
-                If Str = ":" & Husband.ToString & "-" & Wife.ToString & ":" Then
+                If Str = ":" & Husband & "-" & Wife & ":" Then
                     If Not Silent Then
                         MsgBox("These people are already married.", MsgBoxStyle.Information, "Married couple.")
                         Exit Sub
