@@ -1322,12 +1322,12 @@ Public Class Pedigree
             Dim fmly As Family = Founderkey
             Dim Husb As Person = CType(colPeople.Item(fmly.Husband.ToString), Person)
             Dim Wif As Person = CType(colPeople.Item(fmly.Wife.ToString), Person)
-            Dim intMovex As Integer = CInt(e.X - intMouseDownX)
+            Dim intMovex As Integer = e.X - intMouseDownX
             ' A drag moves the founder couple by at most 89 * scale pixels per release, just under
             ' one 90 * scale segment. At scale 1, a 150 pixel drag moves 89.
             If intMovex > CInt(89 * sngScale) Then intMovex = CInt(89 * sngScale)
             If intMovex < -CInt(89 * sngScale) Then intMovex = -CInt(89 * sngScale)
-            Dim intMovey As Integer = CInt(e.Y - intMouseDownY)
+            Dim intMovey As Integer = e.Y - intMouseDownY
             If intMovey > CInt(89 * sngScale) Then intMovey = CInt(89 * sngScale)
             If intMovey < -CInt(89 * sngScale) Then intMovey = -CInt(89 * sngScale)
             ' Movement under 5 pixels on both axes counts as a click on empty space and changes
