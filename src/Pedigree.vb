@@ -19,7 +19,7 @@ Public Class Pedigree
     Private intMouseDownX As Integer
     Private intMouseDownY As Integer
     Private bClose As Boolean = False
-    Private Founderkey As Family
+    Private RootFamily As Family
     ''' <summary>
     ''' Colon-delimited list of family keys already built. Every lookup searches for ":key:" so that
     ''' one ID never matches inside a longer one; ":1-2:" is not found in ":11-22:". The founder key
@@ -173,14 +173,14 @@ Public Class Pedigree
             fmly.Wife = Mum.ID
             fmly.DrawFamily(G)
             fmly.Key = "10000-20000"
-            Founderkey = fmly
+            RootFamily = fmly
             colFamily.Add(fmly, "10000-20000")
             Dad.Dispose()
             Mum.Dispose()
 
             ' Placed IDs, colon-delimited like Familykeys. Seeding it with the root pair lets
             ' people hung under 10000/20000 pass the parent test on the first pass.
-            Dim strFamilies As String = ":" & Founderkey.Wife.ToString & ":" & Founderkey.Husband.ToString & ":"
+            Dim strFamilies As String = ":" & RootFamily.Wife.ToString & ":" & RootFamily.Husband.ToString & ":"
             Dim strpartners As String = ":"
 
 
@@ -264,7 +264,7 @@ Public Class Pedigree
             fmly.Wife = Mum.ID
             fmly.DrawFamily(G)
             fmly.Key = "10000-20000"
-            Founderkey = fmly
+            RootFamily = fmly
             colFamily.Add(fmly, "10000-20000")
             Dad.Dispose()
             Mum.Dispose()
@@ -1185,10 +1185,10 @@ Public Class Pedigree
             cboMale.Enabled = False
             cboFemale.Enabled = False
             cboParents.Enabled = False
-            ADDPerson(Person.PersonGender.Male, False, Founderkey.Key, 0)
+            ADDPerson(Person.PersonGender.Male, False, RootFamily.Key, 0)
             ' This must run after the male child is added, because it marries a new woman to the
             ' last entry in the founder family's Kids, which is the man just added.
-            ADDPerson(Person.PersonGender.Female, True, "", Founderkey.Kids(Founderkey.Kids.GetUpperBound(0)))
+            ADDPerson(Person.PersonGender.Female, True, "", RootFamily.Kids(RootFamily.Kids.GetUpperBound(0)))
             rboNewFamily.Checked = False
             ' Overrides the Marriage value set by the second ADDPerson so that Delete removes both
             ' new people, not just the marriage.
@@ -1319,7 +1319,7 @@ Public Class Pedigree
                 pUpdate.Dispose()
             End With
         Else
-            Dim fmly As Family = Founderkey
+            Dim fmly As Family = RootFamily
             Dim Husb As Person = CType(colPeople.Item(fmly.Husband.ToString), Person)
             Dim Wif As Person = CType(colPeople.Item(fmly.Wife.ToString), Person)
             Dim intMovex As Integer = e.X - intMouseDownX
