@@ -180,7 +180,7 @@ Public Class Pedigree
 
             ' Placed IDs, colon-delimited like Familykeys. Seeding it with the root pair lets
             ' people hung under 10000/20000 pass the parent test on the first pass.
-            Dim strFamilies As String = ":" & RootFamily.Wife.ToString & ":" & RootFamily.Husband.ToString & ":"
+            Dim strPlaced As String = ":" & RootFamily.Wife.ToString & ":" & RootFamily.Husband.ToString & ":"
             Dim strpartners As String = ":"
 
 
@@ -191,17 +191,17 @@ Public Class Pedigree
             Do While blnAlternate
                 blnAlternate = False
                 For Each Child In colPeople
-                    If strFamilies.IndexOf(":" & Child.ID.ToString & ":") = -1 Then
+                    If strPlaced.IndexOf(":" & Child.ID.ToString & ":") = -1 Then
                         If Child.Founder And Child.Father <> 10000 Then
-                            If strFamilies.IndexOf(":" & Child(0).ToString & ":") <> -1 Then
+                            If strPlaced.IndexOf(":" & Child(0).ToString & ":") <> -1 Then
                                 ADDPerson(Child)
-                                strFamilies &= Child.ID.ToString & ":"
+                                strPlaced &= Child.ID.ToString & ":"
                                 blnAlternate = True
                             End If
                         Else
-                            If strFamilies.IndexOf(":" & Child.Mother.ToString & ":") <> -1 And strFamilies.IndexOf(":" & Child.Father.ToString & ":") <> -1 Then
+                            If strPlaced.IndexOf(":" & Child.Mother.ToString & ":") <> -1 And strPlaced.IndexOf(":" & Child.Father.ToString & ":") <> -1 Then
                                 ADDPerson(Child)
-                                strFamilies &= Child.ID.ToString & ":"
+                                strPlaced &= Child.ID.ToString & ":"
                                 For intloop = 0 To Child.GetPartners.GetUpperBound(0)
                                     If Child(intloop) < 0 Then
                                         ' Each person holding a negative partner entry adds its
