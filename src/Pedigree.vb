@@ -152,7 +152,7 @@ Public Class Pedigree
         ' stays at 1.
         nudScale.Value = 10
         If colPeople.Count > 0 Then
-            Dim blnAlternate As Boolean = True
+            Dim blnAdded As Boolean = True
             Dim Dad As New Person(10000, True, False, True, 20000, Person.PersonGender.Male, CInt(30 * sngScale))
             Dim Mum As New Person(20000, True, False, True, 10000, Person.PersonGender.Female, CInt(30 * sngScale))
             ' The root pair straddle the centre 90 pixels apart, one Segment at scale 1. A 1006
@@ -188,15 +188,15 @@ Public Class Pedigree
             ' placed, or, for a married-in founder, once the first partner is. The loop stops
             ' after a full pass adds nobody, so anyone whose parents never get placed is silently
             ' left out rather than looping forever.
-            Do While blnAlternate
-                blnAlternate = False
+            Do While blnAdded
+                blnAdded = False
                 For Each Child In colPeople
                     If strPlaced.IndexOf(":" & Child.ID.ToString & ":") = -1 Then
                         If Child.Founder And Child.Father <> 10000 Then
                             If strPlaced.IndexOf(":" & Child(0).ToString & ":") <> -1 Then
                                 ADDPerson(Child)
                                 strPlaced &= Child.ID.ToString & ":"
-                                blnAlternate = True
+                                blnAdded = True
                             End If
                         Else
                             If strPlaced.IndexOf(":" & Child.Mother.ToString & ":") <> -1 And strPlaced.IndexOf(":" & Child.Father.ToString & ":") <> -1 Then
@@ -224,7 +224,7 @@ Public Class Pedigree
                                         End If
                                     End If
                                 Next
-                                blnAlternate = True
+                                blnAdded = True
                             End If
                         End If
                     End If
