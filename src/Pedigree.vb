@@ -1007,12 +1007,12 @@ Public Class Pedigree
             ' if both people descend from that family's husband.
             If intScanLeft > Fmly.Box.Left And intScanLeft < Fmly.Box.Right Then
                 If intScanRight > Fmly.Box.Left And intScanRight < Fmly.Box.Right Then
-                    strFamily = Calculate(Fmly.Husband) & ":"
+                    strFamily = Descendants(Fmly.Husband) & ":"
                     If strFamily.IndexOf(":" & ThisPerson & ":") <> -1 AndAlso strFamily.IndexOf(":" & ThatPerson & ":") <> -1 Then
                         intScan = 0
                         For intloop = 0 To Fmly.Kids.GetUpperBound(0)
                             If Fmly.Kids(intloop) <> -1 Then
-                                strFamily = Calculate(Fmly.Kids(intloop)) & ":"
+                                strFamily = Descendants(Fmly.Kids(intloop)) & ":"
                                 If strFamily.IndexOf(":" & ThisPerson & ":") <> -1 Or strFamily.IndexOf(":" & ThatPerson & ":") <> -1 Then
                                     aryKid(intScan) = intloop
                                     intScan = intScan + 1
@@ -1058,7 +1058,7 @@ Public Class Pedigree
     ''' Callers add a trailing ":" so that ":5:" can be searched. The order follows colPeople, and
     ''' every level scans the whole collection.
     ''' </summary>
-    Private Function Calculate(ByVal intPerson As Integer) As String
+    Private Function Descendants(ByVal intPerson As Integer) As String
         Dim P As Person = CType(colPeople.Item(intPerson.ToString), Person)
         Dim PK As New Person
         Dim st As String = ""
@@ -1067,13 +1067,13 @@ Public Class Pedigree
         If P.Gender = Person.PersonGender.Male Then
             For Each PK In colPeople
                 If PK.Father = intPerson Then
-                    st &= ":" & Calculate(PK.ID)
+                    st &= ":" & Descendants(PK.ID)
                 End If
             Next
         ElseIf P.Gender = Person.PersonGender.Female Then
             For Each PK In colPeople
                 If PK.Mother = intPerson Then
-                    st &= ":" & Calculate(PK.ID)
+                    st &= ":" & Descendants(PK.ID)
                 End If
             Next
         End If
