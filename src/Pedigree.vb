@@ -19,7 +19,7 @@ Public Class Pedigree
     Private intMouseDownX As Integer
     Private intMouseDownY As Integer
     Private bClose As Boolean = False
-    Private Founderkey As Family
+    Private RootFamily As Family
     ''' <summary>
     ''' Colon-delimited list of family keys already built. Every lookup searches for ":key:" so that
     ''' one ID never matches inside a longer one; ":1-2:" is not found in ":11-22:". The founder key
@@ -152,7 +152,7 @@ Public Class Pedigree
         ' stays at 1.
         nudScale.Value = 10
         If colPeople.Count > 0 Then
-            Dim blnAlternate As Boolean = True
+            Dim blnAdded As Boolean = True
             Dim Dad As New Person(10000, True, False, True, 20000, Person.PersonGender.Male, CInt(30 * sngScale))
             Dim Mum As New Person(20000, True, False, True, 10000, Person.PersonGender.Female, CInt(30 * sngScale))
             ' The root pair straddle the centre 90 pixels apart, one Segment at scale 1. A 1006
@@ -173,14 +173,14 @@ Public Class Pedigree
             fmly.Wife = Mum.ID
             fmly.DrawFamily(G)
             fmly.Key = "10000-20000"
-            Founderkey = fmly
+            RootFamily = fmly
             colFamily.Add(fmly, "10000-20000")
             Dad.Dispose()
             Mum.Dispose()
 
             ' Placed IDs, colon-delimited like Familykeys. Seeding it with the root pair lets
             ' people hung under 10000/20000 pass the parent test on the first pass.
-            Dim strFamilies As String = ":" & Founderkey.Wife.ToString & ":" & Founderkey.Husband.ToString & ":"
+            Dim strPlaced As String = ":" & RootFamily.Wife.ToString & ":" & RootFamily.Husband.ToString & ":"
             Dim strpartners As String = ":"
 
 
@@ -188,20 +188,20 @@ Public Class Pedigree
             ' placed, or, for a married-in founder, once the first partner is. The loop stops
             ' after a full pass adds nobody, so anyone whose parents never get placed is silently
             ' left out rather than looping forever.
-            Do While blnAlternate
-                blnAlternate = False
+            Do While blnAdded
+                blnAdded = False
                 For Each Child In colPeople
-                    If strFamilies.IndexOf(":" & Child.ID.ToString & ":") = -1 Then
+                    If strPlaced.IndexOf(":" & Child.ID.ToString & ":") = -1 Then
                         If Child.Founder And Child.Father <> 10000 Then
-                            If strFamilies.IndexOf(":" & Child(0).ToString & ":") <> -1 Then
+                            If strPlaced.IndexOf(":" & Child(0).ToString & ":") <> -1 Then
                                 ADDPerson(Child)
-                                strFamilies &= Child.ID.ToString & ":"
-                                blnAlternate = True
+                                strPlaced &= Child.ID.ToString & ":"
+                                blnAdded = True
                             End If
                         Else
-                            If strFamilies.IndexOf(":" & Child.Mother.ToString & ":") <> -1 And strFamilies.IndexOf(":" & Child.Father.ToString & ":") <> -1 Then
+                            If strPlaced.IndexOf(":" & Child.Mother.ToString & ":") <> -1 And strPlaced.IndexOf(":" & Child.Father.ToString & ":") <> -1 Then
                                 ADDPerson(Child)
-                                strFamilies &= Child.ID.ToString & ":"
+                                strPlaced &= Child.ID.ToString & ":"
                                 For intloop = 0 To Child.GetPartners.GetUpperBound(0)
                                     If Child(intloop) < 0 Then
                                         ' Each person holding a negative partner entry adds its
@@ -224,7 +224,7 @@ Public Class Pedigree
                                         End If
                                     End If
                                 Next
-                                blnAlternate = True
+                                blnAdded = True
                             End If
                         End If
                     End If
@@ -264,7 +264,7 @@ Public Class Pedigree
             fmly.Wife = Mum.ID
             fmly.DrawFamily(G)
             fmly.Key = "10000-20000"
-            Founderkey = fmly
+            RootFamily = fmly
             colFamily.Add(fmly, "10000-20000")
             Dad.Dispose()
             Mum.Dispose()
@@ -295,7 +295,7 @@ Public Class Pedigree
         If rboChild.Checked Then
             blnFounder = False
             Try
-                strParents = cboParents.Text.ToString
+                strParents = cboParents.Text
                 Dim strP() As String = strParents.Split(CChar("-"))
                 If (strP.GetUpperBound(0)) = 0 Or strP.GetUpperBound(0) > 1 Then
                     MsgBox("Please select partners.", MsgBoxStyle.Information, "Missing data.")
@@ -313,8 +313,8 @@ Public Class Pedigree
             If ckCon.Checked Then
                 Dim H, W As Integer
                 Try
-                    W = CInt(cboFemale.Text.ToString)
-                    H = CInt(cboMale.Text.ToString)
+                    W = CInt(cboFemale.Text)
+                    H = CInt(cboMale.Text)
                     If W = 0 Or H = 0 Then
                         MsgBox("Please select both parents.", MsgBoxStyle.Information, "Missing data.")
                         ResetForm()
@@ -335,9 +335,9 @@ Public Class Pedigree
                     ' A new man marries a woman picked from the female list, and the reverse for a
                     ' new woman.
                     If Gender = Person.PersonGender.Male Then
-                        intPartner = CInt(cboFemale.Text.ToString)
+                        intPartner = CInt(cboFemale.Text)
                     Else
-                        intPartner = CInt(cboMale.Text.ToString)
+                        intPartner = CInt(cboMale.Text)
                     End If
                 Catch ex As Exception
                     MsgBox("Please select partner.", MsgBoxStyle.Information, "Missing data.")
@@ -1007,12 +1007,12 @@ Public Class Pedigree
             ' if both people descend from that family's husband.
             If intScanLeft > Fmly.Box.Left And intScanLeft < Fmly.Box.Right Then
                 If intScanRight > Fmly.Box.Left And intScanRight < Fmly.Box.Right Then
-                    strFamily = Calculate(Fmly.Husband) & ":"
+                    strFamily = Descendants(Fmly.Husband) & ":"
                     If strFamily.IndexOf(":" & ThisPerson & ":") <> -1 AndAlso strFamily.IndexOf(":" & ThatPerson & ":") <> -1 Then
                         intScan = 0
                         For intloop = 0 To Fmly.Kids.GetUpperBound(0)
                             If Fmly.Kids(intloop) <> -1 Then
-                                strFamily = Calculate(Fmly.Kids(intloop)) & ":"
+                                strFamily = Descendants(Fmly.Kids(intloop)) & ":"
                                 If strFamily.IndexOf(":" & ThisPerson & ":") <> -1 Or strFamily.IndexOf(":" & ThatPerson & ":") <> -1 Then
                                     aryKid(intScan) = intloop
                                     intScan = intScan + 1
@@ -1058,7 +1058,7 @@ Public Class Pedigree
     ''' Callers add a trailing ":" so that ":5:" can be searched. The order follows colPeople, and
     ''' every level scans the whole collection.
     ''' </summary>
-    Private Function Calculate(ByVal intPerson As Integer) As String
+    Private Function Descendants(ByVal intPerson As Integer) As String
         Dim P As Person = CType(colPeople.Item(intPerson.ToString), Person)
         Dim PK As New Person
         Dim st As String = ""
@@ -1067,13 +1067,13 @@ Public Class Pedigree
         If P.Gender = Person.PersonGender.Male Then
             For Each PK In colPeople
                 If PK.Father = intPerson Then
-                    st &= ":" & Calculate(PK.ID)
+                    st &= ":" & Descendants(PK.ID)
                 End If
             Next
         ElseIf P.Gender = Person.PersonGender.Female Then
             For Each PK In colPeople
                 If PK.Mother = intPerson Then
-                    st &= ":" & Calculate(PK.ID)
+                    st &= ":" & Descendants(PK.ID)
                 End If
             Next
         End If
@@ -1185,10 +1185,10 @@ Public Class Pedigree
             cboMale.Enabled = False
             cboFemale.Enabled = False
             cboParents.Enabled = False
-            ADDPerson(Person.PersonGender.Male, False, Founderkey.Key, 0)
+            ADDPerson(Person.PersonGender.Male, False, RootFamily.Key, 0)
             ' This must run after the male child is added, because it marries a new woman to the
             ' last entry in the founder family's Kids, which is the man just added.
-            ADDPerson(Person.PersonGender.Female, True, "", Founderkey.Kids(Founderkey.Kids.GetUpperBound(0)))
+            ADDPerson(Person.PersonGender.Female, True, "", RootFamily.Kids(RootFamily.Kids.GetUpperBound(0)))
             rboNewFamily.Checked = False
             ' Overrides the Marriage value set by the second ADDPerson so that Delete removes both
             ' new people, not just the marriage.
@@ -1319,15 +1319,15 @@ Public Class Pedigree
                 pUpdate.Dispose()
             End With
         Else
-            Dim fmly As Family = Founderkey
+            Dim fmly As Family = RootFamily
             Dim Husb As Person = CType(colPeople.Item(fmly.Husband.ToString), Person)
             Dim Wif As Person = CType(colPeople.Item(fmly.Wife.ToString), Person)
-            Dim intMovex As Integer = CInt(e.X - intMouseDownX)
+            Dim intMovex As Integer = e.X - intMouseDownX
             ' A drag moves the founder couple by at most 89 * scale pixels per release, just under
             ' one 90 * scale segment. At scale 1, a 150 pixel drag moves 89.
             If intMovex > CInt(89 * sngScale) Then intMovex = CInt(89 * sngScale)
             If intMovex < -CInt(89 * sngScale) Then intMovex = -CInt(89 * sngScale)
-            Dim intMovey As Integer = CInt(e.Y - intMouseDownY)
+            Dim intMovey As Integer = e.Y - intMouseDownY
             If intMovey > CInt(89 * sngScale) Then intMovey = CInt(89 * sngScale)
             If intMovey < -CInt(89 * sngScale) Then intMovey = -CInt(89 * sngScale)
             ' Movement under 5 pixels on both axes counts as a click on empty space and changes
@@ -1537,14 +1537,14 @@ Public Class Pedigree
         ElseIf Wife = "0" Then
             ADDPerson(Person.PersonGender.Female, True, "", CInt(Husband))
         Else
-            Dim P As Person = CType(colPeople.Item(Husband.ToString), Person)
+            Dim P As Person = CType(colPeople.Item(Husband), Person)
             Dim Str As String
             Dim Marriage As String
             For Each Marriage In P.Marriages
                 Str = ":" & Marriage & ":"
                 ' Marriage keys are "husband-wife", so a match here means this couple already
                 ' exists.
-                If Str = ":" & Husband.ToString & "-" & Wife.ToString & ":" Then
+                If Str = ":" & Husband & "-" & Wife & ":" Then
                     If Not Silent Then
                         MsgBox("These people are already married.", MsgBoxStyle.Information, "Married couple.")
                         Exit Sub
