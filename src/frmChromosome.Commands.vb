@@ -429,9 +429,9 @@ Partial Public Class frmChromosome
             If wFile.ToLower.LastIndexOf(".htm") = wFile.Length - 4 Then
                 WebPage(wFile, strppl1, strppl2, "", strHTML)
             Else
-                Dim SReader As New IO.StreamWriter(wFile, False)
-                SReader.Write(strppl1)
-                SReader.Close()
+                Dim SWriter As New IO.StreamWriter(wFile, False)
+                SWriter.Write(strppl1)
+                SWriter.Close()
             End If
         Catch ex As Exception
             MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
@@ -630,9 +630,9 @@ Partial Public Class frmChromosome
             If wFile.ToLower.LastIndexOf(".htm") = wFile.Length - 4 Then
                 WebPage(wFile, strppl1, strppl2, "", strHTML)
             Else
-                Dim SReader As New IO.StreamWriter(wFile, False)
-                SReader.Write(strppl1)
-                SReader.Close()
+                Dim SWriter As New IO.StreamWriter(wFile, False)
+                SWriter.Write(strppl1)
+                SWriter.Close()
             End If
         Catch ex As Exception
             MsgBox("Could not save the file", MsgBoxStyle.Information, "Error")
