@@ -384,10 +384,10 @@ Partial Public Class frmChromosome
     End Sub
 
     Private Sub miHomoSNP_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miHomoSNP.Click
-        Dim strppl1, strppl2, strHTML As String
+        Dim strReport, strEnsemble, strHTML As String
         Dim intChromo As Integer
         Dim SNPMk As SNPJob = SNPJob.HomoSNP
-        strppl1 = "" : strppl2 = "" : strHTML = ""
+        strReport = "" : strEnsemble = "" : strHTML = ""
         ' Cycle mode reports chromosomes 1 to 23 and labels 23 as X. A single tab reports X as
         ' 25. Cycle mode adds a line for every chromosome, so the "no runs" message below can
         ' only appear for a single chromosome.
@@ -397,29 +397,29 @@ Partial Public Class frmChromosome
                 If intChromo = 23 Then strInput = "X" Else strInput = intChromo.ToString
                 strNumber = DrawHomoBlock(intChromo)
                 If strNumber = "" Then
-                    strppl1 &= "Chromosome " & strInput & ": No region longer than " & intCutOff.ToString & "  SNPs." & vbCrLf & vbCrLf
+                    strReport &= "Chromosome " & strInput & ": No region longer than " & intCutOff.ToString & "  SNPs." & vbCrLf & vbCrLf
                 Else
-                    strppl1 &= "Chromosome " & strInput & vbCrLf & strNumber & vbCrLf & vbCrLf
+                    strReport &= "Chromosome " & strInput & vbCrLf & strNumber & vbCrLf & vbCrLf
                 End If
             Next
             strHTML = "Regions of " & intCutOff.ToString & " or more snps on all chromosomes"
         Else
             Dim intChromo2 As Integer = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
-            strppl1 = DrawHomoBlock(intChromo2)
+            strReport = DrawHomoBlock(intChromo2)
             If intChromo2 = 25 Then
                 strHTML = "Regions of " & intCutOff.ToString & " or more snps on chromosome X"
             Else
                 strHTML = "Regions of " & intCutOff.ToString & " or more snps on chromosome " & intChromo2.ToString
             End If
         End If
-        If strppl1 = "" Then
+        If strReport = "" Then
             MsgBox("No homozygous runs longer than " & intCutOff.ToString & " are present.", MsgBoxStyle.Information, "No blocks.")
             Exit Sub
         End If
         ' Rewrites the chromosome number 25 as X in query strings and position labels of the
         ' report text.
-        strppl1 = strppl1.Replace("?chr=25&", "?chr=X&")
-        strppl1 = strppl1.Replace(": chr25:", ": chrX:")
+        strReport = strReport.Replace("?chr=25&", "?chr=X&")
+        strReport = strReport.Replace(": chr25:", ": chrX:")
         Dim wFile As String
         Try
             wFile = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save SNP data.", "Tab file (*.txt)|*.txt|Web page (*.htm)|*.htm")
@@ -427,10 +427,10 @@ Partial Public Class frmChromosome
             ' Only a name ending exactly in ".htm" becomes a web page. For example, "a.html"
             ' has ".htm" at Length - 5, so it is saved as plain text.
             If wFile.ToLower.LastIndexOf(".htm") = wFile.Length - 4 Then
-                WebPage(wFile, strppl1, strppl2, "", strHTML)
+                WebPage(wFile, strReport, strEnsemble, "", strHTML)
             Else
                 Dim SWriter As New IO.StreamWriter(wFile, False)
-                SWriter.Write(strppl1)
+                SWriter.Write(strReport)
                 SWriter.Close()
             End If
         Catch ex As Exception
@@ -590,10 +590,10 @@ Partial Public Class frmChromosome
     End Sub
 
     Private Sub miHomoBlocksNoIdentical_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miHomoBlocksNoIdentical.Click
-        Dim strppl1, strppl2, strHTML As String
+        Dim strReport, strEnsemble, strHTML As String
         Dim intChromo As Integer
         Dim SNPMk As SNPJob = SNPJob.HomoSNP
-        strppl1 = "" : strppl2 = "" : strHTML = ""
+        strReport = "" : strEnsemble = "" : strHTML = ""
         If blnCycle Then
             For intChromo = 1 To 23
                 Dim strInput, strNumber As String
@@ -602,36 +602,36 @@ Partial Public Class frmChromosome
                 ' DrawUnrelatedHomoBlock.
                 strNumber = DrawUnrelatedHomoBlock(intChromo)
                 If strNumber = "" Then
-                    strppl1 &= "Chromosome " & strInput & ": No region longer than " & intCutOff.ToString & "  SNPs." & vbCrLf & vbCrLf
+                    strReport &= "Chromosome " & strInput & ": No region longer than " & intCutOff.ToString & "  SNPs." & vbCrLf & vbCrLf
                 Else
-                    strppl1 &= "Chromosome " & strInput & vbCrLf & strNumber & vbCrLf & vbCrLf
+                    strReport &= "Chromosome " & strInput & vbCrLf & strNumber & vbCrLf & vbCrLf
                 End If
             Next
             strHTML = "Regions of " & intCutOff.ToString & " or more snps on all chromosomes"
         Else
             Dim intChromo2 As Integer = CInt(TabControl1.TabPages(TabControl1.SelectedIndex).Tag)
-            strppl1 = DrawUnrelatedHomoBlock(intChromo2)
+            strReport = DrawUnrelatedHomoBlock(intChromo2)
             If intChromo2 = 25 Then
                 strHTML = "Regions of " & intCutOff.ToString & " or more snps on chromosome X"
             Else
                 strHTML = "Regions of " & intCutOff.ToString & " or more snps on chromosome " & intChromo2.ToString
             End If
         End If
-        If strppl1 = "" Then
+        If strReport = "" Then
             MsgBox("No homozygous runs longer than " & intCutOff.ToString & " are present.", MsgBoxStyle.Information, "No blocks.")
             Exit Sub
         End If
-        strppl1 = strppl1.Replace("?chr=25&", "?chr=X&")
-        strppl1 = strppl1.Replace(": chr25:", ": chrX:")
+        strReport = strReport.Replace("?chr=25&", "?chr=X&")
+        strReport = strReport.Replace(": chr25:", ": chrX:")
         Dim wFile As String
         Try
             wFile = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save SNP data.", "Tab file (*.txt)|*.txt|Web page (*.htm)|*.htm")
             If wFile = "Cancel" Or wFile = "" Then Exit Sub
             If wFile.ToLower.LastIndexOf(".htm") = wFile.Length - 4 Then
-                WebPage(wFile, strppl1, strppl2, "", strHTML)
+                WebPage(wFile, strReport, strEnsemble, "", strHTML)
             Else
                 Dim SWriter As New IO.StreamWriter(wFile, False)
-                SWriter.Write(strppl1)
+                SWriter.Write(strReport)
                 SWriter.Close()
             End If
         Catch ex As Exception
