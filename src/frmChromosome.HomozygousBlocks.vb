@@ -31,7 +31,7 @@ Partial Public Class frmChromosome
         Dim i As Integer
         ' The last slot is always empty: each finished block is written into it and the array then
         ' grows by one.
-        Dim dummy(0) As String
+        Dim Blocks(0) As String
         ' Chromosome 25 is read from slot 23 of SNPArray, the same slot that is shown as "X".
         If chromosome = 25 Then chromosome = 23
         CurrentSNPs = SNPArray(chromosome)
@@ -70,9 +70,9 @@ Partial Public Class frmChromosome
                 ' once ".00" is stripped.
                 strGroupEnsemble = strGroupEnsemble & "This region is " & (dEnd - dStart).ToString("N") & "bps or " & (dEndCM - dStartCM).ToString("N") & "cM long" & vbCrLf
                 strGroupEnsemble = strGroupEnsemble & "SNP     " & vbTab & "Mb distance" & vbTab & "cM distance"
-                dummy(dummy.GetUpperBound(0)) = strGroupEnsemble & strHomoBlock
+                Blocks(Blocks.GetUpperBound(0)) = strGroupEnsemble & strHomoBlock
                 strHomoBlock = ""
-                ReDim Preserve dummy(dummy.Length)
+                ReDim Preserve Blocks(Blocks.Length)
             End If
         Next
         ' A region still open when the scan reaches the first SNP is closed here, without a lower
@@ -85,15 +85,15 @@ Partial Public Class frmChromosome
             strGroupEnsemble = strGroupEnsemble & "GoldenPath string: chr" & strChr & ":" & dStart.ToString("N") & "-" & dEnd.ToString("N") & " at http://genome.ucsc.edu/cgi-bin/hgTracks" & vbCrLf
             strGroupEnsemble = strGroupEnsemble & "This region is " & (dEnd - dStart).ToString("N") & "bps or " & (dEndCM - dStartCM).ToString("N") & "cM long" & vbCrLf
             strGroupEnsemble = strGroupEnsemble & "SNP     " & vbTab & "Mb distance" & vbTab & "cM distance"
-            dummy(dummy.GetUpperBound(0)) = strGroupEnsemble & strHomoBlock
+            Blocks(Blocks.GetUpperBound(0)) = strGroupEnsemble & strHomoBlock
             strHomoBlock = ""
-            ReDim Preserve dummy(dummy.Length)
+            ReDim Preserve Blocks(Blocks.Length)
         End If
 
         ' Starts one below the upper bound to skip the empty slot, and walks down so the region
         ' found last, which is the lowest on the chromosome, is written first.
-        For i = dummy.GetUpperBound(0) - 1 To 0 Step -1
-            strHomoBlock = strHomoBlock & dummy(i) & vbCrLf & vbCrLf
+        For i = Blocks.GetUpperBound(0) - 1 To 0 Step -1
+            strHomoBlock = strHomoBlock & Blocks(i) & vbCrLf & vbCrLf
         Next
         ' "N" gives two decimals and group separators, e.g. 12345678 becomes "12,345,678.00" in a
         ' culture using "." as the decimal point. Removing a ".00" that no digit follows leaves
@@ -214,7 +214,7 @@ Partial Public Class frmChromosome
         Dim dStart, dEnd As Double
         Dim dStartCM, dEndCM As Double
         Dim i As Integer
-        Dim dummy(0) As String
+        Dim Blocks(0) As String
         If chromosome = 25 Then chromosome = 23
         CurrentSNPs = SNPArray(chromosome)
         Dim strHomoBlock As String = ""
@@ -244,9 +244,9 @@ Partial Public Class frmChromosome
                 strGroupEnsemble = strGroupEnsemble & "GoldenPath string: chr" & strChr & ":" & dStart.ToString("N") & "-" & dEnd.ToString("N") & " at http://genome.ucsc.edu/cgi-bin/hgTracks" & vbCrLf
                 strGroupEnsemble = strGroupEnsemble & "This region is " & (dEnd - dStart).ToString("N") & "bps or " & (dEndCM - dStartCM).ToString("N") & "cM long" & vbCrLf
                 strGroupEnsemble = strGroupEnsemble & "SNP     " & vbTab & "Mb distance" & vbTab & "cM distance"
-                dummy(dummy.GetUpperBound(0)) = strGroupEnsemble & strHomoBlock
+                Blocks(Blocks.GetUpperBound(0)) = strGroupEnsemble & strHomoBlock
                 strHomoBlock = ""
-                ReDim Preserve dummy(dummy.Length)
+                ReDim Preserve Blocks(Blocks.Length)
             End If
         Next
         If bStop = True Then
@@ -257,13 +257,13 @@ Partial Public Class frmChromosome
             strGroupEnsemble = strGroupEnsemble & "GoldenPath string: chr" & strChr & ":" & dStart.ToString("N") & "-" & dEnd.ToString("N") & " at http://genome.ucsc.edu/cgi-bin/hgTracks" & vbCrLf
             strGroupEnsemble = strGroupEnsemble & "This region is " & (dEnd - dStart).ToString("N") & "bps or " & (dEndCM - dStartCM).ToString("N") & "cM long" & vbCrLf
             strGroupEnsemble = strGroupEnsemble & "SNP     " & vbTab & "Mb distance" & vbTab & "cM distance"
-            dummy(dummy.GetUpperBound(0)) = strGroupEnsemble & strHomoBlock
+            Blocks(Blocks.GetUpperBound(0)) = strGroupEnsemble & strHomoBlock
             strHomoBlock = ""
-            ReDim Preserve dummy(dummy.Length)
+            ReDim Preserve Blocks(Blocks.Length)
         End If
 
-        For i = dummy.GetUpperBound(0) - 1 To 0 Step -1
-            strHomoBlock = strHomoBlock & dummy(i) & vbCrLf & vbCrLf
+        For i = Blocks.GetUpperBound(0) - 1 To 0 Step -1
+            strHomoBlock = strHomoBlock & Blocks(i) & vbCrLf & vbCrLf
         Next
         Return System.Text.RegularExpressions.Regex.Replace(strHomoBlock, "\.00(?!\d)", "")
     End Function
