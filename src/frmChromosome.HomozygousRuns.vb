@@ -153,7 +153,7 @@ Partial Public Class frmChromosome
         If sExcel = "Cancel" OrElse sExcel = "" Then
             Return
         End If
-        Dim CurrentRuns(intAffected + intUnaffected - 1), last_null_pos(intAffected + intUnaffected - 1) As Integer
+        Dim CurrentRuns(intAffected + intUnaffected - 1), last_runs(intAffected + intUnaffected - 1) As Integer
         Dim last_SNP_pos(intAffected + intUnaffected - 1) As Double, LastRunLength As Double, LastSnp_RS(intAffected + intUnaffected - 1) As String
         Dim CurrentSnp() As SNP
         ' One row per interval up to 250, plus one more; with interval 0.5 that is 250 / 0.5 + 1 =
@@ -175,7 +175,7 @@ Partial Public Class frmChromosome
             End If
 
             ' Cleared per chromosome so a run never carries over from the previous chromosome.
-            Array.Clear(last_null_pos, 0, intAffected + intUnaffected)
+            Array.Clear(last_runs, 0, intAffected + intUnaffected)
 
             For cnt = 0 To intAffected + intUnaffected - 1
                 ' Lengths are measured from the chromosome's first SNP until a run start is seen.
@@ -187,9 +187,9 @@ Partial Public Class frmChromosome
 
                 CurrentRuns = CurrentSnp(ps).SNP_Runs
                 For cnt = 0 To intAffected + intUnaffected - 1
-                    ' last_null_pos holds the previous SNP's SNP_Runs value. A drop to 0 after a
+                    ' last_runs holds the previous SNP's SNP_Runs value. A drop to 0 after a
                     ' non-zero value closes that individual's run.
-                    If CurrentRuns(cnt) = 0 AndAlso last_null_pos(cnt) > 0 Then
+                    If CurrentRuns(cnt) = 0 AndAlso last_runs(cnt) > 0 Then
                         Try
                             ' A run whose start lies before the centromere and whose end lies
                             ' after it spans the gap. With CentromerePos at -1 this branch stays
@@ -209,7 +209,7 @@ Partial Public Class frmChromosome
                                 r = CType(Math.Abs((CurrentSnp(ps).Position - last_SNP_pos(cnt) - LastRunLength) * 1000 \ (interval * 1000)), Integer)
 
 
-                                If last_null_pos(cnt) >= intCutOff Then
+                                If last_runs(cnt) >= intCutOff Then
                                     If r > NoIntervals Then
                                         Bp(NoIntervals, cnt) += 1
                                     Else
@@ -220,7 +220,7 @@ Partial Public Class frmChromosome
 
                             Else
                                 r = CType(Math.Abs((CurrentSnp(ps).Position - last_SNP_pos(cnt)) * 1000 \ (interval * 1000)), Integer)
-                                If last_null_pos(cnt) >= intCutOff Then
+                                If last_runs(cnt) >= intCutOff Then
 
                                     If r > NoIntervals Then
                                         Bp(NoIntervals, cnt) += 1
@@ -241,7 +241,7 @@ Partial Public Class frmChromosome
                         LastSnp_RS(cnt) = CurrentSnp(ps).RS_Name
                     End If
                 Next
-                Array.Copy(CurrentRuns, last_null_pos, intAffected + intUnaffected)
+                Array.Copy(CurrentRuns, last_runs, intAffected + intUnaffected)
 
             Next
             'Do the last region on chromosome
@@ -249,7 +249,7 @@ Partial Public Class frmChromosome
             q = CurrentSnp.GetUpperBound(0)
             ' A run of at least intCutOff SNPs still open at the last SNP is closed there.
             For cnt = 0 To intAffected + intUnaffected - 1
-                If last_null_pos(cnt) >= intCutOff Then
+                If last_runs(cnt) >= intCutOff Then
                     Try
                         If last_SNP_pos(cnt) < CentromerePos AndAlso CurrentSnp(q).Position > CentromerePos Then
                             'Running region flanks centromere
