@@ -183,14 +183,14 @@ Partial Public Class frmChromosome
 
         Dim ichromo As Integer = CInt(sChromosome)
 
-        Dim pTest As Bitmap = Nothing
+        Dim bmp As Bitmap = Nothing
         ' Every bitmap is sized from p1, so all chromosome boxes are expected to match p1.
-        pTest = New Bitmap(p1.Width, p1.Height, Imaging.PixelFormat.Format32bppArgb)
+        bmp = New Bitmap(p1.Width, p1.Height, Imaging.PixelFormat.Format32bppArgb)
 
         If ichromo = 23 Then
-            CurrentBmp = Draw_BMP(pTest, 25)
+            CurrentBmp = Draw_BMP(bmp, 25)
         Else
-            CurrentBmp = Draw_BMP(pTest, ichromo)
+            CurrentBmp = Draw_BMP(bmp, ichromo)
         End If
         Select Case ichromo
 
@@ -255,62 +255,62 @@ Partial Public Class frmChromosome
 
         Dim ichromo As Integer = CInt(sChromosome)
 
-        Dim pTest As Bitmap = Nothing
-        pTest = New Bitmap(p1.Width, p1.Height, Imaging.PixelFormat.Format32bppArgb)
+        Dim bmp As Bitmap = Nothing
+        bmp = New Bitmap(p1.Width, p1.Height, Imaging.PixelFormat.Format32bppArgb)
 
         If ichromo = 23 Then
-            pTest = Draw_BMP(pTest, 25, Start, Lenght, Pixel)
+            bmp = Draw_BMP(bmp, 25, Start, Lenght, Pixel)
         Else
-            pTest = Draw_BMP(pTest, ichromo, Start, Lenght, Pixel)
+            bmp = Draw_BMP(bmp, ichromo, Start, Lenght, Pixel)
         End If
         Select Case ichromo
 
             Case 1
-                p1.Image = pTest
+                p1.Image = bmp
             Case 2
-                p2.Image = pTest
+                p2.Image = bmp
             Case 3
-                p3.Image = pTest
+                p3.Image = bmp
             Case 4
-                p4.Image = pTest
+                p4.Image = bmp
             Case 5
-                p5.Image = pTest
+                p5.Image = bmp
             Case 6
-                p6.Image = pTest
+                p6.Image = bmp
             Case 7
-                p7.Image = pTest
+                p7.Image = bmp
             Case 8
-                p8.Image = pTest
+                p8.Image = bmp
             Case 9
-                p9.Image = pTest
+                p9.Image = bmp
             Case 10
-                p10.Image = pTest
+                p10.Image = bmp
             Case 11
-                p11.Image = pTest
+                p11.Image = bmp
             Case 12
-                p12.Image = pTest
+                p12.Image = bmp
             Case 13
-                p13.Image = pTest
+                p13.Image = bmp
             Case 14
-                p14.Image = pTest
+                p14.Image = bmp
             Case 15
-                p15.Image = pTest
+                p15.Image = bmp
             Case 16
-                p16.Image = pTest
+                p16.Image = bmp
             Case 17
-                p17.Image = pTest
+                p17.Image = bmp
             Case 18
-                p18.Image = pTest
+                p18.Image = bmp
             Case 19
-                p19.Image = pTest
+                p19.Image = bmp
             Case 20
-                p20.Image = pTest
+                p20.Image = bmp
             Case 21
-                p21.Image = pTest
+                p21.Image = bmp
             Case 22
-                p22.Image = pTest
+                p22.Image = bmp
             Case 23
-                p25.Image = pTest
+                p25.Image = bmp
 
         End Select
 
