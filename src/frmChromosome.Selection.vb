@@ -428,7 +428,7 @@ Partial Public Class frmChromosome
             ' Counts 0 to 15, so the caption lookup runs on one move in sixteen.
             If intCounter = 15 Then
                 intMouseX = e.X
-                Me.Mouse(CType(sender, PictureBox))
+                Me.ShowSampleCaption(CType(sender, PictureBox))
                 intCounter = 0
             Else
                 intCounter = intCounter + 1
@@ -697,7 +697,7 @@ Partial Public Class frmChromosome
     ''' Sets the group box caption to the sample whose column range contains intMouseX. Any failure,
     ''' such as a parent that is not a GroupBox, leaves the caption as it was.
     ''' </summary>
-    Private Sub Mouse(ByVal sender As PictureBox)
+    Private Sub ShowSampleCaption(ByVal sender As PictureBox)
         Try
             Dim gpx As GroupBox
             Dim x As Integer
