@@ -566,7 +566,7 @@ Partial Public Class frmChromosome
 
     Private Sub frmChromosome_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Image_Paint("1")
-        ActiveControl = CType(TabControl1, Control)
+        ActiveControl = TabControl1
         ' Set only after the first paint, so tab changes during loading do not repaint.
         blnChange = True
         MeSize = Me.Height

@@ -213,7 +213,7 @@ Partial Public Class frmChromosome
                                     If r > NoIntervals Then
                                         Bp(NoIntervals, cnt) += 1
                                     Else
-                                        Bp(CType(r, Integer), cnt) += 1
+                                        Bp(r, cnt) += 1
                                     End If
                                 End If
 
@@ -225,7 +225,7 @@ Partial Public Class frmChromosome
                                     If r > NoIntervals Then
                                         Bp(NoIntervals, cnt) += 1
                                     Else
-                                        Bp(CType(r, Integer), cnt) += 1
+                                        Bp(r, cnt) += 1
                                     End If
                                 End If
                             End If
@@ -266,7 +266,7 @@ Partial Public Class frmChromosome
                         If r > NoIntervals Then
                             Bp(NoIntervals, cnt) += 1
                         Else
-                            Bp(CType(r, Integer), cnt) += 1
+                            Bp(r, cnt) += 1
                         End If
                     Catch ex As Exception
                         Bp(NoIntervals, cnt) += 1

@@ -455,9 +455,9 @@ Partial Public Class frmChromosome
                 If blnMegabase Then
                     ' Dropping the last three characters removes the decimal separator and the two
                     ' decimals that the "N" format adds by default, so "60.00" shows as "60".
-                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.Substring(0, FragLen.Length - 3).ToString & "Mb" & strName)
+                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.Substring(0, FragLen.Length - 3) & "Mb" & strName)
                 Else
-                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.ToString & "cM" & strName)
+                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen & "cM" & strName)
                 End If
             Else
                 If blnExpand Then
@@ -466,9 +466,9 @@ Partial Public Class frmChromosome
                     FragLen = (e.Y * sngChr_Len / sngHeight).ToString("N")
                 End If
                 If blnMegabase Then
-                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.Substring(0, FragLen.Length - 3).ToString & "Mb" & strName)
+                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.Substring(0, FragLen.Length - 3) & "Mb" & strName)
                 Else
-                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.ToString & "cM" & strName)
+                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen & "cM" & strName)
                 End If
             End If
         End If
