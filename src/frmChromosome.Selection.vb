@@ -428,7 +428,7 @@ Partial Public Class frmChromosome
             ' Counts 0 to 15, so the caption lookup runs on one move in sixteen.
             If intCounter = 15 Then
                 intMouseX = e.X
-                Me.Mouse(CType(sender, PictureBox))
+                Me.ShowSampleCaption(CType(sender, PictureBox))
                 intCounter = 0
             Else
                 intCounter = intCounter + 1
@@ -455,9 +455,9 @@ Partial Public Class frmChromosome
                 If blnMegabase Then
                     ' Dropping the last three characters removes the decimal separator and the two
                     ' decimals that the "N" format adds by default, so "60.00" shows as "60".
-                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.Substring(0, FragLen.Length - 3).ToString & "Mb" & strName)
+                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.Substring(0, FragLen.Length - 3) & "Mb" & strName)
                 Else
-                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.ToString & "cM" & strName)
+                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen & "cM" & strName)
                 End If
             Else
                 If blnExpand Then
@@ -466,9 +466,9 @@ Partial Public Class frmChromosome
                     FragLen = (e.Y * sngChr_Len / sngHeight).ToString("N")
                 End If
                 If blnMegabase Then
-                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.Substring(0, FragLen.Length - 3).ToString & "Mb" & strName)
+                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.Substring(0, FragLen.Length - 3) & "Mb" & strName)
                 Else
-                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen.ToString & "cM" & strName)
+                    ttChromosome.SetToolTip(CType(sender, PictureBox), FragLen & "cM" & strName)
                 End If
             End If
         End If
@@ -697,7 +697,7 @@ Partial Public Class frmChromosome
     ''' Sets the group box caption to the sample whose column range contains intMouseX. Any failure,
     ''' such as a parent that is not a GroupBox, leaves the caption as it was.
     ''' </summary>
-    Private Sub Mouse(ByVal sender As PictureBox)
+    Private Sub ShowSampleCaption(ByVal sender As PictureBox)
         Try
             Dim gpx As GroupBox
             Dim x As Integer
