@@ -152,14 +152,14 @@ Public Class Stats
         'Running tallies for the bar chart. The common homozygotes are at the start,
         'the heterozygotes next, then the rare homozygotes and the no calls at the end, that way
         'consistantly scaled lines can be followed along the bar chart diagonally.
-        Dim dogA As Integer
-        Dim dogAB As Integer
-        Dim dogBB As Integer
-        Dim dogNC As Integer
-        Dim dogUA As Integer
-        Dim dogUAB As Integer
-        Dim dogUBB As Integer
-        Dim dogUNC As Integer
+        Dim intACommon As Integer
+        Dim intAHetero As Integer
+        Dim intARare As Integer
+        Dim intANoCall As Integer
+        Dim intUCommon As Integer
+        Dim intUHetero As Integer
+        Dim intURare As Integer
+        Dim intUNoCall As Integer
         Dim thisSNP As SNP
         Dim intPostion As Integer
         Dim intUT(4) As Integer 'Tally for Unaffected individuals.
@@ -208,14 +208,14 @@ Public Class Stats
                 ' runs from one sum to the next.
                 If intPostion <> intLast Then
                     'Finished with one SNP, time for the next.
-                    intChart(0, Index) = dogA
-                    intChart(1, Index) = dogAB + dogA
-                    intChart(2, Index) = dogBB + dogAB + dogA
-                    intChart(3, Index) = dogBB + dogAB + dogA + dogNC
-                    intChart(4, Index) = dogUA
-                    intChart(5, Index) = dogUAB + dogUA
-                    intChart(6, Index) = dogUBB + dogUAB + dogUA
-                    intChart(7, Index) = dogUBB + dogUAB + dogUA + dogUNC
+                    intChart(0, Index) = intACommon
+                    intChart(1, Index) = intAHetero + intACommon
+                    intChart(2, Index) = intARare + intAHetero + intACommon
+                    intChart(3, Index) = intARare + intAHetero + intACommon + intANoCall
+                    intChart(4, Index) = intUCommon
+                    intChart(5, Index) = intUHetero + intUCommon
+                    intChart(6, Index) = intURare + intUHetero + intUCommon
+                    intChart(7, Index) = intURare + intUHetero + intUCommon + intUNoCall
                     intLast = intPostion
                     intChart(8, Index) = intLast
                     'Find the largest
@@ -227,14 +227,14 @@ Public Class Stats
                         imax = intChart(7, Index)
                     End If
                     Index += 1
-                    dogA = 0
-                    dogBB = 0
-                    dogAB = 0
-                    dogNC = 0
-                    dogUA = 0
-                    dogUBB = 0
-                    dogUAB = 0
-                    dogUNC = 0
+                    intACommon = 0
+                    intARare = 0
+                    intAHetero = 0
+                    intANoCall = 0
+                    intUCommon = 0
+                    intURare = 0
+                    intUHetero = 0
+                    intUNoCall = 0
 
                 End If
 
@@ -245,23 +245,23 @@ Public Class Stats
                 ' as the common one. The unaffected tallies follow the same choice, so both panels
                 ' colour a given allele alike. Index 0 of the count arrays is not used.
                 If intATotals(1) >= intATotals(2) Then
-                    dogA += intATotals(1)
-                    dogBB += intATotals(2)
-                    dogAB += intATotals(3)
-                    dogNC += intATotals(4)
-                    dogUA += intUT(1)
-                    dogUBB += intUT(2)
-                    dogUAB += intUT(3)
-                    dogUNC += intUT(4)
+                    intACommon += intATotals(1)
+                    intARare += intATotals(2)
+                    intAHetero += intATotals(3)
+                    intANoCall += intATotals(4)
+                    intUCommon += intUT(1)
+                    intURare += intUT(2)
+                    intUHetero += intUT(3)
+                    intUNoCall += intUT(4)
                 Else
-                    dogA += intATotals(2)
-                    dogBB += intATotals(1)
-                    dogAB += intATotals(3)
-                    dogNC += intATotals(4)
-                    dogUA += intUT(2)
-                    dogUBB += intUT(1)
-                    dogUAB += intUT(3)
-                    dogUNC += intUT(4)
+                    intACommon += intATotals(2)
+                    intARare += intATotals(1)
+                    intAHetero += intATotals(3)
+                    intANoCall += intATotals(4)
+                    intUCommon += intUT(2)
+                    intURare += intUT(1)
+                    intUHetero += intUT(3)
+                    intUNoCall += intUT(4)
                 End If
             Next thisSNP
 
