@@ -299,7 +299,7 @@ Public Class Stats
         Dim gA As Graphics = Graphics.FromImage(btmA)
         Dim gU As Graphics = Graphics.FromImage(btmU)
         Dim Counter As Integer
-        Dim Total As Integer
+        Dim Individual As Integer
         Dim sng_CellWidth_A As Integer
         Dim sng_CellWidth_U As Integer
         Dim sngX_A As Integer
@@ -335,7 +335,7 @@ Public Class Stats
 
         ReDim Points(btmA.Height)
         Counter = 1
-        For Each Total In AffectedIDs
+        For Each Individual In AffectedIDs
             'reset the HetCountArray
             For Counter2 = 0 To btmA.Height - 1
                 ' -1 marks a row that holds no SNP.
@@ -361,10 +361,10 @@ Public Class Stats
                     intLastY = Y
                     Int_color = 0
                     ' Heterozygous is looked up by the individual's ID as text.
-                    If CurrentSNPs(Counter2).Heterozygous(Total.ToString) Then Int_color = 1
+                    If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) Then Int_color = 1
                     Counter = 1
                 Else
-                    If CurrentSNPs(Counter2).Heterozygous(Total.ToString) Then Int_color += 1
+                    If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) Then Int_color += 1
                     Counter += 1
                 End If
             Next Counter2
@@ -393,7 +393,7 @@ Public Class Stats
         gA.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
 
         'Repeat for the unaffecteds.
-        For Each Total In UnAffectedIDs
+        For Each Individual In UnAffectedIDs
             'reset the HetCountArray
             For Counter2 = 0 To btmA.Height - 1
                 Points(Counter2) = -1
@@ -414,10 +414,10 @@ Public Class Stats
                     If Points(intLastY) > 255 Then Points(intLastY) = 255
                     intLastY = Y
                     Int_color = 0
-                    If CurrentSNPs(Counter2).Heterozygous(Total.ToString) Then Int_color = 1
+                    If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) Then Int_color = 1
                     Counter = 1
                 Else
-                    If CurrentSNPs(Counter2).Heterozygous(Total.ToString) Then Int_color += 1
+                    If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) Then Int_color += 1
                     Counter += 1
                 End If
             Next Counter2
