@@ -497,12 +497,12 @@ Public Class Stats
         Dim intPos As Integer
         Dim sngYScaler As Single
         Dim Counter2 As Integer
-        Dim Counter3 As Integer
+        Dim IDNo As Integer
         Dim Counter4 As Integer
         Dim Ceiling As Integer
         Dim SampleWidth As Integer
-        Dim Affected As Integer
-        Dim Unaffected As Integer
+        Dim intMatched As Integer
+        Dim intCalled As Integer
         Dim Genotype As Integer
         Dim Genotypes() As Integer
         Dim Index As Integer
@@ -556,12 +556,12 @@ Public Class Stats
                 Index = 0
                 ' Each unaffected individual has its own column. An error inside one is swallowed
                 ' so the rest are still drawn.
-                For Each Counter3 In UnAffectedIDs
+                For Each IDNo In UnAffectedIDs
                     'Check from the bottom up.
                     Try
                         Counter2 = Ceiling
-                        Unaffected = 0
-                        Affected = 0
+                        intCalled = 0
+                        intMatched = 0
                         For Counter4 = Start To Floor
 
                             If blnMegabase Then
@@ -576,13 +576,13 @@ Public Class Stats
                             If intPos <> Counter2 Then
                                 'Finished with one snp, time to move on. But first, analyze it. It has to be at
                                 'least 10 in range with affecteds similar.
-                                If Unaffected > 10 AndAlso Affected / Unaffected > 0.95 Then
+                                If intCalled > 10 AndAlso intMatched / intCalled > 0.95 Then
                                     'Looks like a good region, put it in the daily doings.
                                     gUnaffected.FillRectangle(fillBrush, SampleWidth * Index, Counter2, SampleWidth, intPos - Counter2)
                                 End If
                                 Counter2 = intPos
-                                Unaffected = 0  'The event might not have happened
-                                Affected = 0
+                                intCalled = 0  'The event might not have happened
+                                intMatched = 0
                             End If
 
                             'Analyze the snp. Is it helpful?
@@ -594,8 +594,8 @@ Public Class Stats
                             ' must list individuals in that same order.
                             If Genotype > 0 AndAlso Genotype < 4 AndAlso Genotypes(Index) > 0 AndAlso Genotypes(Index) < 4 Then
                                 'Records from both groups. Calculate and save
-                                Unaffected += 1
-                                If Genotype = Genotypes(Index) Then Affected += 1
+                                intCalled += 1
+                                If Genotype = Genotypes(Index) Then intMatched += 1
 
                             End If
                         Next
