@@ -675,7 +675,7 @@ Public Class Stats
         Dim count As Integer
         Dim tally As Integer
         Dim Start As Integer
-        Dim [Stop] As Single
+        Dim sngYScaler As Single
         Dim IDNo As Integer
         Dim Height As Single
         Dim penLine As Pen
@@ -683,8 +683,8 @@ Public Class Stats
         Dim Last As Integer
         Dim sngYMax As Single
         Height = Me.picAffected.Width
-        ' [Stop] holds the panel height and is the Y scale for every row here.
-        [Stop] = Me.picAffected.Height
+        ' sngYScaler holds the panel height and is the Y scale for every row here.
+        sngYScaler = Me.picAffected.Height
         sngYMax = Me.picAffected.Width - 10 'Real X scale adds 10, thats 2 lines.
         If Chromo = 25 Then
             Chromo = 23
@@ -749,9 +749,9 @@ Public Class Stats
                         If blnMegabase Then
                             ' count-1 is the last homozygous SNP before the heterozygote, so the
                             ' line spans from the run's first row to that SNP's row.
-                            Last = CInt([Stop] * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
+                            Last = CInt(sngYScaler * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
                         Else
-                            Last = CInt([Stop] * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
+                            Last = CInt(sngYScaler * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
                         End If
                         gAffected.DrawLine(penLine, Index, Last, Index, Start)
                     Else
@@ -760,9 +760,9 @@ Public Class Stats
                 ElseIf tally = 0 And Not CurrentSNPs(count).Heterozygous(IDNo.ToString) Then
                     'Start the counter here.
                     If blnMegabase Then
-                        Start = CInt([Stop] * CurrentSNPs(count).Mb_Distance / sngChr_Len)
+                        Start = CInt(sngYScaler * CurrentSNPs(count).Mb_Distance / sngChr_Len)
                     Else
-                        Start = CInt([Stop] * CurrentSNPs(count).cM_Distance / sngChr_Len)
+                        Start = CInt(sngYScaler * CurrentSNPs(count).cM_Distance / sngChr_Len)
                     End If
                     tally += 1
                 End If
@@ -786,9 +786,9 @@ Public Class Stats
                 If blnMegabase Then
                     ' After the For loop, count is one past the upper bound, so count-1 is the
                     ' chromosome's last SNP.
-                    Last = CInt([Stop] * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
+                    Last = CInt(sngYScaler * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
                 Else
-                    Last = CInt([Stop] * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
+                    Last = CInt(sngYScaler * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
                 End If
                 gAffected.DrawLine(penLine, Index, Last, Index, Start)
             End If
@@ -814,9 +814,9 @@ Public Class Stats
                         End If
                         tally = 0
                         If blnMegabase Then
-                            Last = CInt([Stop] * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
+                            Last = CInt(sngYScaler * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
                         Else
-                            Last = CInt([Stop] * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
+                            Last = CInt(sngYScaler * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
                         End If
                         gUnaffected.DrawLine(penLine, Index, Last, Index, Start)
                     Else
@@ -825,9 +825,9 @@ Public Class Stats
                 ElseIf tally = 0 And Not CurrentSNPs(count).Heterozygous(IDNo.ToString) Then
                     'Start the counter here.
                     If blnMegabase Then
-                        Start = CInt([Stop] * CurrentSNPs(count).Mb_Distance / sngChr_Len)
+                        Start = CInt(sngYScaler * CurrentSNPs(count).Mb_Distance / sngChr_Len)
                     Else
-                        Start = CInt([Stop] * CurrentSNPs(count).cM_Distance / sngChr_Len)
+                        Start = CInt(sngYScaler * CurrentSNPs(count).cM_Distance / sngChr_Len)
                     End If
                     tally += 1
 
@@ -846,9 +846,9 @@ Public Class Stats
                 End If
                 tally = 0
                 If blnMegabase Then
-                    Last = CInt([Stop] * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
+                    Last = CInt(sngYScaler * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
                 Else
-                    Last = CInt([Stop] * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
+                    Last = CInt(sngYScaler * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
                 End If
                 gUnaffected.DrawLine(penLine, Index, Last, Index, Start)
 
