@@ -491,7 +491,7 @@ Public Class Stats
         Dim Counter As Integer
         Dim intY As Integer
         Dim fillBrush As New SolidBrush(System.Drawing.Color.LightBlue)
-        Dim Height As Integer
+        Dim Width As Integer
         Dim Floor As Integer
         Dim Start As Integer
         Dim intPos As Integer
@@ -507,8 +507,8 @@ Public Class Stats
         Dim Genotypes() As Integer
         Dim Index As Integer
 
-        ' Height holds the panel width here; it is the width of each fill.
-        Height = Me.picAffected.Width
+        ' Width holds the panel width here; it is the width of each fill.
+        Width = Me.picAffected.Width
         sngYScaler = Me.picAffected.Height
 
         If Chromo = 25 Then Chromo = 23
@@ -528,7 +528,7 @@ Public Class Stats
         ' 3 pixels spare. With no unaffecteds, SampleWidth stays 0.
         Try
             'find the width of the samples.
-            If UnAffectedIDs.Length > 0 Then SampleWidth = Height \ UnAffectedIDs.Length
+            If UnAffectedIDs.Length > 0 Then SampleWidth = Width \ UnAffectedIDs.Length
         Catch ex As Exception
 
         End Try
@@ -551,7 +551,7 @@ Public Class Stats
                     intY = CInt(sngYScaler * CurrentSNPs(Counter).cM_Distance / sngChr_Len)
                 End If
 
-                gAffected.FillRectangle(fillBrush, 0, Ceiling, Height, intY - Ceiling)
+                gAffected.FillRectangle(fillBrush, 0, Ceiling, Width, intY - Ceiling)
                 'Now cycle through the unaffected
                 Index = 0
                 ' Each unaffected individual has its own column. An error inside one is swallowed
@@ -618,11 +618,11 @@ Public Class Stats
         Dim Counter As Integer
         Dim intY As Integer
         Dim fillBrush As New SolidBrush(System.Drawing.Color.LightPink)
-        Dim Height As Integer
+        Dim Width As Integer
         Dim Start As Integer
         Dim sngYScaler As Single
 
-        Height = Me.picAffected.Width
+        Width = Me.picAffected.Width
         sngYScaler = Me.picAffected.Height
 
         If Chromo = 25 Then
@@ -654,7 +654,7 @@ Public Class Stats
                 End If
                 'Draw it irespective of whether or not the the another SNP is in the group
 
-                gaffected.FillRectangle(fillBrush, 0, Start, Height, intY - Start)
+                gaffected.FillRectangle(fillBrush, 0, Start, Width, intY - Start)
             End If
             'Now add or subtract counter so that the counter is at the floor.
             Counter -= CurrentSNPs(Counter).HomozygousRun
@@ -677,12 +677,12 @@ Public Class Stats
         Dim Start As Integer
         Dim sngYScaler As Single
         Dim IDNo As Integer
-        Dim Height As Single
+        Dim Width As Single
         Dim penLine As Pen
         Dim Index As Integer
         Dim Last As Integer
         Dim sngYMax As Single
-        Height = Me.picAffected.Width
+        Width = Me.picAffected.Width
         ' sngYScaler holds the panel height and is the Y scale for every row here.
         sngYScaler = Me.picAffected.Height
         sngYMax = Me.picAffected.Width - 10 'Real X scale adds 10, thats 2 lines.
