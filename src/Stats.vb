@@ -875,7 +875,7 @@ Public Class Stats
         Dim Counter2 As Integer
         Dim IntAL As Integer = AffectedIDs.GetUpperBound(0) + 1
         Dim IntUL As Integer = UnAffectedIDs.GetUpperBound(0) + 1
-        Dim LongHypotinusY As Integer
+        Dim intY As Integer
         Dim sngYScaler As Single = CSng(btmA.Height)
         Dim sngXScaler As Integer = btmA.Width
         Dim Sng_CellWidth_A As Integer
@@ -913,12 +913,12 @@ Public Class Stats
             For Counter2 = 0 To CurrentSNPs.GetUpperBound(0)
                 If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) = True Then
                     If blnMegabase Then
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
                     Else
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
                     'Found a start point now draw the line.
-                    gAffected.DrawLine(Pens.Black, Start, LongHypotinusY, Start + Sng_CellWidth_A, LongHypotinusY)
+                    gAffected.DrawLine(Pens.Black, Start, intY, Start + Sng_CellWidth_A, intY)
                 End If
             Next
             gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
@@ -932,12 +932,12 @@ Public Class Stats
             For Counter2 = 0 To CurrentSNPs.GetUpperBound(0)
                 If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) = True Then
                     If blnMegabase Then
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
                     Else
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
                     'Found a start point now draw the line.
-                    gUnaffected.DrawLine(Pens.Black, Unaffected, LongHypotinusY, Unaffected + sng_CellWidth_U, LongHypotinusY)
+                    gUnaffected.DrawLine(Pens.Black, Unaffected, intY, Unaffected + sng_CellWidth_U, intY)
                 End If
             Next
 
@@ -964,7 +964,7 @@ Public Class Stats
         Dim Counter2 As Integer
         Dim IntAL As Integer = AffectedIDs.GetUpperBound(0) + 1
         Dim IntUL As Integer = UnAffectedIDs.GetUpperBound(0) + 1
-        Dim LongHypotinusY As Integer
+        Dim intY As Integer
         Dim sngYScaler As Single = CSng(btmA.Height)
         Dim sngXScaler As Integer = btmA.Width
         Dim Sng_CellWidth_A As Integer
@@ -1003,11 +1003,11 @@ Public Class Stats
                 If CurrentSNPs(Counter2).NoCall(Individual.ToString) Then
                     'Found a start point now draw the line.
                     If blnMegabase Then
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
                     Else
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
-                    gAffected.DrawLine(Pens.Black, Start, LongHypotinusY, Start + Sng_CellWidth_A, LongHypotinusY)
+                    gAffected.DrawLine(Pens.Black, Start, intY, Start + Sng_CellWidth_A, intY)
                 End If
             Next
             gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
@@ -1022,11 +1022,11 @@ Public Class Stats
                 If CurrentSNPs(Counter2).NoCall(Individual.ToString) = True Then
                     'Found a start point now draw the line.
                     If blnMegabase Then
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
                     Else
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
-                    gUnaffected.DrawLine(Pens.Black, Unaffected, LongHypotinusY, Unaffected + sng_CellWidth_U, LongHypotinusY)
+                    gUnaffected.DrawLine(Pens.Black, Unaffected, intY, Unaffected + sng_CellWidth_U, intY)
                 End If
             Next
 
