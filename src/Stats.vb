@@ -1048,8 +1048,8 @@ Public Class Stats
         Dim ML As Integer
         Dim Counter As Integer
         Dim dMouse As Double
-        Dim dTempH As Double
-        Dim dTempL As Double
+        Dim dDistalH_bp As Double
+        Dim dDistalL_bp As Double
         Dim dDistalH_cM As Double
         Dim dDistalL_cM As Double
         Dim blnHTML As Boolean
@@ -1175,8 +1175,8 @@ Public Class Stats
             'in the bp and cM ranges.
             If Higher > 0 Then Higher -= 1
             If lower < CurrentSNPs.GetUpperBound(0) Then lower += 1
-            dTempH = CurrentSNPs(Higher).Mb_Distance
-            dTempL = CurrentSNPs(lower).Mb_Distance
+            dDistalH_bp = CurrentSNPs(Higher).Mb_Distance
+            dDistalL_bp = CurrentSNPs(lower).Mb_Distance
             dDistalH_cM = CurrentSNPs(Higher).cM_Distance
             dDistalL_cM = CurrentSNPs(lower).cM_Distance
 
@@ -1218,8 +1218,8 @@ Public Class Stats
 
             lower = ML
 
-            dTempH = CurrentSNPs(Higher).Mb_Distance
-            dTempL = CurrentSNPs(lower).Mb_Distance
+            dDistalH_bp = CurrentSNPs(Higher).Mb_Distance
+            dDistalL_bp = CurrentSNPs(lower).Mb_Distance
             dDistalH_cM = CurrentSNPs(Higher).cM_Distance
             dDistalL_cM = CurrentSNPs(lower).cM_Distance
         End If
@@ -1234,13 +1234,13 @@ Public Class Stats
         ' "N" groups digits and adds two decimals in the current culture, so 1234567 becomes
         ' "1,234,567.00" under en-US; only the page title uses it. The links and the text lines use
         ' "F0", which gives "1234567".
-        ChrIDA = "chr" & Chr_String & ":" & dTempH.ToString("N") & "-" & dTempL.ToString("N")
-        Str_Href = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "' target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "</a>"
-        Str_GoldPathed = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & Chr_String & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0")
-        streamer.WriteLine(vbCrLf & "Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0"))
-        streamer.WriteLine("GoldenPath string: chr" & Chr_String & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0") & " at http://genome.ucsc.edu/cgi-bin/hgTracks")
+        ChrIDA = "chr" & Chr_String & ":" & dDistalH_bp.ToString("N") & "-" & dDistalL_bp.ToString("N")
+        Str_Href = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dDistalH_bp.ToString("F0") & "&end=" & dDistalL_bp.ToString("F0") & "' target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dDistalH_bp.ToString("F0") & "&end=" & dDistalL_bp.ToString("F0") & "</a>"
+        Str_GoldPathed = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & Chr_String & ":" & dDistalH_bp.ToString("F0") & "-" & dDistalL_bp.ToString("F0")
+        streamer.WriteLine(vbCrLf & "Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dDistalH_bp.ToString("F0") & "&end=" & dDistalL_bp.ToString("F0"))
+        streamer.WriteLine("GoldenPath string: chr" & Chr_String & ":" & dDistalH_bp.ToString("F0") & "-" & dDistalL_bp.ToString("F0") & " at http://genome.ucsc.edu/cgi-bin/hgTracks")
         ' The region length is a difference of Mb_Distance values, which are base pairs.
-        streamer.WriteLine("This region is " & (dTempL - dTempH).ToString("F0") & "bps or " & (dDistalL_cM - dDistalH_cM).ToString("N") & "cM long")
+        streamer.WriteLine("This region is " & (dDistalL_bp - dDistalH_bp).ToString("F0") & "bps or " & (dDistalL_cM - dDistalH_cM).ToString("N") & "cM long")
         ' WebPage starts its table at the line beginning with "SNP", so this header must keep that
         ' start. Lines before it are left out of the page.
         streamer.WriteLine("SNP     " & vbTab & "Mb distance" & vbTab & "cM distance")
