@@ -31,7 +31,7 @@ Public Class Stats
     Private intFirst As Integer
     Private AffectedIDs() As Integer
     Private UnAffectedIDs() As Integer
-    Private intArray(,) As Integer
+    Private intQuota(,) As Integer
 
     'Buttons
     Private btmA As Bitmap
@@ -96,24 +96,24 @@ Public Class Stats
         UnAffectedIDs = UnAffectedID
         If Job = frmChromosome.SNPJob.Patient Then
             'Get the quota of the current chromosome.
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
             Me.Text = "Homozygous regions on " & strChromo
 
         ElseIf Job = frmChromosome.SNPJob.HeteroSNP Then
             Me.Text = "Heterozygous SNPs on " & strChromo & "."
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
 
         ElseIf Job = frmChromosome.SNPJob.NoCallSNP Then
             Me.Text = "'NoCall' SNPs on " & strChromo & "."
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
 
         ElseIf Job = frmChromosome.SNPJob.Average Then
             Me.Text = "Heterozygous SNP density on " & strChromo & "."
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
 
         Else
             Me.Text = "Graphic of Chromosome " & strChromo
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
 
         End If
         ThisChromo = Chromo
