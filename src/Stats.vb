@@ -266,7 +266,7 @@ Public Class Stats
             Next thisSNP
 
             'Now scale the array to the largest.
-            sngZ = CSng(sngXScaler / imax)
+            sngZ = sngXScaler / imax
             ' imax is the largest total of either group, so both panels share one horizontal
             ' scale. With a width of 178 and imax of 356, sngZ is 0.5, and a row with 40 common
             ' homozygotes gets a 20-pixel segment.
@@ -1105,7 +1105,7 @@ Public Class Stats
         If blnMegabase Then
             ' This reverses the drawing scale: clicking row 271 of 542 on a chromosome whose last
             ' SNP is at 200 cM gives 100 cM.
-            dMouse = CDbl(e.Y * sngChr_Len / CType(sender, PictureBox).Height)
+            dMouse = e.Y * sngChr_Len / CType(sender, PictureBox).Height
             'Search for the first value in Lowest to Highest order above the mouse up point.
             For Counter = 1 To CurrentSNPs.GetUpperBound(0)
                 ' The search starts at index 1 and stops at the first SNP past the click. If none
@@ -1140,7 +1140,7 @@ Public Class Stats
                 Higher = lower - 1
             End If
         Else
-            dMouse = CDbl(e.Y * sngChr_Len / CType(sender, PictureBox).Height)
+            dMouse = e.Y * sngChr_Len / CType(sender, PictureBox).Height
 
             'Search for the first value in Lowest to Highest order above the mouse up point.
             For Counter = 1 To CurrentSNPs.GetUpperBound(0)
