@@ -870,8 +870,8 @@ Public Class Stats
 
         Dim gAffected As Graphics = Graphics.FromImage(btmA)
         Dim gUnaffected As Graphics = Graphics.FromImage(btmU)
-        Dim Start As Integer
-        Dim Unaffected As Integer
+        Dim sngX_A As Integer
+        Dim sngX_U As Integer
         Dim Counter2 As Integer
         Dim IntAL As Integer = AffectedIDs.GetUpperBound(0) + 1
         Dim IntUL As Integer = UnAffectedIDs.GetUpperBound(0) + 1
@@ -918,13 +918,13 @@ Public Class Stats
                         intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
                     'Found a start point now draw the line.
-                    gAffected.DrawLine(Pens.Black, Start, intY, Start + Sng_CellWidth_A, intY)
+                    gAffected.DrawLine(Pens.Black, sngX_A, intY, sngX_A + Sng_CellWidth_A, intY)
                 End If
             Next
-            gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
-            Start += Sng_CellWidth_A
+            gAffected.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
+            sngX_A += Sng_CellWidth_A
         Next
-        gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
+        gAffected.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
 
         'Repeat for the unaffecteds.
         For Each Individual In UnAffectedIDs
@@ -937,15 +937,15 @@ Public Class Stats
                         intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
                     'Found a start point now draw the line.
-                    gUnaffected.DrawLine(Pens.Black, Unaffected, intY, Unaffected + sng_CellWidth_U, intY)
+                    gUnaffected.DrawLine(Pens.Black, sngX_U, intY, sngX_U + sng_CellWidth_U, intY)
                 End If
             Next
 
-            gUnaffected.DrawLine(Pens.Black, CSng(Unaffected), 0, CSng(Unaffected), sngYScaler)
-            Unaffected += sng_CellWidth_U
+            gUnaffected.DrawLine(Pens.Black, CSng(sngX_U), 0, CSng(sngX_U), sngYScaler)
+            sngX_U += sng_CellWidth_U
 
         Next
-        gUnaffected.DrawLine(Pens.Black, CSng(Unaffected), 0, CSng(Unaffected), sngYScaler)
+        gUnaffected.DrawLine(Pens.Black, CSng(sngX_U), 0, CSng(sngX_U), sngYScaler)
 
         Me.picAffected.Image = btmA
         Me.picUnaffected.Image = btmU
@@ -959,8 +959,8 @@ Public Class Stats
         btmU = New Bitmap(Me.picAffected.Width, Me.picAffected.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Dim gAffected As Graphics = Graphics.FromImage(btmA)
         Dim gUnaffected As Graphics = Graphics.FromImage(btmU)
-        Dim Start As Integer
-        Dim Unaffected As Integer
+        Dim sngX_A As Integer
+        Dim sngX_U As Integer
         Dim Counter2 As Integer
         Dim IntAL As Integer = AffectedIDs.GetUpperBound(0) + 1
         Dim IntUL As Integer = UnAffectedIDs.GetUpperBound(0) + 1
@@ -1007,13 +1007,13 @@ Public Class Stats
                     Else
                         intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
-                    gAffected.DrawLine(Pens.Black, Start, intY, Start + Sng_CellWidth_A, intY)
+                    gAffected.DrawLine(Pens.Black, sngX_A, intY, sngX_A + Sng_CellWidth_A, intY)
                 End If
             Next
-            gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
-            Start += Sng_CellWidth_A
+            gAffected.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
+            sngX_A += Sng_CellWidth_A
         Next
-        gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
+        gAffected.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
 
         For Each Individual In UnAffectedIDs
 
@@ -1026,15 +1026,15 @@ Public Class Stats
                     Else
                         intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
-                    gUnaffected.DrawLine(Pens.Black, Unaffected, intY, Unaffected + sng_CellWidth_U, intY)
+                    gUnaffected.DrawLine(Pens.Black, sngX_U, intY, sngX_U + sng_CellWidth_U, intY)
                 End If
             Next
 
-            gUnaffected.DrawLine(Pens.Black, CSng(Unaffected), 0, CSng(Unaffected), sngYScaler)
-            Unaffected += sng_CellWidth_U
+            gUnaffected.DrawLine(Pens.Black, CSng(sngX_U), 0, CSng(sngX_U), sngYScaler)
+            sngX_U += sng_CellWidth_U
 
         Next
-        gUnaffected.DrawLine(Pens.Black, CSng(Unaffected), 0, CSng(Unaffected), sngYScaler)
+        gUnaffected.DrawLine(Pens.Black, CSng(sngX_U), 0, CSng(sngX_U), sngYScaler)
 
         Me.picAffected.Image = btmA
         Me.picUnaffected.Image = btmU
