@@ -31,7 +31,7 @@ Public Class Stats
     Private intFirst As Integer
     Private AffectedIDs() As Integer
     Private UnAffectedIDs() As Integer
-    Private intArray(,) As Integer
+    Private intQuota(,) As Integer
 
     'Buttons
     Private btmA As Bitmap
@@ -96,24 +96,24 @@ Public Class Stats
         UnAffectedIDs = UnAffectedID
         If Job = frmChromosome.SNPJob.Patient Then
             'Get the quota of the current chromosome.
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
             Me.Text = "Homozygous regions on " & strChromo
 
         ElseIf Job = frmChromosome.SNPJob.HeteroSNP Then
             Me.Text = "Heterozygous SNPs on " & strChromo & "."
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
 
         ElseIf Job = frmChromosome.SNPJob.NoCallSNP Then
             Me.Text = "'NoCall' SNPs on " & strChromo & "."
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
 
         ElseIf Job = frmChromosome.SNPJob.Average Then
             Me.Text = "Heterozygous SNP density on " & strChromo & "."
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
 
         Else
             Me.Text = "Graphic of Chromosome " & strChromo
-            intArray = Quota(Chromosome)
+            intQuota = Quota(Chromosome)
 
         End If
         ThisChromo = Chromo
@@ -152,14 +152,14 @@ Public Class Stats
         'Running tallies for the bar chart. The common homozygotes are at the start,
         'the heterozygotes next, then the rare homozygotes and the no calls at the end, that way
         'consistantly scaled lines can be followed along the bar chart diagonally.
-        Dim dogA As Integer
-        Dim dogAB As Integer
-        Dim dogBB As Integer
-        Dim dogNC As Integer
-        Dim dogUA As Integer
-        Dim dogUAB As Integer
-        Dim dogUBB As Integer
-        Dim dogUNC As Integer
+        Dim intACommon As Integer
+        Dim intAHetero As Integer
+        Dim intARare As Integer
+        Dim intANoCall As Integer
+        Dim intUCommon As Integer
+        Dim intUHetero As Integer
+        Dim intURare As Integer
+        Dim intUNoCall As Integer
         Dim thisSNP As SNP
         Dim intPostion As Integer
         Dim intUT(4) As Integer 'Tally for Unaffected individuals.
@@ -208,14 +208,14 @@ Public Class Stats
                 ' runs from one sum to the next.
                 If intPostion <> intLast Then
                     'Finished with one SNP, time for the next.
-                    intChart(0, Index) = dogA
-                    intChart(1, Index) = dogAB + dogA
-                    intChart(2, Index) = dogBB + dogAB + dogA
-                    intChart(3, Index) = dogBB + dogAB + dogA + dogNC
-                    intChart(4, Index) = dogUA
-                    intChart(5, Index) = dogUAB + dogUA
-                    intChart(6, Index) = dogUBB + dogUAB + dogUA
-                    intChart(7, Index) = dogUBB + dogUAB + dogUA + dogUNC
+                    intChart(0, Index) = intACommon
+                    intChart(1, Index) = intAHetero + intACommon
+                    intChart(2, Index) = intARare + intAHetero + intACommon
+                    intChart(3, Index) = intARare + intAHetero + intACommon + intANoCall
+                    intChart(4, Index) = intUCommon
+                    intChart(5, Index) = intUHetero + intUCommon
+                    intChart(6, Index) = intURare + intUHetero + intUCommon
+                    intChart(7, Index) = intURare + intUHetero + intUCommon + intUNoCall
                     intLast = intPostion
                     intChart(8, Index) = intLast
                     'Find the largest
@@ -227,14 +227,14 @@ Public Class Stats
                         imax = intChart(7, Index)
                     End If
                     Index += 1
-                    dogA = 0
-                    dogBB = 0
-                    dogAB = 0
-                    dogNC = 0
-                    dogUA = 0
-                    dogUBB = 0
-                    dogUAB = 0
-                    dogUNC = 0
+                    intACommon = 0
+                    intARare = 0
+                    intAHetero = 0
+                    intANoCall = 0
+                    intUCommon = 0
+                    intURare = 0
+                    intUHetero = 0
+                    intUNoCall = 0
 
                 End If
 
@@ -245,28 +245,28 @@ Public Class Stats
                 ' as the common one. The unaffected tallies follow the same choice, so both panels
                 ' colour a given allele alike. Index 0 of the count arrays is not used.
                 If intATotals(1) >= intATotals(2) Then
-                    dogA += intATotals(1)
-                    dogBB += intATotals(2)
-                    dogAB += intATotals(3)
-                    dogNC += intATotals(4)
-                    dogUA += intUT(1)
-                    dogUBB += intUT(2)
-                    dogUAB += intUT(3)
-                    dogUNC += intUT(4)
+                    intACommon += intATotals(1)
+                    intARare += intATotals(2)
+                    intAHetero += intATotals(3)
+                    intANoCall += intATotals(4)
+                    intUCommon += intUT(1)
+                    intURare += intUT(2)
+                    intUHetero += intUT(3)
+                    intUNoCall += intUT(4)
                 Else
-                    dogA += intATotals(2)
-                    dogBB += intATotals(1)
-                    dogAB += intATotals(3)
-                    dogNC += intATotals(4)
-                    dogUA += intUT(2)
-                    dogUBB += intUT(1)
-                    dogUAB += intUT(3)
-                    dogUNC += intUT(4)
+                    intACommon += intATotals(2)
+                    intARare += intATotals(1)
+                    intAHetero += intATotals(3)
+                    intANoCall += intATotals(4)
+                    intUCommon += intUT(2)
+                    intURare += intUT(1)
+                    intUHetero += intUT(3)
+                    intUNoCall += intUT(4)
                 End If
             Next thisSNP
 
             'Now scale the array to the largest.
-            sngZ = CSng(sngXScaler / imax)
+            sngZ = sngXScaler / imax
             ' imax is the largest total of either group, so both panels share one horizontal
             ' scale. With a width of 178 and imax of 356, sngZ is 0.5, and a row with 40 common
             ' homozygotes gets a 20-pixel segment.
@@ -299,7 +299,7 @@ Public Class Stats
         Dim gA As Graphics = Graphics.FromImage(btmA)
         Dim gU As Graphics = Graphics.FromImage(btmU)
         Dim Counter As Integer
-        Dim Total As Integer
+        Dim Individual As Integer
         Dim sng_CellWidth_A As Integer
         Dim sng_CellWidth_U As Integer
         Dim sngX_A As Integer
@@ -335,7 +335,7 @@ Public Class Stats
 
         ReDim Points(btmA.Height)
         Counter = 1
-        For Each Total In AffectedIDs
+        For Each Individual In AffectedIDs
             'reset the HetCountArray
             For Counter2 = 0 To btmA.Height - 1
                 ' -1 marks a row that holds no SNP.
@@ -361,10 +361,10 @@ Public Class Stats
                     intLastY = Y
                     Int_color = 0
                     ' Heterozygous is looked up by the individual's ID as text.
-                    If CurrentSNPs(Counter2).Heterozygous(Total.ToString) Then Int_color = 1
+                    If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) Then Int_color = 1
                     Counter = 1
                 Else
-                    If CurrentSNPs(Counter2).Heterozygous(Total.ToString) Then Int_color += 1
+                    If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) Then Int_color += 1
                     Counter += 1
                 End If
             Next Counter2
@@ -393,7 +393,7 @@ Public Class Stats
         gA.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
 
         'Repeat for the unaffecteds.
-        For Each Total In UnAffectedIDs
+        For Each Individual In UnAffectedIDs
             'reset the HetCountArray
             For Counter2 = 0 To btmA.Height - 1
                 Points(Counter2) = -1
@@ -414,10 +414,10 @@ Public Class Stats
                     If Points(intLastY) > 255 Then Points(intLastY) = 255
                     intLastY = Y
                     Int_color = 0
-                    If CurrentSNPs(Counter2).Heterozygous(Total.ToString) Then Int_color = 1
+                    If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) Then Int_color = 1
                     Counter = 1
                 Else
-                    If CurrentSNPs(Counter2).Heterozygous(Total.ToString) Then Int_color += 1
+                    If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) Then Int_color += 1
                     Counter += 1
                 End If
             Next Counter2
@@ -491,24 +491,24 @@ Public Class Stats
         Dim Counter As Integer
         Dim intY As Integer
         Dim fillBrush As New SolidBrush(System.Drawing.Color.LightBlue)
-        Dim Height As Integer
+        Dim Width As Integer
         Dim Floor As Integer
         Dim Start As Integer
         Dim intPos As Integer
         Dim sngYScaler As Single
         Dim Counter2 As Integer
-        Dim Counter3 As Integer
+        Dim IDNo As Integer
         Dim Counter4 As Integer
         Dim Ceiling As Integer
         Dim SampleWidth As Integer
-        Dim Affected As Integer
-        Dim Unaffected As Integer
+        Dim intMatched As Integer
+        Dim intCalled As Integer
         Dim Genotype As Integer
         Dim Genotypes() As Integer
         Dim Index As Integer
 
-        ' Height holds the panel width here; it is the width of each fill.
-        Height = Me.picAffected.Width
+        ' Width holds the panel width here; it is the width of each fill.
+        Width = Me.picAffected.Width
         sngYScaler = Me.picAffected.Height
 
         If Chromo = 25 Then Chromo = 23
@@ -528,7 +528,7 @@ Public Class Stats
         ' 3 pixels spare. With no unaffecteds, SampleWidth stays 0.
         Try
             'find the width of the samples.
-            If UnAffectedIDs.Length > 0 Then SampleWidth = Height \ UnAffectedIDs.Length
+            If UnAffectedIDs.Length > 0 Then SampleWidth = Width \ UnAffectedIDs.Length
         Catch ex As Exception
 
         End Try
@@ -551,17 +551,17 @@ Public Class Stats
                     intY = CInt(sngYScaler * CurrentSNPs(Counter).cM_Distance / sngChr_Len)
                 End If
 
-                gAffected.FillRectangle(fillBrush, 0, Ceiling, Height, intY - Ceiling)
+                gAffected.FillRectangle(fillBrush, 0, Ceiling, Width, intY - Ceiling)
                 'Now cycle through the unaffected
                 Index = 0
                 ' Each unaffected individual has its own column. An error inside one is swallowed
                 ' so the rest are still drawn.
-                For Each Counter3 In UnAffectedIDs
+                For Each IDNo In UnAffectedIDs
                     'Check from the bottom up.
                     Try
                         Counter2 = Ceiling
-                        Unaffected = 0
-                        Affected = 0
+                        intCalled = 0
+                        intMatched = 0
                         For Counter4 = Start To Floor
 
                             If blnMegabase Then
@@ -576,13 +576,13 @@ Public Class Stats
                             If intPos <> Counter2 Then
                                 'Finished with one snp, time to move on. But first, analyze it. It has to be at
                                 'least 10 in range with affecteds similar.
-                                If Unaffected > 10 AndAlso Affected / Unaffected > 0.95 Then
+                                If intCalled > 10 AndAlso intMatched / intCalled > 0.95 Then
                                     'Looks like a good region, put it in the daily doings.
                                     gUnaffected.FillRectangle(fillBrush, SampleWidth * Index, Counter2, SampleWidth, intPos - Counter2)
                                 End If
                                 Counter2 = intPos
-                                Unaffected = 0  'The event might not have happened
-                                Affected = 0
+                                intCalled = 0  'The event might not have happened
+                                intMatched = 0
                             End If
 
                             'Analyze the snp. Is it helpful?
@@ -594,8 +594,8 @@ Public Class Stats
                             ' must list individuals in that same order.
                             If Genotype > 0 AndAlso Genotype < 4 AndAlso Genotypes(Index) > 0 AndAlso Genotypes(Index) < 4 Then
                                 'Records from both groups. Calculate and save
-                                Unaffected += 1
-                                If Genotype = Genotypes(Index) Then Affected += 1
+                                intCalled += 1
+                                If Genotype = Genotypes(Index) Then intMatched += 1
 
                             End If
                         Next
@@ -618,11 +618,11 @@ Public Class Stats
         Dim Counter As Integer
         Dim intY As Integer
         Dim fillBrush As New SolidBrush(System.Drawing.Color.LightPink)
-        Dim Height As Integer
+        Dim Width As Integer
         Dim Start As Integer
         Dim sngYScaler As Single
 
-        Height = Me.picAffected.Width
+        Width = Me.picAffected.Width
         sngYScaler = Me.picAffected.Height
 
         If Chromo = 25 Then
@@ -654,7 +654,7 @@ Public Class Stats
                 End If
                 'Draw it irespective of whether or not the the another SNP is in the group
 
-                gaffected.FillRectangle(fillBrush, 0, Start, Height, intY - Start)
+                gaffected.FillRectangle(fillBrush, 0, Start, Width, intY - Start)
             End If
             'Now add or subtract counter so that the counter is at the floor.
             Counter -= CurrentSNPs(Counter).HomozygousRun
@@ -675,16 +675,16 @@ Public Class Stats
         Dim count As Integer
         Dim tally As Integer
         Dim Start As Integer
-        Dim [Stop] As Single
+        Dim sngYScaler As Single
         Dim IDNo As Integer
-        Dim Height As Single
+        Dim Width As Single
         Dim penLine As Pen
         Dim Index As Integer
         Dim Last As Integer
         Dim sngYMax As Single
-        Height = Me.picAffected.Width
-        ' [Stop] holds the panel height and is the Y scale for every row here.
-        [Stop] = Me.picAffected.Height
+        Width = Me.picAffected.Width
+        ' sngYScaler holds the panel height and is the Y scale for every row here.
+        sngYScaler = Me.picAffected.Height
         sngYMax = Me.picAffected.Width - 10 'Real X scale adds 10, thats 2 lines.
         If Chromo = 25 Then
             Chromo = 23
@@ -749,9 +749,9 @@ Public Class Stats
                         If blnMegabase Then
                             ' count-1 is the last homozygous SNP before the heterozygote, so the
                             ' line spans from the run's first row to that SNP's row.
-                            Last = CInt([Stop] * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
+                            Last = CInt(sngYScaler * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
                         Else
-                            Last = CInt([Stop] * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
+                            Last = CInt(sngYScaler * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
                         End If
                         gAffected.DrawLine(penLine, Index, Last, Index, Start)
                     Else
@@ -760,9 +760,9 @@ Public Class Stats
                 ElseIf tally = 0 And Not CurrentSNPs(count).Heterozygous(IDNo.ToString) Then
                     'Start the counter here.
                     If blnMegabase Then
-                        Start = CInt([Stop] * CurrentSNPs(count).Mb_Distance / sngChr_Len)
+                        Start = CInt(sngYScaler * CurrentSNPs(count).Mb_Distance / sngChr_Len)
                     Else
-                        Start = CInt([Stop] * CurrentSNPs(count).cM_Distance / sngChr_Len)
+                        Start = CInt(sngYScaler * CurrentSNPs(count).cM_Distance / sngChr_Len)
                     End If
                     tally += 1
                 End If
@@ -786,9 +786,9 @@ Public Class Stats
                 If blnMegabase Then
                     ' After the For loop, count is one past the upper bound, so count-1 is the
                     ' chromosome's last SNP.
-                    Last = CInt([Stop] * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
+                    Last = CInt(sngYScaler * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
                 Else
-                    Last = CInt([Stop] * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
+                    Last = CInt(sngYScaler * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
                 End If
                 gAffected.DrawLine(penLine, Index, Last, Index, Start)
             End If
@@ -814,9 +814,9 @@ Public Class Stats
                         End If
                         tally = 0
                         If blnMegabase Then
-                            Last = CInt([Stop] * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
+                            Last = CInt(sngYScaler * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
                         Else
-                            Last = CInt([Stop] * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
+                            Last = CInt(sngYScaler * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
                         End If
                         gUnaffected.DrawLine(penLine, Index, Last, Index, Start)
                     Else
@@ -825,9 +825,9 @@ Public Class Stats
                 ElseIf tally = 0 And Not CurrentSNPs(count).Heterozygous(IDNo.ToString) Then
                     'Start the counter here.
                     If blnMegabase Then
-                        Start = CInt([Stop] * CurrentSNPs(count).Mb_Distance / sngChr_Len)
+                        Start = CInt(sngYScaler * CurrentSNPs(count).Mb_Distance / sngChr_Len)
                     Else
-                        Start = CInt([Stop] * CurrentSNPs(count).cM_Distance / sngChr_Len)
+                        Start = CInt(sngYScaler * CurrentSNPs(count).cM_Distance / sngChr_Len)
                     End If
                     tally += 1
 
@@ -846,9 +846,9 @@ Public Class Stats
                 End If
                 tally = 0
                 If blnMegabase Then
-                    Last = CInt([Stop] * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
+                    Last = CInt(sngYScaler * CurrentSNPs(count - 1).Mb_Distance / sngChr_Len)
                 Else
-                    Last = CInt([Stop] * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
+                    Last = CInt(sngYScaler * CurrentSNPs(count - 1).cM_Distance / sngChr_Len)
                 End If
                 gUnaffected.DrawLine(penLine, Index, Last, Index, Start)
 
@@ -870,12 +870,12 @@ Public Class Stats
 
         Dim gAffected As Graphics = Graphics.FromImage(btmA)
         Dim gUnaffected As Graphics = Graphics.FromImage(btmU)
-        Dim Start As Integer
-        Dim Unaffected As Integer
+        Dim sngX_A As Integer
+        Dim sngX_U As Integer
         Dim Counter2 As Integer
         Dim IntAL As Integer = AffectedIDs.GetUpperBound(0) + 1
         Dim IntUL As Integer = UnAffectedIDs.GetUpperBound(0) + 1
-        Dim LongHypotinusY As Integer
+        Dim intY As Integer
         Dim sngYScaler As Single = CSng(btmA.Height)
         Dim sngXScaler As Integer = btmA.Width
         Dim Sng_CellWidth_A As Integer
@@ -913,18 +913,18 @@ Public Class Stats
             For Counter2 = 0 To CurrentSNPs.GetUpperBound(0)
                 If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) = True Then
                     If blnMegabase Then
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
                     Else
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
                     'Found a start point now draw the line.
-                    gAffected.DrawLine(Pens.Black, Start, LongHypotinusY, Start + Sng_CellWidth_A, LongHypotinusY)
+                    gAffected.DrawLine(Pens.Black, sngX_A, intY, sngX_A + Sng_CellWidth_A, intY)
                 End If
             Next
-            gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
-            Start += Sng_CellWidth_A
+            gAffected.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
+            sngX_A += Sng_CellWidth_A
         Next
-        gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
+        gAffected.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
 
         'Repeat for the unaffecteds.
         For Each Individual In UnAffectedIDs
@@ -932,20 +932,20 @@ Public Class Stats
             For Counter2 = 0 To CurrentSNPs.GetUpperBound(0)
                 If CurrentSNPs(Counter2).Heterozygous(Individual.ToString) = True Then
                     If blnMegabase Then
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
                     Else
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
                     'Found a start point now draw the line.
-                    gUnaffected.DrawLine(Pens.Black, Unaffected, LongHypotinusY, Unaffected + sng_CellWidth_U, LongHypotinusY)
+                    gUnaffected.DrawLine(Pens.Black, sngX_U, intY, sngX_U + sng_CellWidth_U, intY)
                 End If
             Next
 
-            gUnaffected.DrawLine(Pens.Black, CSng(Unaffected), 0, CSng(Unaffected), sngYScaler)
-            Unaffected += sng_CellWidth_U
+            gUnaffected.DrawLine(Pens.Black, CSng(sngX_U), 0, CSng(sngX_U), sngYScaler)
+            sngX_U += sng_CellWidth_U
 
         Next
-        gUnaffected.DrawLine(Pens.Black, CSng(Unaffected), 0, CSng(Unaffected), sngYScaler)
+        gUnaffected.DrawLine(Pens.Black, CSng(sngX_U), 0, CSng(sngX_U), sngYScaler)
 
         Me.picAffected.Image = btmA
         Me.picUnaffected.Image = btmU
@@ -959,12 +959,12 @@ Public Class Stats
         btmU = New Bitmap(Me.picAffected.Width, Me.picAffected.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Dim gAffected As Graphics = Graphics.FromImage(btmA)
         Dim gUnaffected As Graphics = Graphics.FromImage(btmU)
-        Dim Start As Integer
-        Dim Unaffected As Integer
+        Dim sngX_A As Integer
+        Dim sngX_U As Integer
         Dim Counter2 As Integer
         Dim IntAL As Integer = AffectedIDs.GetUpperBound(0) + 1
         Dim IntUL As Integer = UnAffectedIDs.GetUpperBound(0) + 1
-        Dim LongHypotinusY As Integer
+        Dim intY As Integer
         Dim sngYScaler As Single = CSng(btmA.Height)
         Dim sngXScaler As Integer = btmA.Width
         Dim Sng_CellWidth_A As Integer
@@ -1003,17 +1003,17 @@ Public Class Stats
                 If CurrentSNPs(Counter2).NoCall(Individual.ToString) Then
                     'Found a start point now draw the line.
                     If blnMegabase Then
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
                     Else
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
-                    gAffected.DrawLine(Pens.Black, Start, LongHypotinusY, Start + Sng_CellWidth_A, LongHypotinusY)
+                    gAffected.DrawLine(Pens.Black, sngX_A, intY, sngX_A + Sng_CellWidth_A, intY)
                 End If
             Next
-            gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
-            Start += Sng_CellWidth_A
+            gAffected.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
+            sngX_A += Sng_CellWidth_A
         Next
-        gAffected.DrawLine(Pens.Black, CSng(Start), 0, CSng(Start), sngYScaler)
+        gAffected.DrawLine(Pens.Black, CSng(sngX_A), 0, CSng(sngX_A), sngYScaler)
 
         For Each Individual In UnAffectedIDs
 
@@ -1022,19 +1022,19 @@ Public Class Stats
                 If CurrentSNPs(Counter2).NoCall(Individual.ToString) = True Then
                     'Found a start point now draw the line.
                     If blnMegabase Then
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).Mb_Distance / sngChr_Len)
                     Else
-                        LongHypotinusY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
+                        intY = CInt(sngYScaler * CurrentSNPs(Counter2).cM_Distance / sngChr_Len)
                     End If
-                    gUnaffected.DrawLine(Pens.Black, Unaffected, LongHypotinusY, Unaffected + sng_CellWidth_U, LongHypotinusY)
+                    gUnaffected.DrawLine(Pens.Black, sngX_U, intY, sngX_U + sng_CellWidth_U, intY)
                 End If
             Next
 
-            gUnaffected.DrawLine(Pens.Black, CSng(Unaffected), 0, CSng(Unaffected), sngYScaler)
-            Unaffected += sng_CellWidth_U
+            gUnaffected.DrawLine(Pens.Black, CSng(sngX_U), 0, CSng(sngX_U), sngYScaler)
+            sngX_U += sng_CellWidth_U
 
         Next
-        gUnaffected.DrawLine(Pens.Black, CSng(Unaffected), 0, CSng(Unaffected), sngYScaler)
+        gUnaffected.DrawLine(Pens.Black, CSng(sngX_U), 0, CSng(sngX_U), sngYScaler)
 
         Me.picAffected.Image = btmA
         Me.picUnaffected.Image = btmU
@@ -1048,8 +1048,8 @@ Public Class Stats
         Dim ML As Integer
         Dim Counter As Integer
         Dim dMouse As Double
-        Dim dTempH As Double
-        Dim dTempL As Double
+        Dim dDistalH_bp As Double
+        Dim dDistalL_bp As Double
         Dim dDistalH_cM As Double
         Dim dDistalL_cM As Double
         Dim blnHTML As Boolean
@@ -1105,7 +1105,7 @@ Public Class Stats
         If blnMegabase Then
             ' This reverses the drawing scale: clicking row 271 of 542 on a chromosome whose last
             ' SNP is at 200 cM gives 100 cM.
-            dMouse = CDbl(e.Y * sngChr_Len / CType(sender, PictureBox).Height)
+            dMouse = e.Y * sngChr_Len / CType(sender, PictureBox).Height
             'Search for the first value in Lowest to Highest order above the mouse up point.
             For Counter = 1 To CurrentSNPs.GetUpperBound(0)
                 ' The search starts at index 1 and stops at the first SNP past the click. If none
@@ -1140,7 +1140,7 @@ Public Class Stats
                 Higher = lower - 1
             End If
         Else
-            dMouse = CDbl(e.Y * sngChr_Len / CType(sender, PictureBox).Height)
+            dMouse = e.Y * sngChr_Len / CType(sender, PictureBox).Height
 
             'Search for the first value in Lowest to Highest order above the mouse up point.
             For Counter = 1 To CurrentSNPs.GetUpperBound(0)
@@ -1175,8 +1175,8 @@ Public Class Stats
             'in the bp and cM ranges.
             If Higher > 0 Then Higher -= 1
             If lower < CurrentSNPs.GetUpperBound(0) Then lower += 1
-            dTempH = CurrentSNPs(Higher).Mb_Distance
-            dTempL = CurrentSNPs(lower).Mb_Distance
+            dDistalH_bp = CurrentSNPs(Higher).Mb_Distance
+            dDistalL_bp = CurrentSNPs(lower).Mb_Distance
             dDistalH_cM = CurrentSNPs(Higher).cM_Distance
             dDistalL_cM = CurrentSNPs(lower).cM_Distance
 
@@ -1218,8 +1218,8 @@ Public Class Stats
 
             lower = ML
 
-            dTempH = CurrentSNPs(Higher).Mb_Distance
-            dTempL = CurrentSNPs(lower).Mb_Distance
+            dDistalH_bp = CurrentSNPs(Higher).Mb_Distance
+            dDistalL_bp = CurrentSNPs(lower).Mb_Distance
             dDistalH_cM = CurrentSNPs(Higher).cM_Distance
             dDistalL_cM = CurrentSNPs(lower).cM_Distance
         End If
@@ -1234,13 +1234,13 @@ Public Class Stats
         ' "N" groups digits and adds two decimals in the current culture, so 1234567 becomes
         ' "1,234,567.00" under en-US; only the page title uses it. The links and the text lines use
         ' "F0", which gives "1234567".
-        ChrIDA = "chr" & Chr_String & ":" & dTempH.ToString("N") & "-" & dTempL.ToString("N")
-        Str_Href = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "' target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0") & "</a>"
-        Str_GoldPathed = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & Chr_String & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0")
-        streamer.WriteLine(vbCrLf & "Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dTempH.ToString("F0") & "&end=" & dTempL.ToString("F0"))
-        streamer.WriteLine("GoldenPath string: chr" & Chr_String & ":" & dTempH.ToString("F0") & "-" & dTempL.ToString("F0") & " at http://genome.ucsc.edu/cgi-bin/hgTracks")
+        ChrIDA = "chr" & Chr_String & ":" & dDistalH_bp.ToString("N") & "-" & dDistalL_bp.ToString("N")
+        Str_Href = "<a href = 'http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dDistalH_bp.ToString("F0") & "&end=" & dDistalL_bp.ToString("F0") & "' target = _blank>Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dDistalH_bp.ToString("F0") & "&end=" & dDistalL_bp.ToString("F0") & "</a>"
+        Str_GoldPathed = "<a href = 'http://genome.ucsc.edu/cgi-bin/hgTracks' target = _blank>http://genome.ucsc.edu/cgi-bin/hgTracks</a> GoldenPath string: chr" & Chr_String & ":" & dDistalH_bp.ToString("F0") & "-" & dDistalL_bp.ToString("F0")
+        streamer.WriteLine(vbCrLf & "Ensemble string: http://www.ensembl.org/Homo_sapiens/contigview?chr=" & Chr_String & "&Region=&start=" & dDistalH_bp.ToString("F0") & "&end=" & dDistalL_bp.ToString("F0"))
+        streamer.WriteLine("GoldenPath string: chr" & Chr_String & ":" & dDistalH_bp.ToString("F0") & "-" & dDistalL_bp.ToString("F0") & " at http://genome.ucsc.edu/cgi-bin/hgTracks")
         ' The region length is a difference of Mb_Distance values, which are base pairs.
-        streamer.WriteLine("This region is " & (dTempL - dTempH).ToString("F0") & "bps or " & (dDistalL_cM - dDistalH_cM).ToString("N") & "cM long")
+        streamer.WriteLine("This region is " & (dDistalL_bp - dDistalH_bp).ToString("F0") & "bps or " & (dDistalL_cM - dDistalH_cM).ToString("N") & "cM long")
         ' WebPage starts its table at the line beginning with "SNP", so this header must keep that
         ' start. Lines before it are left out of the page.
         streamer.WriteLine("SNP     " & vbTab & "Mb distance" & vbTab & "cM distance")
