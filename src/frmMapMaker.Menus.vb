@@ -221,20 +221,20 @@ Partial Public Class frmMapMaker
 
     Private Sub AddPatient(ByVal Data() As String)
 
-        Dim p, sFamily, sFirstName, sLastName, sSurname, sGender, sFile1, sFile2, sAffection, sID As String
+        Dim p, sFather, sMother, sFirstName, sLastName, sGender, sFile1, sFile2, sAffection, sID As String
         Dim ID As Integer
         Dim Affection As Boolean
         Dim mPerson As Person
 
 
         ' Field order is ID, father, mother, gender, first name, surname, affection and first
-        ' file, with an optional second file. The variable names do not follow that order.
+        ' file, with an optional second file.
         p = Data(0)
-        sFamily = Data(1)
-        sFirstName = Data(2)
+        sFather = Data(1)
+        sMother = Data(2)
         sGender = Data(3)
-        sLastName = Data(4)
-        sSurname = Data(5)
+        sFirstName = Data(4)
+        sLastName = Data(5)
         sAffection = Data(6)
         sFile1 = Data(7)
         sFile2 = ""
@@ -252,8 +252,8 @@ Partial Public Class frmMapMaker
             sID = p
             mPerson.ID = CInt(p)
 
-            mPerson.Father = CInt(sFamily)
-            mPerson.Mother = CInt(sFirstName)
+            mPerson.Father = CInt(sFather)
+            mPerson.Mother = CInt(sMother)
 
             If mPerson.Father <> 0 Then
 
@@ -271,8 +271,8 @@ Partial Public Class frmMapMaker
                 mPerson.Gender = Person.PersonGender.Female
                 Me.cboMother.Items.Add(sID)
             End If
-            mPerson.FirstName = sLastName
-            mPerson.LastName = sSurname
+            mPerson.FirstName = sFirstName
+            mPerson.LastName = sLastName
             ' Only the exact text "True" marks a patient affected.
             If sAffection = "True" Then
                 Affection = True
