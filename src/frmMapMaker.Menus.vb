@@ -488,7 +488,7 @@ Partial Public Class frmMapMaker
         Dim x, x1, total As Integer
         Dim AffectedNames(), ControlNames() As String
         Dim AffectedID(), ControlID() As Integer
-        Dim Affected(), iConCount, iAffCount As Integer
+        Dim Affected(), iAffCount, iConCount As Integer
         Dim SnpOut() As SNP
         Dim Y2 As Person
 
@@ -518,10 +518,10 @@ Partial Public Class frmMapMaker
             ' Each array carries one spare trailing slot, trimmed here. For example, two affected
             ' patients give length 3, trimmed to 2, and none gives an empty array.
             ReDim Preserve AffectedNames(AffectedNames.Length - 2), AffectedID(AffectedID.Length - 2), ControlNames(ControlNames.Length - 2), ControlID(ControlID.Length - 2)
-            ' iConCount holds the affected count and iAffCount the control count; SetStatus
+            ' iAffCount holds the affected count and iConCount the control count; SetStatus
             ' receives them in that order.
-            iConCount = AffectedID.Length
-            iAffCount = ControlID.Length
+            iAffCount = AffectedID.Length
+            iConCount = ControlID.Length
 
             SortArrays(total)
             'get percentages for each SNP id on chromosome
@@ -533,11 +533,11 @@ Partial Public Class frmMapMaker
                 SnpOut = SNPArray(x)
                 For x1 = 0 To SnpOut.GetUpperBound(0)
                     If SnpOut(x1).Type = MarkerType.SNP Then
-                        Affected = SnpOut(x1).SetStatus(iConCount, iAffCount, AffectedID, ControlID, Affected)
+                        Affected = SnpOut(x1).SetStatus(iAffCount, iConCount, AffectedID, ControlID, Affected)
                     Else
                         ' The cast makes the Microsatellite version of SetStatus run.
                         Affected = DirectCast(SnpOut(x1), Microsatellite).SetStatus _
-                        (iConCount, iAffCount, AffectedID, ControlID, Affected)
+                        (iAffCount, iConCount, AffectedID, ControlID, Affected)
                     End If
                 Next
             Next
