@@ -365,13 +365,13 @@ Partial Public Class frmMapMaker
         Try
             ' These are prefixes. "un" + "affected" and "fe" + "male" give, for example, "an
             ' unaffected female" or "an affected male".
-            Dim sausage As String = "un" 'either false or true
+            Dim Affection As String = "un" 'either false or true
             Dim Gender As String = "fe" 'Gender 
 
             Dim kid As Person = DirectCast(ColKids.Item(cboPatientID.Text.ToString), Person)
 
             'Determine if patient is a male or female affected
-            If kid.Affected Then sausage = ""
+            If kid.Affected Then Affection = ""
             If kid.Gender = Person.PersonGender.Male Then Gender = ""
 
             Dim F As Person, M As Person 'These colleciton will holds parents
@@ -420,7 +420,7 @@ Partial Public Class frmMapMaker
             End If
 
             Dim strReport As String
-            strReport = "This patient is an " & sausage & "affected " & Gender & "male." & vbCrLf
+            strReport = "This patient is an " & Affection & "affected " & Gender & "male." & vbCrLf
             strReport = strReport & "Who's parents are: " & sFatherFirstName & " " & sFatherLastName & " (father) and " & sMotherFirstName & " " & sMotherlastname & " (mother)."
             strReport = strReport & vbCrLf & "This individual has " & Children.ToString & " offspring."
 

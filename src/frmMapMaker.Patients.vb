@@ -385,7 +385,7 @@ Partial Public Class frmMapMaker
         Dim f As System.IO.StreamReader
         f = File.OpenText(strFile)
         Dim cnt As Integer
-        Dim Pun As Integer
+        Dim index_Avg As Integer
 
         dbFileError = False
         Try
@@ -461,7 +461,7 @@ Partial Public Class frmMapMaker
                 Return (-1)
             End If
             ' Send to main sup which differentiats between text and Excel
-            Return SNPFillerWorker(kid, Pun, gGenotype, index_probesetid, index_rsid, index_chr, index_chr_pos, strFile)
+            Return SNPFillerWorker(kid, index_Avg, gGenotype, index_probesetid, index_rsid, index_chr, index_chr_pos, strFile)
 
         Catch ex As Exception
             ' The error box appears only if the header line was never read. Either way 1 is
