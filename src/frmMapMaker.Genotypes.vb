@@ -259,7 +259,7 @@ Partial Public Class frmMapMaker
     Private Function FindThem() As Boolean
         Try
             Dim kid As Person
-            If cboPatientID.Text.ToString <> "" Then
+            If cboPatientID.Text <> "" Then
                 If ColKids.Contains(cboPatientID.Text.Trim) Then
                     kid = DirectCast(ColKids.Item(cboPatientID.Text.Trim), Person)
 
@@ -302,7 +302,7 @@ Partial Public Class frmMapMaker
             If MsgBox("Do you want to delete this patient and all related data?", _
             MsgBoxStyle.YesNo, "Delete this Individual.") = MsgBoxResult.Yes Then
                 ' A non-numeric ID throws here and reaches the "No patient found" message.
-                Dim PID As Integer = CInt(cboPatientID.Text.ToString)
+                Dim PID As Integer = CInt(cboPatientID.Text)
                 'Delete from Arraylist
                 If ColKids.Contains(PID.ToString) Then
                     ColKids.Remove(PID.ToString)
@@ -368,7 +368,7 @@ Partial Public Class frmMapMaker
             Dim Affection As String = "un" 'either false or true
             Dim Gender As String = "fe" 'Gender 
 
-            Dim kid As Person = DirectCast(ColKids.Item(cboPatientID.Text.ToString), Person)
+            Dim kid As Person = DirectCast(ColKids.Item(cboPatientID.Text), Person)
 
             'Determine if patient is a male or female affected
             If kid.Affected Then Affection = ""

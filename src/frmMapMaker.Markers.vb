@@ -13,7 +13,7 @@ Partial Public Class frmMapMaker
             lblFileName2.Tag = ""
             btnClear2.Enabled = False
         Else
-            lblFileName2.Text = File1.ToString().Substring(File1.ToString().LastIndexOf("\") + 1)
+            lblFileName2.Text = File1.Substring(File1.LastIndexOf("\") + 1)
             lblFileName2.Tag = File1
             btnClear2.Enabled = True
         End If
@@ -157,7 +157,7 @@ Partial Public Class frmMapMaker
                 lblFileName1.Tag = ""
                 btnClear1.Enabled = False
             Else
-                lblFileName1.Text = strFile.ToString().Substring(strFile.ToString().LastIndexOf("\") + 1)
+                lblFileName1.Text = strFile.Substring(strFile.LastIndexOf("\") + 1)
                 lblFileName1.Tag = strFile
                 btnClear1.Enabled = True
             End If
@@ -167,7 +167,7 @@ Partial Public Class frmMapMaker
                 lblFileName2.Tag = ""
                 btnClear2.Enabled = False
             Else
-                lblFileName2.Text = strFile.ToString().Substring(strFile.ToString().LastIndexOf("\") + 1)
+                lblFileName2.Text = strFile.Substring(strFile.LastIndexOf("\") + 1)
                 lblFileName2.Tag = strFile
                 btnClear2.Enabled = True
             End If

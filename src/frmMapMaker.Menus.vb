@@ -705,7 +705,7 @@ Partial Public Class frmMapMaker
             Exit Sub
         End If
         ' The label shows just the file name; Tag keeps the full path.
-        lblFileName1.Text = sTxt.ToString.Substring(sTxt.ToString.LastIndexOf("\") + 1)
+        lblFileName1.Text = sTxt.Substring(sTxt.LastIndexOf("\") + 1)
         lblFileName1.Tag = sTxt
         Me.btnClear1.Enabled = True
     End Sub

@@ -104,9 +104,9 @@ Partial Public Class frmMapMaker
             ' This only stores the family fields for later use. An empty family box leaves the
             ' earlier values in place.
             If Not txtFamily.Text = "" Then
-                DiseaseID = txtFamilyDisease.Text.Trim.ToString
-                DiseaseInfo = txtFamilyPhenotype.Text.Trim.ToString
-                FamilyID = txtFamily.Text.Trim.ToString
+                DiseaseID = txtFamilyDisease.Text.Trim
+                DiseaseInfo = txtFamilyPhenotype.Text.Trim
+                FamilyID = txtFamily.Text.Trim
                 txtFamPatID.Text = FamilyID
             Else
                 MsgBox("No family selected.", MsgBoxStyle.Exclamation, "Missing data")
@@ -135,18 +135,18 @@ Partial Public Class frmMapMaker
         Try
 
             ' check if patient ID alredy in data base.
-            If ColKids.Contains(cboPatientID.Text.Trim.ToString) Then
+            If ColKids.Contains(cboPatientID.Text.Trim) Then
                 ' The button caption is the mode flag: "Update." takes the stored person's ID. The
                 ' caption goes back to "Add." after each save and each file load.
                 If CType(sender, Button).Text = "Update." Then   'if btnaddp is set to 'update'
                     'No need to check patient exists this is done in the change of patient ID function
-                    objKid = CType(ColKids.Item(cboPatientID.Text.Trim.ToString), Person)
+                    objKid = CType(ColKids.Item(cboPatientID.Text.Trim), Person)
                     PatientID = objKid.ID
                 Else
                     If MsgBox("This patient id is already in use do you want to update/overwrite this patient?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                         Exit Sub
                     Else
-                        objKid = CType(ColKids.Item(cboPatientID.Text.Trim.ToString), Person) ' may have to call the delete list method here.
+                        objKid = CType(ColKids.Item(cboPatientID.Text.Trim), Person) ' may have to call the delete list method here.
                         PatientID = objKid.ID
                     End If
                 End If
@@ -204,7 +204,7 @@ Partial Public Class frmMapMaker
                 Add = PatientID.ToString
                 objKid.ID = PatientID
             Else
-                Add = cboPatientID.Text.ToString
+                Add = cboPatientID.Text
                 ' Non-numeric text makes CInt throw. The catch below shows the message and nothing
                 ' is added.
                 objKid.ID = CInt(cboPatientID.Text.Trim)
@@ -223,8 +223,8 @@ Partial Public Class frmMapMaker
                                         "     mum = 10, dad = 120 OK," & vbNewLine & _
                                         "     mum = 0, dad = 10 not OK.")
                 Else
-                    objKid.Father = CInt(cboFather.Text.ToString)
-                    objKid.Mother = CInt(cboMother.Text.ToString)
+                    objKid.Father = CInt(cboFather.Text)
+                    objKid.Mother = CInt(cboMother.Text)
                     ' set parners 
                     CType(ColKids.Item(objKid.Father.ToString), Person).AddPartner = objKid.Mother
                     CType(ColKids.Item(objKid.Mother.ToString), Person).AddPartner = objKid.Father
@@ -238,13 +238,13 @@ Partial Public Class frmMapMaker
 
             '--------------------------- Patient First name ---------------------------'
             ' set up first name
-            If txtFirstName.Text.ToString = "" Then Throw New Exception("No FirstName.")
-            objKid.FirstName = txtFirstName.Text.ToString
+            If txtFirstName.Text = "" Then Throw New Exception("No FirstName.")
+            objKid.FirstName = txtFirstName.Text
 
             '--------------------------- Patient Last name ---------------------------'
             ' Set last name
-            If txtLastName.Text.ToString = "" Then Throw New Exception("No LastName.")
-            objKid.LastName = txtLastName.Text.ToString
+            If txtLastName.Text = "" Then Throw New Exception("No LastName.")
+            objKid.LastName = txtLastName.Text
 
             '--------------------------- Patient affected status ---------------------------'
             ' Set if patient has disease status, if patient is only a member of the control cohort, 
@@ -413,16 +413,16 @@ Partial Public Class frmMapMaker
             ' Headers are compared trimmed and upper-cased, so " chr " matches "Chr". If a name
             ' occurs twice, the later column wins.
             For i = 0 To strarray.GetUpperBound(0)
-                If strarray(i).ToString.Trim.ToUpper = "Probe Set ID".ToUpper Then
+                If strarray(i).Trim.ToUpper = "Probe Set ID".ToUpper Then
                     index_probesetid = i
-                ElseIf strarray(i).ToString.Trim.ToUpper = "dbSNP RS ID".ToUpper Then
+                ElseIf strarray(i).Trim.ToUpper = "dbSNP RS ID".ToUpper Then
                     index_rsid = i
-                ElseIf strarray(i).ToString.Trim.ToUpper = "Chromosome".ToUpper _
-                    OrElse strarray(i).ToString.Trim.ToUpper = "Chr".ToUpper Then
+                ElseIf strarray(i).Trim.ToUpper = "Chromosome".ToUpper _
+                    OrElse strarray(i).Trim.ToUpper = "Chr".ToUpper Then
                     index_chr = i
-                ElseIf strarray(i).ToString.Trim.ToUpper = "Chromosomal Position".ToUpper Then
+                ElseIf strarray(i).Trim.ToUpper = "Chromosomal Position".ToUpper Then
                     index_chr_pos = i
-                ElseIf strarray(i).ToString.Trim.ToUpper = "Call Codes".ToUpper Then
+                ElseIf strarray(i).Trim.ToUpper = "Call Codes".ToUpper Then
                     index_call = i
                 End If
 
@@ -507,28 +507,28 @@ Partial Public Class frmMapMaker
 
             ' line 1
             For cnt = 0 To strarray.GetUpperBound(0)
-                If strarray(cnt).ToString.Trim.ToUpper = "marshfield avg".ToUpper Then
+                If strarray(cnt).Trim.ToUpper = "marshfield avg".ToUpper Then
                     index_Avg = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "SNP ID".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "SNP ID".ToUpper Then
                     index_probesetid = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "dbSNP RS ID".ToUpper _
-                OrElse strarray(cnt).ToString.Trim.ToUpper = "Name".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "dbSNP RS ID".ToUpper _
+                OrElse strarray(cnt).Trim.ToUpper = "Name".ToUpper Then
                     index_rsid = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "Chromosome".ToUpper _
-                    OrElse strarray(cnt).ToString.Trim.ToUpper = "Chr".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "Chromosome".ToUpper _
+                    OrElse strarray(cnt).Trim.ToUpper = "Chr".ToUpper Then
                     index_chr = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "Physical Position".ToUpper _
-                OrElse strarray(cnt).ToString.Trim.ToUpper = "Chromosomal Location".ToUpper _
-                OrElse strarray(cnt).ToString.Trim.ToUpper = "Position".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "Physical Position".ToUpper _
+                OrElse strarray(cnt).Trim.ToUpper = "Chromosomal Location".ToUpper _
+                OrElse strarray(cnt).Trim.ToUpper = "Position".ToUpper Then
                     index_chr_pos = cnt
-                ElseIf (strarray(cnt).ToString.Trim.ToUpper.IndexOf("CALL") <> -1) _
-                    And (strarray(cnt).ToString.Trim.ToUpper.IndexOf("ZONE") = -1) Then
+                ElseIf (strarray(cnt).Trim.ToUpper.IndexOf("CALL") <> -1) _
+                    And (strarray(cnt).Trim.ToUpper.IndexOf("ZONE") = -1) Then
                     index_call = cnt
                 End If
             Next
             ' When the name and value are permutated in the first two columns the last column holds the SNP value,
             ' the same is checked for the following rows as the column names may be reversed there as well.
-            If strarray(index_rsid).ToString.Trim.ToUpper = "Name".ToUpper Then
+            If strarray(index_rsid).Trim.ToUpper = "Name".ToUpper Then
                 index_call = strarray.GetUpperBound(0)
                 index_probesetid = 0
             End If
@@ -536,26 +536,26 @@ Partial Public Class frmMapMaker
             strarray = strDataArray(1).Split(vbTab)
 
             For cnt = 0 To strarray.GetUpperBound(0)
-                If strarray(cnt).ToString.Trim.ToUpper = "marshfield avg".ToUpper Then
+                If strarray(cnt).Trim.ToUpper = "marshfield avg".ToUpper Then
                     index_Avg = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "SNP ID".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "SNP ID".ToUpper Then
                     index_probesetid = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "dbSNP RS ID".ToUpper _
-                OrElse strarray(cnt).ToString.Trim.ToUpper = "Name".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "dbSNP RS ID".ToUpper _
+                OrElse strarray(cnt).Trim.ToUpper = "Name".ToUpper Then
                     index_rsid = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "Chromosome".ToUpper _
-                    OrElse strarray(cnt).ToString.Trim.ToUpper = "Chr".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "Chromosome".ToUpper _
+                    OrElse strarray(cnt).Trim.ToUpper = "Chr".ToUpper Then
                     index_chr = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "Physical Position".ToUpper _
-                OrElse strarray(cnt).ToString.Trim.ToUpper = "Chromosomal Location".ToUpper _
-                OrElse strarray(cnt).ToString.Trim.ToUpper = "Position".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "Physical Position".ToUpper _
+                OrElse strarray(cnt).Trim.ToUpper = "Chromosomal Location".ToUpper _
+                OrElse strarray(cnt).Trim.ToUpper = "Position".ToUpper Then
                     index_chr_pos = cnt
-                ElseIf (strarray(cnt).ToString.Trim.ToUpper.IndexOf("CALL") <> -1) _
-                    And (strarray(cnt).ToString.Trim.ToUpper.IndexOf("ZONE") = -1) Then
+                ElseIf (strarray(cnt).Trim.ToUpper.IndexOf("CALL") <> -1) _
+                    And (strarray(cnt).Trim.ToUpper.IndexOf("ZONE") = -1) Then
                     index_call = cnt
                 End If
             Next
-            If strarray(index_rsid).ToString.Trim.ToUpper = "Name".ToUpper Then
+            If strarray(index_rsid).Trim.ToUpper = "Name".ToUpper Then
                 index_call = strarray.GetUpperBound(0)
                 index_probesetid = 0
             End If
@@ -564,26 +564,26 @@ Partial Public Class frmMapMaker
             strarray = strDataArray(2).Split(vbTab)
 
             For cnt = 0 To strarray.GetUpperBound(0)
-                If strarray(cnt).ToString.Trim.ToUpper = "marshfield avg".ToUpper Then
+                If strarray(cnt).Trim.ToUpper = "marshfield avg".ToUpper Then
                     index_Avg = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "SNP ID".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "SNP ID".ToUpper Then
                     index_probesetid = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "dbSNP RS ID".ToUpper _
-                OrElse strarray(cnt).ToString.Trim.ToUpper = "Name".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "dbSNP RS ID".ToUpper _
+                OrElse strarray(cnt).Trim.ToUpper = "Name".ToUpper Then
                     index_rsid = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "Chromosome".ToUpper _
-                    OrElse strarray(cnt).ToString.Trim.ToUpper = "Chr".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "Chromosome".ToUpper _
+                    OrElse strarray(cnt).Trim.ToUpper = "Chr".ToUpper Then
                     index_chr = cnt
-                ElseIf strarray(cnt).ToString.Trim.ToUpper = "Physical Position".ToUpper _
-                OrElse strarray(cnt).ToString.Trim.ToUpper = "Chromosomal Location".ToUpper _
-                 OrElse strarray(cnt).ToString.Trim.ToUpper = "Position".ToUpper Then
+                ElseIf strarray(cnt).Trim.ToUpper = "Physical Position".ToUpper _
+                OrElse strarray(cnt).Trim.ToUpper = "Chromosomal Location".ToUpper _
+                 OrElse strarray(cnt).Trim.ToUpper = "Position".ToUpper Then
                     index_chr_pos = cnt
-                ElseIf (strarray(cnt).ToString.Trim.ToUpper.IndexOf("CALL") <> -1) _
-                    And (strarray(cnt).ToString.Trim.ToUpper.IndexOf("ZONE") = -1) Then
+                ElseIf (strarray(cnt).Trim.ToUpper.IndexOf("CALL") <> -1) _
+                    And (strarray(cnt).Trim.ToUpper.IndexOf("ZONE") = -1) Then
                     index_call = cnt
                 End If
             Next
-            If strarray(index_rsid).ToString.Trim.ToUpper = "Name".ToUpper Then
+            If strarray(index_rsid).Trim.ToUpper = "Name".ToUpper Then
                 index_call = strarray.GetUpperBound(0)
                 index_probesetid = 0
             End If
