@@ -73,46 +73,46 @@ Partial Public Class frmColumns
             ' later line, or later in a line, replaces an earlier one. Any name containing CALL
             ' but not ZONE counts as the genotype column.
             For i = 0 To sArray1.GetUpperBound(0)
-                If sArray1(i).ToString.Trim.ToUpper = "Freq A Cauc".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq Cauc".ToUpper Then
+                If sArray1(i).Trim.ToUpper = "Freq A Cauc".ToUpper Or sArray1(i).Trim.ToUpper = "Freq Cauc".ToUpper Then
                     European = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Freq A Asian".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq Asian".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Freq A Asian".ToUpper Or sArray1(i).Trim.ToUpper = "Freq Asian".ToUpper Then
                     Asian = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Freq A AfAm".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq AfAm".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Freq A AfAm".ToUpper Or sArray1(i).Trim.ToUpper = "Freq AfAm".ToUpper Then
                     African = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "marshfield avg".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "marshfield avg".ToUpper Then
                     cM = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "SNP ID".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "SNP ID".ToUpper Then
                     SNP_ID = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "dbSNP RS ID".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "dbSNP RS ID".ToUpper Then
                     SNP_RS = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Chromosome".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Chromosome".ToUpper Then
                     Chromo = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Physical Position".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Chromosomal Location".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Physical Position".ToUpper Or sArray1(i).Trim.ToUpper = "Chromosomal Location".ToUpper Then
                     Phys = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper.IndexOf("CALL") <> -1 And sArray1(i).ToString.Trim.ToUpper.IndexOf("ZONE") = -1 Then
+                ElseIf sArray1(i).Trim.ToUpper.IndexOf("CALL") <> -1 And sArray1(i).Trim.ToUpper.IndexOf("ZONE") = -1 Then
                     Genotype = i
                 End If
             Next
 
             sArray1 = sArray6(1).Split(ControlChars.Tab)
             For i = 0 To sArray1.GetUpperBound(0)
-                If sArray1(i).ToString.Trim.ToUpper = "Freq A Cauc".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq Cauc".ToUpper Then
+                If sArray1(i).Trim.ToUpper = "Freq A Cauc".ToUpper Or sArray1(i).Trim.ToUpper = "Freq Cauc".ToUpper Then
                     European = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Freq A Asian".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq Asian".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Freq A Asian".ToUpper Or sArray1(i).Trim.ToUpper = "Freq Asian".ToUpper Then
                     Asian = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Freq A AfAm".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq AfAm".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Freq A AfAm".ToUpper Or sArray1(i).Trim.ToUpper = "Freq AfAm".ToUpper Then
                     African = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "marshfield avg".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "marshfield avg".ToUpper Then
                     cM = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "SNP ID".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "SNP ID".ToUpper Then
                     SNP_ID = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "dbSNP RS ID".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "dbSNP RS ID".ToUpper Then
                     SNP_RS = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Chromosome".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Chromosome".ToUpper Then
                     Chromo = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Physical Position".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Chromosomal Location".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Physical Position".ToUpper Or sArray1(i).Trim.ToUpper = "Chromosomal Location".ToUpper Then
                     Phys = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper.IndexOf("CALL") <> -1 And sArray1(i).ToString.Trim.ToUpper.IndexOf("ZONE") = -1 Then
+                ElseIf sArray1(i).Trim.ToUpper.IndexOf("CALL") <> -1 And sArray1(i).Trim.ToUpper.IndexOf("ZONE") = -1 Then
                     Genotype = i
                 End If
             Next
@@ -121,23 +121,23 @@ Partial Public Class frmColumns
             ' output header take their names from it.
             sArray1 = sArray6(2).Split(ControlChars.Tab)
             For i = 0 To sArray1.GetUpperBound(0)
-                If sArray1(i).ToString.Trim.ToUpper = "Freq A Cauc".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq Cauc".ToUpper Then
+                If sArray1(i).Trim.ToUpper = "Freq A Cauc".ToUpper Or sArray1(i).Trim.ToUpper = "Freq Cauc".ToUpper Then
                     European = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Freq A Asian".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq Asian".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Freq A Asian".ToUpper Or sArray1(i).Trim.ToUpper = "Freq Asian".ToUpper Then
                     Asian = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Freq A AfAm".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Freq AfAm".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Freq A AfAm".ToUpper Or sArray1(i).Trim.ToUpper = "Freq AfAm".ToUpper Then
                     African = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "marshfield avg".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "marshfield avg".ToUpper Then
                     cM = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "SNP ID".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "SNP ID".ToUpper Then
                     SNP_ID = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "dbSNP RS ID".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "dbSNP RS ID".ToUpper Then
                     SNP_RS = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Chromosome".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Chromosome".ToUpper Then
                     Chromo = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper = "Physical Position".ToUpper Or sArray1(i).ToString.Trim.ToUpper = "Chromosomal Location".ToUpper Then
+                ElseIf sArray1(i).Trim.ToUpper = "Physical Position".ToUpper Or sArray1(i).Trim.ToUpper = "Chromosomal Location".ToUpper Then
                     Phys = i
-                ElseIf sArray1(i).ToString.Trim.ToUpper.IndexOf("CALL") <> -1 And sArray1(i).ToString.Trim.ToUpper.IndexOf("ZONE") = -1 Then
+                ElseIf sArray1(i).Trim.ToUpper.IndexOf("CALL") <> -1 And sArray1(i).Trim.ToUpper.IndexOf("ZONE") = -1 Then
                     Genotype = i
                 End If
             Next
