@@ -427,10 +427,7 @@ Partial Public Class frmMapMaker
             If kid.File1 = "" Then
                 strReport = strReport & vbCrLf & "This patient as no SNP data."
             Else
-                Dim XCh As Integer
-                Dim intNoCalls As Integer = kid.NoCall
-                XCh = kid.X
-                strReport = strReport & vbCrLf & "This person's SNP data has " & intNoCalls.ToString & " 'No Calls' and " & XCh.ToString & " SNPs on chromosome X are heterozygous."
+                strReport = strReport & vbCrLf & "This person's SNP data has " & kid.NoCall.ToString & " 'No Calls' and " & kid.X.ToString & " SNPs on chromosome X are heterozygous."
             End If
             MsgBox(strReport, MsgBoxStyle.Information, "Information")
         Catch ex As Exception
