@@ -278,7 +278,6 @@ Partial Public Class frmMapMaker
                         rboFemale.Checked = True
                     End If
 
-                    Dim Filestring As String = kid.File1
                     chkAffected.Checked = kid.Affected
                 End If
             End If

@@ -332,8 +332,6 @@ Partial Public Class frmMapMaker
 
     Private Sub AddSNPFile(ByVal Kid As Person, ByVal Updateing As Boolean, ByVal FileNumber As Byte)
         '   I think we need to concatenate all the genoypes togeather before we check it.
-        Dim affected As Boolean = Kid.Affected
-        Dim ShownFilename As String = Kid.File1
 
         ' Load the file when it is needed
         If FileNumber = 1 Then
@@ -344,7 +342,6 @@ Partial Public Class frmMapMaker
 
         ' Counts every load attempt, including ones that failed.
         FileNos = FileNos + 1
-        affected = Kid.Affected
 
         lblFileName1.Tag = ""
         lblFileName1.Text = ""
@@ -384,7 +381,6 @@ Partial Public Class frmMapMaker
         Dim strDT As String = ""
         Dim f As System.IO.StreamReader
         f = File.OpenText(strFile)
-        Dim cnt As Integer
         Dim index_Avg As Integer
 
         dbFileError = False
