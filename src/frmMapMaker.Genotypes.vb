@@ -47,7 +47,7 @@ Partial Public Class frmMapMaker
             While fi.Peek > 0
 
                 'Read line to buffer then split into individual fields
-                buffer = fi.ReadLine.Split(CChar(ControlChars.Tab))
+                buffer = fi.ReadLine.Split(ControlChars.Tab)
 
                 'Make sure line is complete - more than for items and physical postion is not blank
                 If buffer.Length > 4 AndAlso buffer.Length > Phys AndAlso buffer.Length > SNP_RS AndAlso Not buffer(Phys).Trim = "" AndAlso Not buffer(SNP_RS).Trim = "" Then
