@@ -221,20 +221,20 @@ Partial Public Class frmMapMaker
 
     Private Sub AddPatient(ByVal Data() As String)
 
-        Dim p, sFamily, sFirstName, sLastName, sSurname, sGender, sFile1, sFile2, sAffection, sID As String
+        Dim p, sFather, sMother, sFirstName, sLastName, sGender, sFile1, sFile2, sAffection, sID As String
         Dim ID As Integer
         Dim Affection As Boolean
         Dim mPerson As Person
 
 
         ' Field order is ID, father, mother, gender, first name, surname, affection and first
-        ' file, with an optional second file. The variable names do not follow that order.
+        ' file, with an optional second file.
         p = Data(0)
-        sFamily = Data(1)
-        sFirstName = Data(2)
+        sFather = Data(1)
+        sMother = Data(2)
         sGender = Data(3)
-        sLastName = Data(4)
-        sSurname = Data(5)
+        sFirstName = Data(4)
+        sLastName = Data(5)
         sAffection = Data(6)
         sFile1 = Data(7)
         sFile2 = ""
@@ -252,8 +252,8 @@ Partial Public Class frmMapMaker
             sID = p
             mPerson.ID = CInt(p)
 
-            mPerson.Father = CInt(sFamily)
-            mPerson.Mother = CInt(sFirstName)
+            mPerson.Father = CInt(sFather)
+            mPerson.Mother = CInt(sMother)
 
             If mPerson.Father <> 0 Then
 
@@ -271,8 +271,8 @@ Partial Public Class frmMapMaker
                 mPerson.Gender = Person.PersonGender.Female
                 Me.cboMother.Items.Add(sID)
             End If
-            mPerson.FirstName = sLastName
-            mPerson.LastName = sSurname
+            mPerson.FirstName = sFirstName
+            mPerson.LastName = sLastName
             ' Only the exact text "True" marks a patient affected.
             If sAffection = "True" Then
                 Affection = True
@@ -488,7 +488,7 @@ Partial Public Class frmMapMaker
         Dim x, x1, total As Integer
         Dim AffectedNames(), ControlNames() As String
         Dim AffectedID(), ControlID() As Integer
-        Dim Affected(), iConCount, iAffCount As Integer
+        Dim Affected(), iAffCount, iConCount As Integer
         Dim SnpOut() As SNP
         Dim Y2 As Person
 
@@ -518,10 +518,10 @@ Partial Public Class frmMapMaker
             ' Each array carries one spare trailing slot, trimmed here. For example, two affected
             ' patients give length 3, trimmed to 2, and none gives an empty array.
             ReDim Preserve AffectedNames(AffectedNames.Length - 2), AffectedID(AffectedID.Length - 2), ControlNames(ControlNames.Length - 2), ControlID(ControlID.Length - 2)
-            ' iConCount holds the affected count and iAffCount the control count; SetStatus
+            ' iAffCount holds the affected count and iConCount the control count; SetStatus
             ' receives them in that order.
-            iConCount = AffectedID.Length
-            iAffCount = ControlID.Length
+            iAffCount = AffectedID.Length
+            iConCount = ControlID.Length
 
             SortArrays(total)
             'get percentages for each SNP id on chromosome
@@ -533,11 +533,11 @@ Partial Public Class frmMapMaker
                 SnpOut = SNPArray(x)
                 For x1 = 0 To SnpOut.GetUpperBound(0)
                     If SnpOut(x1).Type = MarkerType.SNP Then
-                        Affected = SnpOut(x1).SetStatus(iConCount, iAffCount, AffectedID, ControlID, Affected)
+                        Affected = SnpOut(x1).SetStatus(iAffCount, iConCount, AffectedID, ControlID, Affected)
                     Else
                         ' The cast makes the Microsatellite version of SetStatus run.
                         Affected = DirectCast(SnpOut(x1), Microsatellite).SetStatus _
-                        (iConCount, iAffCount, AffectedID, ControlID, Affected)
+                        (iAffCount, iConCount, AffectedID, ControlID, Affected)
                     End If
                 Next
             Next
@@ -705,7 +705,7 @@ Partial Public Class frmMapMaker
             Exit Sub
         End If
         ' The label shows just the file name; Tag keeps the full path.
-        lblFileName1.Text = sTxt.ToString.Substring(sTxt.ToString.LastIndexOf("\") + 1)
+        lblFileName1.Text = sTxt.Substring(sTxt.LastIndexOf("\") + 1)
         lblFileName1.Tag = sTxt
         Me.btnClear1.Enabled = True
     End Sub

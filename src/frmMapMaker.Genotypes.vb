@@ -47,7 +47,7 @@ Partial Public Class frmMapMaker
             While fi.Peek > 0
 
                 'Read line to buffer then split into individual fields
-                buffer = fi.ReadLine.Split(CChar(ControlChars.Tab))
+                buffer = fi.ReadLine.Split(ControlChars.Tab)
 
                 'Make sure line is complete - more than for items and physical postion is not blank
                 If buffer.Length > 4 AndAlso buffer.Length > Phys AndAlso buffer.Length > SNP_RS AndAlso Not buffer(Phys).Trim = "" AndAlso Not buffer(SNP_RS).Trim = "" Then
@@ -259,7 +259,7 @@ Partial Public Class frmMapMaker
     Private Function FindThem() As Boolean
         Try
             Dim kid As Person
-            If cboPatientID.Text.ToString <> "" Then
+            If cboPatientID.Text <> "" Then
                 If ColKids.Contains(cboPatientID.Text.Trim) Then
                     kid = DirectCast(ColKids.Item(cboPatientID.Text.Trim), Person)
 
@@ -278,7 +278,6 @@ Partial Public Class frmMapMaker
                         rboFemale.Checked = True
                     End If
 
-                    Dim Filestring As String = kid.File1
                     chkAffected.Checked = kid.Affected
                 End If
             End If
@@ -302,7 +301,7 @@ Partial Public Class frmMapMaker
             If MsgBox("Do you want to delete this patient and all related data?", _
             MsgBoxStyle.YesNo, "Delete this Individual.") = MsgBoxResult.Yes Then
                 ' A non-numeric ID throws here and reaches the "No patient found" message.
-                Dim PID As Integer = CInt(cboPatientID.Text.ToString)
+                Dim PID As Integer = CInt(cboPatientID.Text)
                 'Delete from Arraylist
                 If ColKids.Contains(PID.ToString) Then
                     ColKids.Remove(PID.ToString)
@@ -365,13 +364,13 @@ Partial Public Class frmMapMaker
         Try
             ' These are prefixes. "un" + "affected" and "fe" + "male" give, for example, "an
             ' unaffected female" or "an affected male".
-            Dim sausage As String = "un" 'either false or true
+            Dim Affection As String = "un" 'either false or true
             Dim Gender As String = "fe" 'Gender 
 
-            Dim kid As Person = DirectCast(ColKids.Item(cboPatientID.Text.ToString), Person)
+            Dim kid As Person = DirectCast(ColKids.Item(cboPatientID.Text), Person)
 
             'Determine if patient is a male or female affected
-            If kid.Affected Then sausage = ""
+            If kid.Affected Then Affection = ""
             If kid.Gender = Person.PersonGender.Male Then Gender = ""
 
             Dim F As Person, M As Person 'These colleciton will holds parents
@@ -420,17 +419,14 @@ Partial Public Class frmMapMaker
             End If
 
             Dim strReport As String
-            strReport = "This patient is an " & sausage & "affected " & Gender & "male." & vbCrLf
+            strReport = "This patient is an " & Affection & "affected " & Gender & "male." & vbCrLf
             strReport = strReport & "Who's parents are: " & sFatherFirstName & " " & sFatherLastName & " (father) and " & sMotherFirstName & " " & sMotherlastname & " (mother)."
             strReport = strReport & vbCrLf & "This individual has " & Children.ToString & " offspring."
 
             If kid.File1 = "" Then
                 strReport = strReport & vbCrLf & "This patient as no SNP data."
             Else
-                Dim XCh As Integer
-                Dim intNoCalls As Integer = kid.NoCall
-                XCh = kid.X
-                strReport = strReport & vbCrLf & "This person's SNP data has " & intNoCalls.ToString & " 'No Calls' and " & XCh.ToString & " SNPs on chromosome X are heterozygous."
+                strReport = strReport & vbCrLf & "This person's SNP data has " & kid.NoCall.ToString & " 'No Calls' and " & kid.X.ToString & " SNPs on chromosome X are heterozygous."
             End If
             MsgBox(strReport, MsgBoxStyle.Information, "Information")
         Catch ex As Exception
